@@ -1,0 +1,61 @@
+Partial Class frmGraphs
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents numSize As System.Windows.Forms.NumericUpDown
+    Friend WithEvents gbLegend As System.Windows.Forms.GroupBox
+
+    Friend WithEvents pbScale As System.Windows.Forms.PictureBox
+    Friend WithEvents lblScale1 As System.Windows.Forms.Label
+    Friend WithEvents lblScale3 As System.Windows.Forms.Label
+    Friend WithEvents lblScale2 As System.Windows.Forms.Label
+    Friend WithEvents lblScale4 As System.Windows.Forms.Label
+    Friend WithEvents lblScale0 As System.Windows.Forms.Label
+    Public WithEvents chkFuzzyY As System.Windows.Forms.CheckBox
+    Public WithEvents chkFuzzyX As System.Windows.Forms.CheckBox
+    Public WithEvents butRefresh As System.Windows.Forms.Button
+    Friend WithEvents rmbMenu As ContextMenuStrip
+    Friend WithEvents rmbZoomSel As ToolStripMenuItem
+    Friend WithEvents rmbCumDist As ToolStripMenuItem
+    Public WithEvents chkHighlightDiag As CheckBox
+    Public WithEvents butExportData As Button
+    Public WithEvents Label3 As Label
+    Public WithEvents butAbortNetworkCD As Button
+    Public WithEvents pbNetworkCD As ProgressBar
+    Friend WithEvents ssMode As TabControl
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents TabPage2 As TabPage
+    Public WithEvents _lblCrop_6 As Label
+    Public WithEvents cbDisplay As ComboBox
+    Public WithEvents butPrevZoom As Button
+    Public WithEvents butNextZoom As Button
+    Public WithEvents txtZoom As TextBox
+    Public WithEvents butResetZoom As Button
+    Public WithEvents _lblCrop_4 As Label
+    Public WithEvents chkTotalNetwork As CheckBox
+    Public WithEvents chkNetworkCD As CheckBox
+    Friend WithEvents TabPage3 As TabPage
+    Public WithEvents butBinUpdate As Button
+    Public WithEvents txtBinSize As TextBox
+    Public WithEvents lblBinSize As Label
+    Public WithEvents chkObsolete As CheckBox
+    Friend WithEvents menDataFilter As ToolStripMenuItem
+    Public WithEvents lblFilter As Label
+    Public WithEvents chkLinesDiag As CheckBox
+    Public WithEvents _txtOptions_4 As TextBox
+    Public WithEvents chkCurrent As CheckBox
+    Friend WithEvents STLGraphsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents gbCum As GroupBox
+    Public WithEvents _butDeleteSettings_0 As Button
+    Public WithEvents _butPrevSettings_0 As Button
+    Public WithEvents _butAddSettings_0 As Button
+    Public WithEvents Label6 As Label
+    Public WithEvents _lblPrevSettings_0 As Label
+    Public WithEvents _butShowParams_0 As Button
+    Public WithEvents _butClearParams_0 As Button
+    Public WithEvents _cbPrevSettings_0 As ComboBox
+    Public WithEvents _txtOptions_0 As TextBox
+    Public WithEvents _tvOptions_0 As TreeView
+    Public WithEvents _butHideParams_0 As Button
+    Friend WithEvents gbDiag As GroupBox
+End Class

@@ -1,0 +1,67 @@
+Partial Friend Class frmGraphs
+    Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code "
+    Public WithEvents _optResE_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optResE_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _frmOpt_4 As System.Windows.Forms.Panel
+    Public WithEvents _optResD_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optResD_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _frmOpt_3 As System.Windows.Forms.Panel
+    Public WithEvents _optResC_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optResC_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _frmOpt_2 As System.Windows.Forms.Panel
+    Public WithEvents _optResB_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optResB_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _frmOpt_1 As System.Windows.Forms.Panel
+    Public WithEvents _optResA_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _optResA_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _frmOpt_0 As System.Windows.Forms.Panel
+    Public WithEvents txtResult As System.Windows.Forms.TextBox
+    Public WithEvents _ssRes_TabPage4 As System.Windows.Forms.TabPage
+    Public WithEvents Label46 As System.Windows.Forms.Label
+    Public WithEvents _optSupp_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _optSupp_1 As System.Windows.Forms.RadioButton
+    Public WithEvents _chkSupp_3 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkSupp_2 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkSupp_1 As System.Windows.Forms.CheckBox
+    Public WithEvents _chkSupp_0 As System.Windows.Forms.CheckBox
+    Public WithEvents txtSuppSf As System.Windows.Forms.TextBox
+    Public WithEvents txtSuppSc As System.Windows.Forms.TextBox
+    Public WithEvents Label44 As System.Windows.Forms.Label
+    Public WithEvents frmResSupp As System.Windows.Forms.GroupBox
+    Public WithEvents _ssRes_TabPage5 As System.Windows.Forms.TabPage
+    Public WithEvents ssRes As System.Windows.Forms.TabControl
+    Public WithEvents lblRationale As System.Windows.Forms.Label
+    Public WithEvents Label7 As System.Windows.Forms.Label
+    Public WithEvents _lblLabel_4 As System.Windows.Forms.Label
+    Public WithEvents _lblLabel_18 As System.Windows.Forms.Label
+    Public WithEvents _ssTabs_TabPage3 As System.Windows.Forms.TabPage
+    Public WithEvents _butShowParams_4 As System.Windows.Forms.Button
+    Public WithEvents butStatAdd As System.Windows.Forms.Button
+    Public WithEvents butStatRemove As System.Windows.Forms.Button
+    Public WithEvents lstStats As System.Windows.Forms.ListBox
+    Public WithEvents _tvOptions_4 As System.Windows.Forms.TreeView
+    Public WithEvents _butHideParams_4 As System.Windows.Forms.Button
+    Public WithEvents Label51 As System.Windows.Forms.Label
+    Public WithEvents Label49 As System.Windows.Forms.Label
+    Public WithEvents frmStatVariables As System.Windows.Forms.GroupBox
+    Public WithEvents txtStatPerc As System.Windows.Forms.TextBox
+    Public WithEvents _optPerc_5 As System.Windows.Forms.RadioButton
+    Public WithEvents _optPerc_4 As System.Windows.Forms.RadioButton
+    Public WithEvents _optPerc_3 As System.Windows.Forms.RadioButton
+    Public WithEvents _optPerc_2 As System.Windows.Forms.RadioButton
+    Public WithEvents _optPerc_1 As System.Windows.Forms.RadioButton
+    Public WithEvents butPercRemove As System.Windows.Forms.Button
+    Public WithEvents butPercAdd As System.Windows.Forms.Button
+    Public WithEvents _optPerc_0 As System.Windows.Forms.RadioButton
+    Public WithEvents _optPerc_6 As System.Windows.Forms.RadioButton
+    Public WithEvents lstPercs As System.Windows.Forms.ListBox
+    Public WithEvents Label5 As System.Windows.Forms.Label
+    Public WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents frmStatPerc As System.Windows.Forms.GroupBox
+    Public WithEvents cbStatPreset As System.Windows.Forms.ComboBox
+    Public WithEvents Label52 As System.Windows.Forms.Label
+    Public WithEvents frmStatPresets As System.Windows.Forms.GroupBox
+    Public WithEvents butStatAbort As System.Windows.Forms.Button
+#End Region
+End Class
