@@ -11,7 +11,7 @@ Public Class DirSearch
         Dim retVal As String = ""
         Dim myDialogRes As Boolean? = myDialog.ShowDialog
         If myDialogRes Then
-            If (IO.Directory.Exists(myDialog.SelectedPath)) Then retVal = myDialog.SelectedPath
+            If (IO.Directory.Exists(myDialog.SelectedPath)) Then retVal = Replace(myDialog.SelectedPath, "/", "\")
         End If
         BrowseForFolder = retVal
     End Function
@@ -152,9 +152,9 @@ Public Class DirSearch
         tempFiles = New List(Of String)
         searchDirs2.Add(startDir)
         Do While searchDirs2.Count > 0
-            searchDirs2.AddRange(IO.Directory.GetDirectories(searchDirs2(0)))
+            searchDirs2.AddRange(IO.Directory.GetDirectories(searchDirs2(0)).Select(Function(d) Replace(Replace(d, "\/", "\"), "/", "\")))
             If lastNDirs(searchDirs2(0), 1) <> "\ELMOD" Then
-                tempFiles.AddRange(IO.Directory.GetFiles(searchDirs2(0), "*" & extension))
+                tempFiles.AddRange(IO.Directory.GetFiles(searchDirs2(0)).Where(Function(f) UCase(f).EndsWith(extension)).Select(Function(f) Replace(Replace(f, "\/", "\"), "/", "\")))
                 If Not IsNothing(progressLabel) Then progressLabel.Text = "Files found: " & tempFiles.Count & ", Searching Folder: " & searchDirs2(0)
             End If
             searchDirs2.RemoveAt(0)

@@ -588,7 +588,7 @@ Public Class ELPRO_Aust
             D0Lower25 = AustTempCorrDefl(a_AsphaltThick, 1, 10, 24)
             D0Upper25 = AustTempCorrDefl(a_AsphaltThick, 1, 10, 25)
 
-            TempCal = MathFunctions.Extrap(RatioMATWMAPT, {2.4, 2.5}, {D0Lower25, D0Upper25})
+            TempCal = MathFunctions.Extrap(RatioMATWMAPT, {0, 2.4, 2.5}, {0, D0Lower25, D0Upper25})
 
         ElseIf a_AsphaltThick < 300 Then
             ' Below 300 mm higher25 is at most 12, the last row.
@@ -655,7 +655,7 @@ Public Class ELPRO_Aust
             curvLower25 = AustTempCorrCurv(a_AsphaltThick, 1, 10, 24)
             curvUpper25 = AustTempCorrCurv(a_AsphaltThick, 1, 10, 25)
 
-            tempCal = MathFunctions.Extrap(ratioMATWMAPT, {2.4, 2.5}, {curvLower25, curvUpper25})
+            tempCal = MathFunctions.Extrap(ratioMATWMAPT, {0, 2.4, 2.5}, {0, curvLower25, curvUpper25})
 
         ElseIf a_AsphaltThick < 300 Then
 

@@ -1048,7 +1048,7 @@ Public Class ELPRO_Curves
         modulus = temperatureAdjustModulus(winPAVEConstants.modulusAC, 25, tWMAPT)
 
         ' With reliability 0.95, this gives 10.5 - 9.5 = 1 times the shift factor.
-        reliabilityFactor = shiftFactor * (If((projectReliability <= projectReliability), (10.5 - 10 * projectReliability), (Math.Round((13.667 - 13.333 * projectReliability), 2))))
+        reliabilityFactor = shiftFactor * (If((projectReliability <= 0.95), (10.5 - 10 * projectReliability), (Math.Round((13.667 - 13.333 * projectReliability), 2))))
 
         'equation (a) E=6918*(0.856 Vb +1.08)/(TMP^0.36(N/reliability)^0.2)
         'Vb is the volume of binder in the asphalt concrete.
@@ -1075,7 +1075,7 @@ Public Class ELPRO_Curves
         If projectReliability = 0 Then projectReliability = winPAVEConstants.projectReliability
         modulus = temperatureAdjustModulus(winPAVEConstants.modulusAC, 25, tWMAPT)
 
-        reliabilityFactor = shiftFactor * (If((projectReliability <= projectReliability), (10.5 - 10 * projectReliability), (Math.Round((13.667 - 13.333 * projectReliability), 2))))
+        reliabilityFactor = shiftFactor * (If((projectReliability <= 0.95), (10.5 - 10 * projectReliability), (Math.Round((13.667 - 13.333 * projectReliability), 2))))
         ' Tension arrives negative in m/m and is turned into positive microstrain.
         strainVert = tensileStrain * -1000000
 

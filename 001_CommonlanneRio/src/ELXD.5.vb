@@ -5,7 +5,7 @@ Partial Public Class ELXD
     ''' Summarises each construction and assigns its rehabilitation priority and treatment
     ''' </summary>
     ''' <remarks></remarks>
-    Public Shared Sub q(Optional ByRef displayErrors As Boolean = False)
+    Public Shared Sub ELXD(Optional ByRef displayErrors As Boolean = False)
         ' For each construction, one governing test row (pct) supplies most design values, and
         ' percentiles summarise all its tests. TSD, IRI, deformation, tempDeform and tempDecimal
         ' are reused for unrelated quantities, so read each by its latest assignment.
@@ -102,7 +102,7 @@ Partial Public Class ELXD
             ' an earlier run do not survive. This depends on all computed columns sitting at or
             ' after testPoints.
             For j = constLUV.testPoints To dataConstruction.Columns.Count - 1
-                dataConstruction.Rows(currFile - 1).Item(j) = dataConstruction.Columns(j).DefaultValue
+                dataConstruction.Rows(currFile - 1).Item(CInt(j)) = dataConstruction.Columns(CInt(j)).DefaultValue
             Next
             ' A construction without tests keeps only the defaults and a test count of 0.
             If layerNum = -1 Or i = -1 Then

@@ -571,9 +571,10 @@ Public Class Excel
         If result.Count = 0 Then
             ' Errors while comparing titles are ignored, leaving result as the empty list from the
             ' varname search.
-            On Error Resume Next
-            result = Enumerable.Range(0, dataCols.Tables(tTable).Rows.Count).Where(Function(i) dataCols.Tables(tTable).Rows(i)("Title") = tVariable).ToList
-            On Error GoTo 0
+            Try
+                result = Enumerable.Range(0, dataCols.Tables(tTable).Rows.Count).Where(Function(i) dataCols.Tables(tTable).Rows(i)("Title") = tVariable).ToList
+            Catch
+            End Try
             If result.Count = 0 Then
                 If tTable = "Detail" Then
                     Return LUV_id(tVariable, "Dev")
@@ -917,7 +918,7 @@ Public Class Excel
     ''' defaults back. The range is inclusive, and an empty range returns 0.
     ''' </summary>
     Public Shared Function calcPercentile(ByRef tVariable As Integer, ByRef tPercentile As Double, Optional ByRef tStart As Integer = -1,
-                                          Optional ByRef tEnd As Integer = -1, Optional tIndex As Integer = 0,
+                                          Optional ByRef tEnd As Integer = -1, Optional ByRef tIndex As Integer = 0,
                                           Optional ByRef tDataTable As DataTable = Nothing, Optional ByRef conservativePercentile As Boolean = False) As Double
         Dim i As Integer
         Dim tArray() As Double
@@ -936,7 +937,7 @@ Public Class Excel
                 tArray(i - tStart) = TypeFunctions.date2Year(tDataTable.Rows(i)(tVariable), False)
             Next
 
-            ArrayFunctions.arraySort1D(tArray, 1, 0, False)
+            ArrayFunctions.arraySort1D(tArray, 0, tArray.Length, False)
             If conservativePercentile Then
                 calcPercentile = MathFunctions.percentile2(tArray, tPercentile)
             Else
@@ -957,7 +958,7 @@ Public Class Excel
                 tArray(i - tStart) = (tDataTable.Rows(i)(tVariable))
             Next
 
-            ArrayFunctions.arraySort1D(tArray, 1, 0, False)
+            ArrayFunctions.arraySort1D(tArray, 0, tArray.Length, False)
             If conservativePercentile Then
                 calcPercentile = MathFunctions.percentile2(tArray, tPercentile)
             Else

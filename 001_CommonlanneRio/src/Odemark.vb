@@ -269,6 +269,7 @@ Public Class Odemark
             ' each output keeps the governing value of the two cases.
             X = (z ^ 2 + (dw / 2) ^ 2) ^ 0.5       'Radial distance to coincidental point
             k = z / X       'Cos term of radial distance
+            hr = (1 - k ^ 2) ^ 0.5     'Sin term of radial distance
             q1 = 3 * (2 * pp) / (2 * Math.PI * X ^ 2) * k ^ 3
             q2 = 2 * pp / (2 * Math.PI * X ^ 2) * (3 * k * hr ^ 2 - (1 - 2 * u) / (1 + k))
             q3 = 2 * pp / (2 * Math.PI * X ^ 2) * (1 - 2 * u) * (-k + 1 / (1 + k))

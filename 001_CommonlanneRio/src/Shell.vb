@@ -226,52 +226,14 @@ Public Class Shell
 
     Public Shared Sub Wait(ByRef lNumberOfSeconds As Double)
 
-        'Pauses code execution for specified number of seconds without chewing
-        'up processing time.
+        'Pauses code execution for specified number of seconds while
+        'messages are still pumped.
 
-        Dim timer1 As Integer
-        Dim LI As FILETIME
-        Dim RV As Integer, WR As Integer
-        Dim lPass As Double, lLow As Double, lSecs As Double
-        Dim Wait_Timer_Name As String
-
-        Wait_Timer_Name = My.Application.Info.AssemblyName & "Timer"
-        ' The timer name comes from the assembly name, so every call shares one named timer.
-        ' Passing INFINITE (-1, nonzero) as bManualReset makes it manual-reset.
-        timer1 = CreateWaitableTimer(0, INFINITE, Wait_Timer_Name)
-        ' When the named timer already exists, the handle refers to that same timer and the
-        ' initial arming is skipped.
-        If Err.LastDllError = ERROR_ALREADY_EXISTS Then
-        Else
-            LI.dwLowDateTime = -1
-            LI.dwHighDateTime = -1
-            RV = SetWaitableTimer(timer1, LI, 0, 0, 0, 0)
-        End If
-
-        lSecs = 2 ^ 32
-
-        ' The due time is in 100-nanosecond units and negative, so it counts from now. For
-        ' ExecCmd's 2 seconds: 20,000,000 units, high word -1, low word -20,000,000, together
-        ' -20,000,000 as a 64-bit value.
-        lLow = lNumberOfSeconds * 1000 * 10000
-        LI.dwHighDateTime = -CInt(lLow / lSecs) - 1
-        lPass = -lSecs * ((lLow / lSecs) - Fix(lLow / lSecs))
-        If lPass < (-lSecs / 2) Then
-            lPass = lSecs + lPass
-        End If
-        LI.dwLowDateTime = lPass
-
-        RV = SetWaitableTimer(timer1, LI, 0, 0, 0, 0)
-
+        Dim endTime As Date = Now.AddSeconds(lNumberOfSeconds)
         Do
-            ' With QS_ALLINPUT this also returns (WAIT_OBJECT_0 + 1) whenever input arrives, so
-            ' messages are pumped and the wait resumes until the timer itself signals with
-            ' WAIT_OBJECT_0.
-            WR = MsgWaitForMultipleObjects(1, timer1, 0, INFINITE, QS_ALLINPUT)
+            System.Threading.Thread.Sleep(10)
             System.Windows.Forms.Application.DoEvents()
-        Loop Until WR = WAIT_OBJECT_0
-
-        CloseHandle(timer1)
+        Loop Until Now >= endTime
 
     End Sub
 
@@ -352,8 +314,13 @@ Public Class Shell
         'the error result. Basically a call to the API function
         'ShellExecute
 
-        ExecFile = ShellExecute(0&, Nothing, cmdLine, _
-                               Nothing, Nothing, CInt(focus))
+        ' Opens the file with the desktop's program, as ShellExecute did; 33 = success, 2 = failed.
+        Try
+            Process.Start(cmdLine)
+            ExecFile = 33
+        Catch
+            ExecFile = 2
+        End Try
     End Function
 
     Public Shared Function ExecDOS(ByRef sCmdline As String, Optional ByRef tOutput As Object = Nothing) As String

@@ -24,13 +24,13 @@ Partial Friend Class frmGraphs
             ' strain and the premature amplitude, and above the premature amplitude.
             If tStrain <= premStrain Then
                 'The (N-Np) value that forms point on gradient 1 which gives strain (ignore data point)
-                deltaNPoint = ELMOD2009StrainInv(tStrain, , , Math.Pow(10, Math.Log10(premStrain) - Math.Log10(Elmod2009Strain(nF))))
+                deltaNPoint = ELMOD2009StrainInv(tStrain, True, , Math.Pow(10, Math.Log10(premStrain) - Math.Log10(Elmod2009Strain(nF, True))))
             ElseIf tStrain <= strainP Then
                 ' findPoint returns a log10 value of N, so it is raised back to a power of 10.
                 deltaNPoint = Math.Pow(10, findPoint(premStrain, Math.Log10(nF), strainP, Math.Log10(nP), tStrain)) 'general eq to find that point (performed in log/log)
             Else
                 'The (N-Np) value that forms point on gradient 1 which gives strain (ignore data point)
-                deltaNPoint = ELMOD2009StrainInv(tStrain, , , Math.Pow(10, Math.Log10(strainP) - Math.Log10(Elmod2009Strain(nP))))
+                deltaNPoint = ELMOD2009StrainInv(tStrain, True, , Math.Pow(10, Math.Log10(strainP) - Math.Log10(Elmod2009Strain(nP, True))))
             End If
             ' The result is a percentage, capped at 100. For example, nF = 1,000,000 and txtResLf
             ' = 100 give a divisor of 10,000; deltaNPoint = 500,000 then gives 50.

@@ -290,10 +290,10 @@ Partial Friend Class frmGraphs
                 ' and "Flow - Site B" give "Flow".
                 If InStr(selectedVariableNames(Index)(0), " - ") > 0 Then 'passes if there are parameters associated with any of the selected variables
                     multipleSeriesOption = True
-                    singleVariable = Left(selectedVariableNames(Index)(0), InStr(selectedVariableNames(Index)(0), " - ") - 1)
+                    singleVariable = Strings.Left(selectedVariableNames(Index)(0), InStr(selectedVariableNames(Index)(0), " - ") - 1)
                     For countMultipleSeriesTitle = 1 To selectedVariableNames(Index).Count - 1
                         If InStr(selectedVariableNames(Index)(countMultipleSeriesTitle), " - ") > 0 Then
-                            seriesVariable = Left(selectedVariableNames(Index)(countMultipleSeriesTitle), InStr(selectedVariableNames(Index)(countMultipleSeriesTitle), " - ") - 1)
+                            seriesVariable = Strings.Left(selectedVariableNames(Index)(countMultipleSeriesTitle), InStr(selectedVariableNames(Index)(countMultipleSeriesTitle), " - ") - 1)
                             If singleVariable <> seriesVariable Then
                                 multipleSeriesOption = False
                                 Exit For
@@ -316,10 +316,10 @@ Partial Friend Class frmGraphs
             ElseIf mouseoverVariables.Count > 1 Then 'Check whether can display a mulitple series string
                 If InStr(mouseoverVariables(0).title, " - ") > 0 Then 'passes if there are parameters associated with any of the selected variables
                     multipleSeriesOption = True
-                    singleVariable = Left(mouseoverVariables(0).title, InStr(mouseoverVariables(0).title, " - ") - 1)
+                    singleVariable = Strings.Left(mouseoverVariables(0).title, InStr(mouseoverVariables(0).title, " - ") - 1)
                     For countMultipleSeriesTitle = 1 To mouseoverVariables.Count - 1
                         If InStr(mouseoverVariables(countMultipleSeriesTitle).title, " - ") > 0 Then
-                            seriesVariable = Left(mouseoverVariables(countMultipleSeriesTitle).title, InStr(mouseoverVariables(countMultipleSeriesTitle).title, " - ") - 1)
+                            seriesVariable = Strings.Left(mouseoverVariables(countMultipleSeriesTitle).title, InStr(mouseoverVariables(countMultipleSeriesTitle).title, " - ") - 1)
                             If singleVariable <> seriesVariable Then
                                 multipleSeriesOption = False
                                 Exit For

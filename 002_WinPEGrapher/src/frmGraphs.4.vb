@@ -676,7 +676,7 @@ Partial Friend Class frmGraphs
                 End If
 
                 'Release the excel object from memory.
-                Runtime.InteropServices.Marshal.FinalReleaseComObject(excelSheet)
+                If Runtime.InteropServices.Marshal.IsComObject(excelSheet) Then Runtime.InteropServices.Marshal.FinalReleaseComObject(excelSheet)
                 excelSheet = Nothing
                 excelAPP.DisplayAlerts = False
                 excelAPP.ScreenUpdating = True
@@ -709,11 +709,11 @@ Partial Friend Class frmGraphs
             excelAPP.DisplayAlerts = True
             ' The book was already saved above, so closing discards nothing.
             excelBook.Close(SaveChanges:=False)
-            Runtime.InteropServices.Marshal.FinalReleaseComObject(excelBook)
+            If Runtime.InteropServices.Marshal.IsComObject(excelBook) Then Runtime.InteropServices.Marshal.FinalReleaseComObject(excelBook)
             excelBook = Nothing
             ' Quitting and releasing the COM objects lets the separate Excel process end.
             excelAPP.Quit()
-            Runtime.InteropServices.Marshal.FinalReleaseComObject(excelAPP)
+            If Runtime.InteropServices.Marshal.IsComObject(excelAPP) Then Runtime.InteropServices.Marshal.FinalReleaseComObject(excelAPP)
             excelAPP = Nothing
 
             pbTotal.Visible = False

@@ -220,7 +220,7 @@ Partial Friend Class frmGraphs
             ' The label shows the value exactly as typed, while the slider stores it as a whole
             ' number. Red marks a custom value.
             sldResNoPreTerm.Value = tPerc
-            lblResNoPreTerm.ForeColor = Drawing.Color.Red
+            lblResNoPreTerm.ForeColor = System.Drawing.Color.Red
         End If
     End Sub
 
@@ -282,7 +282,7 @@ Partial Friend Class frmGraphs
             tPerc = CDbl(customText)
             lblResTerm.Text = CStr(tPerc) & "%"
             sldResTerm.Value = tPerc
-            lblResTerm.ForeColor = Drawing.Color.Red
+            lblResTerm.ForeColor = System.Drawing.Color.Red
         End If
     End Sub
 

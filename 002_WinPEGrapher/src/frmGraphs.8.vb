@@ -53,7 +53,7 @@ Partial Friend Class frmGraphs
         _cbPrevSettings_0.Items.Clear()
         _cbPrevSettings_1.Items.Clear()
         _cbPrevSettings_2.Items.Clear()
-        If File.Exists("c:\Temp\prevSettings.cfg") Then
+        If File.Exists("c:/Temp/prevSettings.cfg") Then
 
             ' A line starting with "<" holds a settings name. The next line must end in a digit,
             ' and that digit picks the list: 0, 1 or 2.
@@ -133,7 +133,7 @@ Partial Friend Class frmGraphs
         openAsReadOnly = True
 
         ' The last-settings button works only when a saved options file exists.
-        butLast.Enabled = File.Exists("c:\Temp\graphOptions.cfg")
+        butLast.Enabled = File.Exists("c:/Temp/graphOptions.cfg")
 
         loadPrevSettings()
 

@@ -82,7 +82,7 @@ Friend Class frmHistory
         Dim uBound As Integer
         Dim uBound1 As Integer
 
-        If File.Exists("k:\fileHistory.txt") = False Then
+        If File.Exists("k:/fileHistory.txt") = False Then
             Exit Sub
         End If
         parentNo = 0

@@ -172,7 +172,7 @@ Friend Class frmLoading
 
         ' Only brings this form forward while the main window has focus, so other applications are
         ' not interrupted.
-        If GetForegroundWindow <> formHandle Then Exit Sub
+        If Form.ActiveForm Is Nothing OrElse Form.ActiveForm.Handle.ToInt32 <> formHandle Then Exit Sub
 
         'Bring loading form to front if main loading form is in focus
         Me.Visible = True

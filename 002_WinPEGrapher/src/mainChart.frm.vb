@@ -4,7 +4,6 @@ Imports Common.lanneRio
 Partial Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Private Declare Sub keybd_event Lib "user32" (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, ByVal dwExtraInfo As Integer)
 
     Public Sub unloadCurrent()
 
@@ -352,11 +351,11 @@ errHandler:
         Call Common.lanneRio.Colours.setupColours()
 
         'Setup the Colours we will use
-        modDecl.Colours(0) = vbEWhite
-        modDecl.Colours(1) = vbERed
-        modDecl.Colours(2) = vbEBlue
-        modDecl.Colours(3) = vbEYellow
-        modDecl.Colours(4) = vbEGreen
+        modDecl.layerColours(0) = vbEWhite
+        modDecl.layerColours(1) = vbERed
+        modDecl.layerColours(2) = vbEBlue
+        modDecl.layerColours(3) = vbEYellow
+        modDecl.layerColours(4) = vbEGreen
 
         tcPlot.RemoveAllSeries()
 

@@ -23,7 +23,7 @@ Friend Class mdiMain
 
         ' A missing or empty settings file leaves configBuffer empty, so no data folder is set and
         ' the survey list is not filled below.
-        If File.Exists("c:\Temp\WinPEGrapher.ini") Then
+        If File.Exists("c:/Temp/WinPEGrapher.ini") Then
             configBuffer = File.ReadAllText("c:\Temp\WinPEGrapher.ini")
         End If
 
@@ -31,7 +31,7 @@ Friend Class mdiMain
         If configBuffer <> "" Then
             ' Line breaks are removed so that a trailing newline in the file does not become part
             ' of the folder path.
-            currentDir = Replace(configBuffer, vbCrLf, "")
+            currentDir = Replace(Replace(configBuffer, vbCrLf, ""), "/", "\")
             quitApplication = True
             ' A trailing backslash lets file names be appended straight onto currentDir.
             If Strings.Right(currentDir, 1) <> "\" Then
@@ -65,8 +65,8 @@ Friend Class mdiMain
         ' Edit mode is on only when WinPave.exe sits in the same folder as this program.
         editMode = File.Exists(My.Application.Info.DirectoryPath + "\WinPave.exe")
         ' FWDTempFile lives in c:\temp, so the folder must exist first.
-        If Not Directory.Exists("c:\temp") Then
-            Directory.CreateDirectory("c:\temp")
+        If Not Directory.Exists("c:/Temp") Then
+            Directory.CreateDirectory("c:/Temp")
         End If
         FWDTempFile = "c:\temp\TEMPOUT.ZZZ"
         ' Lets the forms just shown paint before the slower setup below runs.

@@ -142,8 +142,8 @@ Module modCommon
 
         ' Custom sets are also copied over any existing c:\Temp\PEGrapher.cfg.
         If configMode = 999 Then
-            If Not Directory.Exists("c:\Temp\") Then
-                Directory.CreateDirectory("c:\Temp")
+            If Not Directory.Exists("c:/Temp/") Then
+                Directory.CreateDirectory("c:/Temp")
             End If
             File.Copy(DirSearch.backNDirs(Excel.inFileBase, 1) & "program.cfg", "c:\Temp\PEGrapher.cfg", True)
         End If

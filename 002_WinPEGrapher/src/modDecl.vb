@@ -71,6 +71,9 @@ Module modDecl
     Public Const DefPenThick As Integer = 2
     'Variables used by the zoom grid routine
     Public graphType As Integer               '=== Contour Graph = 1 in modZoom
+    Public Enum graphTypes
+        Charting = 0
+    End Enum
     Public waOption As Integer
     Public abortNetwork As Boolean
     Public tPerc As Double
@@ -187,7 +190,7 @@ Module modDecl
 
 #Region "Tee Chart Global variables"
 
-    Public selectedRange As New List(Of Drawing.PointF)
+    Public selectedRange As New List(Of System.Drawing.PointF)
     Public zoomMin As Double
     Public zoomMax As Double
     Public zoomWidth As Double
@@ -223,7 +226,7 @@ Module modDecl
     ''' </summary>
     Public Sects(0 To 100, 0 To 100) As Object
     Public Coring(0 To 100, 0 To 12) As Object
-    Public Colours(0 To 4) As Long
+    Public layerColours(0 To 4) As Long
     Public prevSettings(0 To 100, 0 To 2) As String
     ''' <summary>
     ''' The 10000 bound matches dataMax.

@@ -174,7 +174,7 @@ Module modELPLOT
             'Skip empty locations
 
             If IsNothing(dataDetail.Rows(currRec)(detailLUV.E1)) Then
-                frmMain.tcPlot.Series(0).Add(layerU, 1000, "", getColour(Colours(0)))
+                frmMain.tcPlot.Series(0).Add(layerU, 1000, "", getColour(layerColours(0)))
             Else
                 If inLane Then
 
@@ -187,14 +187,14 @@ Module modELPLOT
                     If dataModel.Rows(currSect - 1)(modelLUV.NumLayers) = -1 And currSect > 1 And prevSect <> currSect Then
                         'Pad the previous section with last modulus data
                         For k = 0 To 4
-                            frmMain.tcPlot.Series(k).Add(dataModel.Rows(prevSect - 1)(modelLUV.ModelStart), totlE(k), "", getColour(Colours(k)))
+                            frmMain.tcPlot.Series(k).Add(dataModel.Rows(prevSect - 1)(modelLUV.ModelStart), totlE(k), "", getColour(layerColours(k)))
                             For j = prevSect + 1 To currSect
-                                frmMain.tcPlot.Series(k).Add(dataModel.Rows(j - 1)(modelLUV.ModelStart), 20000, "", getColour(Colours(k)))
+                                frmMain.tcPlot.Series(k).Add(dataModel.Rows(j - 1)(modelLUV.ModelStart), 20000, "", getColour(layerColours(k)))
                             Next j
-                            frmMain.tcPlot.Series(k).Add(dataModel.Rows(currSect - 1)(modelLUV.ModelStart), dataDetail.Rows(currRec)("E" & k + 1), "", getColour(Colours(k)))
+                            frmMain.tcPlot.Series(k).Add(dataModel.Rows(currSect - 1)(modelLUV.ModelStart), dataDetail.Rows(currRec)("E" & k + 1), "", getColour(layerColours(k)))
                         Next k
 
-                        If hasAs And Not IsNothing(dataDetail.Rows(currRec)(detailLUV.E1UnderSurface)) Then frmMain.tcPlot.Series(9).Add(dataModel.Rows(currSect - 1)(modelLUV.ModelStart), dataDetail.Rows(currRec)(detailLUV.E1UnderSurface).value, "", getColour(Colours(0)))
+                        If hasAs And Not IsNothing(dataDetail.Rows(currRec)(detailLUV.E1UnderSurface)) Then frmMain.tcPlot.Series(9).Add(dataModel.Rows(currSect - 1)(modelLUV.ModelStart), dataDetail.Rows(currRec)(detailLUV.E1UnderSurface).value, "", getColour(layerColours(0)))
 
                     End If
 
@@ -211,7 +211,7 @@ Module modELPLOT
                                 layerE = 1
                             End If
 
-                            frmMain.tcPlot.Series(k).Add(layerU, layerE, "", getColour(Colours(k)))
+                            frmMain.tcPlot.Series(k).Add(layerU, layerE, "", getColour(layerColours(k)))
                         Else
                             ' Errors in this branch are ignored until On Error GoTo 0 below.
                             On Error Resume Next
@@ -233,7 +233,7 @@ Module modELPLOT
                             ' totlE keeps each layer's last non-zero modulus for padding later
                             ' blank sections.
                             totlE(k) = dataDetail.Rows(currRec)("E" & k + 1)
-                            frmMain.tcPlot.Series(k).Add(layerU, totlE(k), "", getColour(Colours(k)))
+                            frmMain.tcPlot.Series(k).Add(layerU, totlE(k), "", getColour(layerColours(k)))
                             On Error GoTo 0
                         End If
                     Next k
