@@ -141,12 +141,10 @@ Partial Class frmMain
         'Wait for a second
         Call Shell.Wait(0.1)
 
-        'Take a screenshot. Alt+PrntScn to copy active windows image to clipboard
-        keybd_event(&H12, 0, 0, 0)
-        System.Windows.Forms.Application.DoEvents()
-        keybd_event(&H2C, 1, 0, 0)
-        System.Windows.Forms.Application.DoEvents()
-        keybd_event(&H12, 0, &H2, 0)
+        'Take a screenshot. Copy the main window's image to the clipboard, as Alt+PrntScn does
+        Dim shot As New Bitmap(mdiMain.Width, mdiMain.Height)
+        Graphics.FromImage(shot).CopyFromScreen(mdiMain.Location, Point.Empty, shot.Size)
+        My.Computer.Clipboard.SetImage(shot)
         System.Windows.Forms.Application.DoEvents()
 
         'Show the cdMain
@@ -161,7 +159,7 @@ Partial Class frmMain
             On Error GoTo errHandler
             If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then GoTo errHandler
             ' A bare file name is placed in currentDir.
-            If InStr(.FileName, "\") = 0 Then .FileName = currentDir & .FileName
+            If Not Path.IsPathRooted(.FileName) Then .FileName = currentDir & .FileName
             ' Clipboard.GetImage returns Nothing when no image was captured, and the failing Save
             ' is then caught by errHandler.
             My.Computer.Clipboard.GetImage().Save(.FileName)
