@@ -81,11 +81,11 @@ Public Module RoadFixture
             Next
         Next
         Dim model = "ModelStart,ModelEnd,SurfaceType,SurfaceThickness,SurfacingYear,RoadWidth,NumLayers,L1Thickness,L1Type," &
-                    "L2Thickness,L2Type,L3Thickness,L3Type,SubgradeType,ConstructionYear,DesignLife,RoadType,AADT,LockConst"
+                    "L2Thickness,L2Type,L3Thickness,L3Type,SubgradeType,ConstructionYear,DesignLife,RoadType,AADT,LockConst,LastAdjusted"
         Save(fb & "_Data.xls", g,
              Sheet("Coring", "Chainage,SurfType,L1Type,L2Type,L3Type,L4Type,SGType", New Object()() {}),
-             Sheet("Model", model, New Object()() {New Object() {0.0, 0.45, "CS", 12.0, 2015.0, 8.0, 3, 150.0, "UB", 100.0, "UB", 100.0, "UB", "UN", 2005.0, 25.0, "Rural", 1000.0, ""},
-                                    New Object() {0.45, 0.9, "CS", 12.0, 2015.0, 6.0, 3, 150.0, "UB", 100.0, "UB", 100.0, "UB", "UN", 2005.0, 25.0, "Rural", 1000.0, ""}}),
+             Sheet("Model", model, New Object()() {New Object() {0.0, 0.45, "CS", 12.0, 2015.0, 8.0, 3, 150.0, "UB", 100.0, "UB", 100.0, "UB", "UN", 2005.0, 25.0, "Rural", 1000.0, "", New Date(2023, 1, 1)},
+                                    New Object() {0.45, 0.9, "CS", 12.0, 2015.0, 6.0, 3, 150.0, "UB", 100.0, "UB", 100.0, "UB", "UN", 2005.0, 25.0, "Rural", 1000.0, "", New Date(2023, 1, 1)}}),
              Sheet("Construction", "sectionStart,sectionEnd,sectionLength,sectionLock",
                    Enumerable.Range(0, bounds.Length - 1).Select(Function(i) New Object() {bounds(i), bounds(i + 1), Math.Round(bounds(i + 1) - bounds(i), 4), False})))
 

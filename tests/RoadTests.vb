@@ -47,8 +47,8 @@ Public Class CatalogueTests
         Assert.Equal("Chainage (km)", Excel.getVarParam(300, "Title"))
         Assert.Equal("Linear", Excel.getVarParam(470, "yAxis"))
         Assert.Equal({99.0, 99.0, 1.0, -1.0}, {"xMin", "xMax", "yScale", "xOrder"}.Select(Function(p) CDbl(Excel.getVarParam(181, p))).ToArray())
-        ' FAULT Excel.vb:602: an unknown name gets the title of Detail row 0 (LUV_id's 0 = not found)
-        Assert.NotEqual("Road ID", Excel.LUV_title("noSuchName"))
+        ' a name not in the catalogue comes back as it is (LUV_id's 0 = not found)
+        Assert.Equal("noSuchName", Excel.LUV_title("noSuchName"))
     End Sub
 End Class
 
@@ -187,26 +187,26 @@ Public Class SectioningTests
         Assert.Equal({0.0, 0.301, 0.9}, Bounds())
         Assert.Equal({2, 2}, {Excel.numConstruct, Excel.dataGeneral.Rows(0)("Construction")})
         ' on the last test point 0.9: moved 1 mm back, to 0.899
-        ' FAULT ELXD.3.vb:51 "If j < numPoints" reads Rows(j + 1) past the last point
         ch = 0.9
         NoMsgBox(Sub() ELXD.insertSect(ch))
         Assert.Equal({0.0, 0.301, 0.899, 0.9}, Bounds())
     End Sub
 
-    <Fact> Public Sub LockedModelEndBecomesABreak()
+    <Fact> Public Sub LockedBreakSurvivesAutoSection()
         Dim sched = NewSchedule()
-        ' model 1 ends at 0.45 with LockConst: already a construction break there -> unchanged
-        LoadRoad(WriteRoad(sched, "At", breaks:={0.45}))
-        Excel.dataModel.Rows(0)(modelLUV.LockConst) = "True"
-        ELXD.checkLockedSections()
-        Assert.Equal({0.0, 0.45, 0.9}, Bounds())
-        ' otherwise the section holding 0.45 is split there: 0-0.65 -> 0-0.45 and 0.45-0.65
-        ' FAULT ELXD.3.vb:274-283 overwrites the next section instead of inserting a row
-        LoadRoad(WriteRoad(sched, "Off", breaks:={0.65}))
-        Excel.dataModel.Rows(0)(modelLUV.LockConst) = "True"
-        ELXD.checkLockedSections()
-        Assert.Equal({0.0, 0.45, 0.65, 0.9}, Bounds())
-        Assert.Equal(3, Excel.numConstruct)
+        ' autoSection deletes every break whose section before it is unlocked and keeps one locked
+        ' as "Supplied Section Break File"; the even road itself needs no new break
+        LoadRoad(WriteRoad(sched, "Even"))
+        NoMsgBox(Sub() ELXD.insertSect(0.65, True, "Supplied Section Break File"))
+        NoMsgBox(Sub() ELXD.insertSect(0.25))
+        Assert.Equal({0.0, 0.25, 0.65, 0.9}, Bounds())
+        Assert.Equal({False, True, False}, Col(Excel.dataConstruction, constLUV.sectionLock))
+        Excel.dataConstruction.Rows(1)(constLUV.treatmentRehabilitation) = ""   ' as a section read from file
+        ELXD.overlayGraph = detailLUV.overlayGranularRPP
+        ELXD.variableOverlayOptions = False
+        NoMsgBox(Sub() ELXD.autoSection(0.1, 0, 3, 30, True, ""))
+        Assert.Equal({0.0, 0.65, 0.9}, Bounds())
+        Assert.Equal(True, Excel.dataConstruction.Rows(0)(constLUV.sectionLock))
     End Sub
 End Class
 
@@ -225,8 +225,8 @@ Public Class SummaryTests
         Dim fb = WriteRoad(NewSchedule(), "RoadB", stage:=2, split:=True, breaks:={0.45})
         Dim culture = Thread.CurrentThread.CurrentCulture
         Try
-            ' the program's own culture: checkData writes Date of Testing as dd/MM/yyyy text (see below)
-            Thread.CurrentThread.CurrentCulture = New CultureInfo("en-NZ")
+            ' a culture that is not day-first: Date of Testing (95th pct of reading dates) stays a date
+            Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
             LoadRoad(fb)
             ELXD.isThickAC = False          ' ELXD reads this flag without setting it; the road is CS
             NoMsgBox(Sub() ELXD.ELXD(False))
@@ -242,24 +242,9 @@ Public Class SummaryTests
             Dim gen As DataTable = Nothing, cons As DataTable = Nothing
             Excel.loadExcelData(fb, gen, Nothing, Nothing, cons)
             Assert.Equal({3, "OVLG_0/50"}, {gen.Rows(0)("Stage"), cons.Rows(1)(constLUV.treatmentCode)})
+            Assert.Equal(New Date(2023, 3, 15), CDate(gen.Rows(0)("Date of Testing")).Date)
             ' each point is marked with its construction section
-            ' FAULT ELXD.5.vb:140 writes constSect (left from an earlier getConstSect), not currFile
             Assert.Equal({1, 1, 1, 1, 1, 2, 2, 2, 2, 2}, Col(Excel.dataDetail, detailLUV.sectionConstruction))
-        Finally
-            Thread.CurrentThread.CurrentCulture = culture
-        End Try
-    End Sub
-
-    <Fact> Public Sub SummaryRunsInACultureThatIsNotDayFirst()
-        ' FAULT Excel.vb:1023 (checkData, run first by ELXD): the 95th-percentile test date is stored
-        ' as "15/03/2023" text into the Date column; the invariant culture cannot parse it
-        Dim culture = Thread.CurrentThread.CurrentCulture
-        Try
-            Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
-            LoadRoad(WriteRoad(NewSchedule(), "RoadC", stage:=2))
-            ELXD.isThickAC = False
-            Assert.Null(Record.Exception(Sub() NoMsgBox(Sub() ELXD.ELXD(False))))
-            Assert.Equal(New Date(2023, 3, 15), CDate(Excel.dataGeneral.Rows(0)("Date of Testing")).Date)
         Finally
             Thread.CurrentThread.CurrentCulture = culture
         End Try

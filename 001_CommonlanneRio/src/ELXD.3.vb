@@ -48,7 +48,7 @@ Partial Public Class ELXD
         ' A split on a survey point is moved 1 mm forward, when the next point is further away
         ' than that, so the boundary falls between points.
         If dataDetail.Rows(j).Item(detailLUV.location) = tCh Then
-            If j < numPoints Then
+            If j < numPoints - 1 Then
                 If dataDetail.Rows(j + 1).Item(detailLUV.location) > tCh + 0.001 Then
                     tCh += 0.001
                 End If

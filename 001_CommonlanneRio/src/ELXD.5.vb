@@ -137,7 +137,7 @@ Partial Public Class ELXD
                 currSect = getCurrSect(dataDetail.Rows(pct).Item(detailLUV.location))
                 Dim modulusSections As Integer = 0
                 For j = layerNum To i
-                    dataDetail.Rows(j).Item(detailLUV.sectionConstruction) = constSect
+                    dataDetail.Rows(j).Item(detailLUV.sectionConstruction) = currFile
                     ' Summing moduliInverted counts the flagged tests, and moduliInversions turns
                     ' this into a percentage, e.g. 3 of 4 tests give 75.
                     modulusSections = modulusSections + dataDetail.Rows(j).Item(detailLUV.moduliInverted)

@@ -600,7 +600,8 @@ Public Class Excel
     Public Shared Function LUV_title(tVariable As String, Optional tTable As String = "Detail") As String
 
         Dim i = LUV_id(tVariable, tTable)
-        Return getVarParam(i, "Title")
+        If i > 0 Then Return getVarParam(i, "Title")
+        Return tVariable
     End Function
 
     ''' <summary>
@@ -1016,11 +1017,10 @@ Public Class Excel
         Dim zz As Double
         Dim tempVal As Double
 
-        ' The testing date becomes the 95th percentile of the reading dates, stored as dd/MM/yyyy
-        ' text.
+        ' The testing date becomes the 95th percentile of the reading dates.
         If checkModel Then
             'Update the start location
-            dataGeneral.Rows(0)("Date of Testing") = TypeFunctions.year2Date(calcPercentile(Excel_LUV.detailLUV.reading_date, 0.95)).ToString("dd/MM/yyyy")
+            dataGeneral.Rows(0)("Date of Testing") = TypeFunctions.year2Date(calcPercentile(Excel_LUV.detailLUV.reading_date, 0.95))
             ' Start and end chainage come from the first and last Detail rows. This relies on
             ' Detail being sorted by location, as loadExcelDetails does.
             tStartChain = dataDetail.Rows(0)(Excel_LUV.detailLUV.location)
