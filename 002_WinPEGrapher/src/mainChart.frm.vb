@@ -141,10 +141,9 @@ Partial Class frmMain
         'Wait for a second
         Call Shell.Wait(0.1)
 
-        'Take a screenshot. Copy the main window's image to the clipboard, as Alt+PrntScn does
+        'Take a screenshot of the main window, as Alt+PrntScn does
         Dim shot As New Bitmap(mdiMain.Width, mdiMain.Height)
         Graphics.FromImage(shot).CopyFromScreen(mdiMain.Location, Point.Empty, shot.Size)
-        My.Computer.Clipboard.SetImage(shot)
         System.Windows.Forms.Application.DoEvents()
 
         'Show the cdMain
@@ -160,9 +159,8 @@ Partial Class frmMain
             If .ShowDialog() <> System.Windows.Forms.DialogResult.OK Then GoTo errHandler
             ' A bare file name is placed in currentDir.
             If Not Path.IsPathRooted(.FileName) Then .FileName = currentDir & .FileName
-            ' Clipboard.GetImage returns Nothing when no image was captured, and the failing Save
-            ' is then caught by errHandler.
-            My.Computer.Clipboard.GetImage().Save(.FileName)
+            ' A failing Save is caught by errHandler.
+            shot.Save(Path.GetFullPath(.FileName), System.Drawing.Imaging.ImageFormat.Bmp)
         End With
         System.Windows.Forms.Application.DoEvents()
         On Error GoTo 0

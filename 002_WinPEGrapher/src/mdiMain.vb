@@ -31,7 +31,7 @@ Friend Class mdiMain
         If configBuffer <> "" Then
             ' Line breaks are removed so that a trailing newline in the file does not become part
             ' of the folder path.
-            currentDir = Replace(Replace(configBuffer, vbCrLf, ""), "/", "\")
+            currentDir = Replace(Replace(Replace(configBuffer, vbCrLf, ""), vbLf, ""), "/", "\")
             quitApplication = True
             ' A trailing backslash lets file names be appended straight onto currentDir.
             If Strings.Right(currentDir, 1) <> "\" Then

@@ -39,7 +39,6 @@ Module modPaveEval
         End Select
 
         numGraphs = graphTotal
-        ChDir(currentDir)
     End Sub
 
     Public Sub CustomGraph(ByVal tFile As String)
