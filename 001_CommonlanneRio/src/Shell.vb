@@ -316,7 +316,7 @@ Public Class Shell
 
         ' Opens the file with the desktop's program, as ShellExecute did; 33 = success, 2 = failed.
         Try
-            Process.Start(cmdLine)
+            Process.Start(Path.GetFullPath(cmdLine))
             ExecFile = 33
         Catch
             ExecFile = 2
