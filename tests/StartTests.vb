@@ -18,7 +18,7 @@ Public Class StartTests
     Private Shared ReadOnly Ui As Thread = StartUi()
     Private Const Aborted = "The analysis is not at the stage where this program can " & vbCrLf & "be used. This road will be aborted."
 
-    Private Shared Function StartUi() As Thread
+    Friend Shared Function StartUi() As Thread
         Dim t As New Thread(Sub()
                                 For Each a In Work.GetConsumingEnumerable() : a() : Next
                             End Sub) With {.IsBackground = True}
@@ -34,7 +34,7 @@ Public Class StartTests
 
     ''' <summary>Runs body on the UI thread from fresh forms (current folder restored after) and
     ''' returns the texts of the message boxes it showed, each closed by RoadFixture.MsgBoxes.</summary>
-    Private Shared Function OnUi(body As Action) As List(Of String)
+    Friend Shared Function OnUi(body As Action) As List(Of String)
         Dim err As Exception = Nothing, shown As List(Of String) = Nothing, done As New ManualResetEventSlim()
         Work.Add(Sub()
                      Dim dir = Environment.CurrentDirectory
@@ -53,13 +53,13 @@ Public Class StartTests
         Return shown
     End Function
 
-    Private Shared Sub Unhook(f As Form, handler As String, evt As String)
+    Friend Shared Sub Unhook(f As Form, handler As String, evt As String)
         If f Is Nothing Then Return
         Dim e = GetType(Form).GetEvent(evt)
         e.RemoveEventHandler(f, [Delegate].CreateDelegate(e.EventHandlerType, f, f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance)))
     End Sub
 
-    Private Shared Sub Fresh()
+    Friend Shared Sub Fresh()
         Unhook(Forms.m_frmMain, "frmMain_FormClosing", "FormClosing")
         Unhook(Forms.m_mdiMain, "mdiMain_FormClosed", "FormClosed")
         Forms.frmMain = Nothing : Forms.frmSchedule = Nothing : Forms.frmLoading = Nothing : Forms.mdiMain = Nothing
@@ -69,7 +69,7 @@ Public Class StartTests
 
     ''' <summary>The start: mdiMain shown (its Load runs) from a new current folder holding
     ''' c:/Temp/WinPEGrapher.ini that names sched (no ini if sched is Nothing).</summary>
-    Private Shared Sub Start(sched As String)
+    Friend Shared Sub Start(sched As String)
         Dim cwd = NewSchedule(), ini = Path.Combine(cwd, "c:", "Temp")
         Directory.CreateDirectory(ini)
         If sched IsNot Nothing Then File.WriteAllText(Path.Combine(ini, "WinPEGrapher.ini"), sched)
@@ -80,7 +80,7 @@ Public Class StartTests
 
     ''' <summary>Runs action while a timer (its ticks run inside the modal loop) answers the folder
     ''' dialog, Mono's CommonDialog form "DialogForm", with result; returns how many it answered.</summary>
-    Private Shared Function Folders(action As Action, result As DialogResult) As Integer
+    Friend Shared Function Folders(action As Action, result As DialogResult) As Integer
         Dim n = 0
         Using t As New Windows.Forms.Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
@@ -94,12 +94,12 @@ Public Class StartTests
         Return n
     End Function
 
-    Private Shared Function Listed() As String()
+    Friend Shared Function Listed() As String()
         Return Forms.frmSchedule.listSched.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
     End Function
 
     ''' <summary>frmMain's chart headed title: its first series as (x, y) rounded.</summary>
-    Private Shared Function Chart(title As String) As (x As Double(), y As Double())
+    Friend Shared Function Chart(title As String) As (x As Double(), y As Double())
         Dim s = Forms.m_frmMain.Controls.OfType(Of Steema.TeeChart.TChart).Single(Function(c) c.Header.Text = title).Series(0)
         Dim r = Enumerable.Range(0, s.XValues.Count)
         Return (r.Select(Function(i) Math.Round(s.XValues(i), 6)).ToArray(), r.Select(Function(i) Math.Round(s.YValues(i), 6)).ToArray())
