@@ -258,6 +258,7 @@ Partial Friend Class frmSchedule
         listSched.Visible = True
         butSelect.Enabled = False
         butRemove.Enabled = False
+        butRemove.Text = "Remove Selected"
     End Sub
 
     Private Sub butRemove_Click(eventSender As Object,
@@ -290,6 +291,7 @@ nextNode:
                 Next
 
             Loop
+            butRemove.Text = "Remove Selected"
 
         End If
 
