@@ -320,6 +320,7 @@ Exiting:
 		Dim counter As Integer
 		Dim row As System.Data.DataRow
 		
+		TempGraphTotal = graphTotal
 		With tvOptions
 			
 			'set up options
@@ -473,7 +474,7 @@ Exiting:
 			End If
 		End If
 		
-		_cbGraphOpt_0.SelectedIndex = tempRow("Colour") - 1
+		_cbGraphOpt_0.SelectedIndex = tempRow("Colour")
 		For counter = 0 To _cbGraphOpt_1.Items.Count - 1
 			If tempRow("GraphType") = CStr(_cbGraphOpt_1.Items(counter)) Then
 				_cbGraphOpt_1.SelectedIndex = counter

@@ -53,7 +53,7 @@ Partial Friend Class frmMain
             ' Exact equality with a model end. A locked model end overrides any lock-reason colour
             ' chosen above.
             If dataModel.Rows(r)(modelLUV.ModelEnd) = tSection Then
-                If dataModel.Rows(r)(modelLUV.LockConst) Then
+                If dataModel.Rows(r)(modelLUV.LockConst).ToString() <> "" AndAlso dataModel.Rows(r)(modelLUV.LockConst) Then
                     sectBackColor = vbERed
                     Exit For
                 End If

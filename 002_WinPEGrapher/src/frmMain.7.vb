@@ -117,11 +117,11 @@ Partial Friend Class frmMain
                         FileOpen(1, XLSConfigFile, OpenMode.Input)
                         test = LineInput(1)
                         FileClose(1)
-                        ' The overlay code is the second comma-separated field of the file's first
+                        ' The overlay title is the second comma-separated field of the file's first
                         ' line; a line with no comma throws here.
-                        XLSoverlay = Split(test, ",")(1)
+                        XLSoverlay = Excel.LUV_id(Split(test, ",")(1), "Detail")
                     Else
-                        Dim XLSFolder As String = backNDirs(lstFiles(i), 1)
+                        Dim XLSFolder As String = Strings.Left(lstFiles(i), Len(lstFiles(i)) - Len("_Data.xls"))
                         Call Excel.loadExcelData(XLSFolder, Nothing, Nothing, Excel.tempModel, Nothing, False)
                         ' With no config file, the overlay defaults to granular and switches to AC
                         ' when any section in that workbook has an AC or OG surface.

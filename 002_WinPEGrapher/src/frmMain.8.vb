@@ -106,7 +106,7 @@ Partial Friend Class frmMain
 						If Math.Abs(dataConstruction.Rows(i)(constLUV.sectionEnd) - xPos) < Range Then
 							If (lastLowerZ = 0.0#) Or (Math.Abs(dataConstruction.Rows(i)(constLUV.sectionEnd) - xPos) < lastLowerZ) Then
 								lastLowerZ = Math.Abs(dataConstruction.Rows(i)(constLUV.sectionEnd) - xPos)
-								sectFound = CShort(i)
+								sectFound = CShort(i + 1)
 							End If
 						End If
 					Next i
@@ -115,7 +115,6 @@ Partial Friend Class frmMain
 						menLockSection.Enabled = False
 					Else
 						menLockSection.Enabled = True
-						' sectFound is the 0-based row here, so 0 doubles as "not found".
 						constSect = sectFound
 						If dataConstruction.Rows(sectFound - 1)(constLUV.sectionLock) = "FALSE" Then
 							menLockSection.Text = "Lock Section"

@@ -238,12 +238,10 @@ Partial Friend Class frmMain
             minDist = 999
             For i = 0 To excel.numPoints - 1
                 tempDist = CDbl(excel.dataDetail.Rows(i).Item(detailLUV.location))
-                ' Uses the same 999 limit as the snap branch. tLane is ByRef and is only written
-                ' while it is still Nothing.
+                ' Uses the same 999 limit as the snap branch. tLane is ByRef and takes the lane
+                ' of the nearest point.
                 If Math.Abs(tempDist - xConvert) < minDist Then
-                    If tLane = Nothing Then
-                        tLane = excel.dataDetail.Rows(i).Item(detailLUV.lane)
-                    End If
+                    tLane = excel.dataDetail.Rows(i).Item(detailLUV.lane)
                     chartValue = tempDist
                     minDist = Math.Abs(tempDist - xConvert)
                 End If

@@ -100,7 +100,7 @@ Partial Class frmMain
         ' than the bitmap, so the bottom 24 rows stay blank.
         gR2.CopyFromScreen(0, 68, 0, 0, ssize)
         ' The file is named after the last folder of inFileBase and overwrites any earlier image.
-        mbmp.Save(backNDirs(inFileBase, 2) & "zzzSections" & lastNDirs(inFileBase, 1) & ".png", System.Drawing.Imaging.ImageFormat.Png)
+        mbmp.Save(Path.GetFullPath(backNDirs(inFileBase, 2) & "zzzSections" & lastNDirs(inFileBase, 1) & ".png"), System.Drawing.Imaging.ImageFormat.Png)
 
         _sbStatus_Panel2.Visible = True
         _sbStatus_Panel3.Visible = True

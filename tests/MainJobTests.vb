@@ -1,0 +1,255 @@
+Imports System.Drawing
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+Imports Common.lanneRio
+Imports Tests.RoadFixture
+Imports M = WinPEGrapher.modDecl
+Imports LUV = Common.lanneRio.Excel_LUV
+
+' J08-J24 (frmMain and its dialogs) through the program's own handlers on RoadFixture roads.
+<Collection("Road")>
+Public Class MainJobTests
+    Private Shared ReadOnly Property Forms As WinPEGrapher.My.MyProject.MyForms
+        Get
+            Return WinPEGrapher.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Runs action while a timer (ticking inside the modal loop) acts once on the first visible form named name.</summary>
+    Private Shared Sub Modal(name As String, act As Action(Of Object), action As Action)
+        Dim done = False
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = name AndAlso x.Visible)
+                                   If done OrElse f Is Nothing Then Return
+                                   done = True
+                                   act(f)
+                               End Sub
+            t.Start()
+            action()
+        End Using
+    End Sub
+
+    ''' <summary>Calls frmMain's (private) handler name with args.</summary>
+    Private Shared Sub Handler(name As String, ParamArray args As Object())
+        GetType(WinPEGrapher.frmMain).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(Forms.frmMain, args)
+    End Sub
+
+    ''' <summary>A mouse press on chart 0 at chainage km, as tcChart_MouseDown receives it.</summary>
+    Private Shared Sub Press(btn As MouseButtons, km As Double)
+        Dim c = M.tcChart(M.numGraphs - 1)
+        Dim x = CInt((km - c.Axes.Bottom.Minimum) / (c.Axes.Bottom.Maximum - c.Axes.Bottom.Minimum) * c.Width)
+        Handler("tcChart_MouseDown", M.tcChart(0), New MouseEventArgs(btn, 1, x, 10, 0))
+    End Sub
+
+    ''' <summary>Sections as "start-end" with "L" when locked.</summary>
+    Private Shared Function Sections() As String()
+        Return Excel.dataConstruction.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0) & "-" & r(1)) & If(r(LUV.constLUV.sectionLock).ToString() = "True", "L", "")).ToArray()
+    End Function
+
+    Private Shared Function ChartOf(title As String) As Steema.TeeChart.TChart
+        Return M.tcChart.Take(M.numGraphs).Single(Function(c) c.Header.Text = title)
+    End Function
+
+    Private Shared Function Points(s As Steema.TeeChart.Styles.Series) As String()
+        Return Enumerable.Range(0, s.XValues.Count).Select(Function(i) Math.Round(s.XValues(i), 4) & ":" & Math.Round(s.YValues(i), 4)).ToArray()
+    End Function
+
+    ''' <summary>Starts the program on sched and opens its first road.</summary>
+    Private Shared Sub Open(sched As String)
+        StartTests.Start(sched)
+        If Forms.m_frmMain Is Nothing Then
+            With Forms.frmSchedule
+                .listSched.SelectedNode = .listSched.Nodes(0)
+                .ListSched_DoubleClick(.listSched, EventArgs.Empty)
+            End With
+        End If
+    End Sub
+
+    Private Shared Function Cfg(sched As String, road As String) As String()
+        Return File.ReadAllLines(Path.Combine(sched, road, "program.cfg"))
+    End Function
+
+    <Fact> Public Sub PresetAndLaneRebuildTheCharts()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         f.menDisplay_Click(M.menDisplay(0), EventArgs.Empty)
+                                         Assert.Equal(13, M.numGraphs)
+                                         Assert.Equal("Moduli,Overlay Granular GMP", Cfg(sched, "Solo")(0))
+                                         ' lane L holds the even points 0, 0.2, .. 0.8; square wave: midpoints, last value repeated
+                                         f.menLane_Click(M.menLane(1), EventArgs.Empty)
+                                         Assert.Equal("LANE: L", f.lblLane.Text)
+                                         Assert.Equal({"0:0.62", "0.1:0.91", "0.3:0.7", "0.5:0.44", "0.7:0.66", "0.8:0.66"}, Points(ChartOf("D0s").Series(0)))
+                                     End Sub))
+    End Sub
+
+    <Fact> Public Sub CustomSetKeepsItsGraphsAfterCancelAndItsColoursAfterUpdate()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo")
+        Dim colour As Object = Nothing, after As Object = Nothing
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         colour = Excel.dataCols.Tables("Detail").Rows(LUV.detailLUV.d0s)("Colour")
+                                         Modal("frmCustom", Sub(c) c.butCancel.PerformClick(), Sub() f.menCustom_Click(f.menCustom, EventArgs.Empty))
+                                         ' again: Modify/Update on D0s without changes, then OK
+                                         Modal("frmCustom", Sub(c)
+                                                                Dim n As TreeNode = c.tvSelected.Nodes.Find("_" & LUV.detailLUV.d0s, False)(0)
+                                                                c.tvSelected.SelectedNode = n
+                                                                c.nodeClick(c.tvSelected, n)
+                                                                c.butModify.PerformClick() : c.butModify.PerformClick()
+                                                                after = Excel.dataCols.Tables("Detail").Rows(LUV.detailLUV.d0s)("Colour")
+                                                                c.butOK.PerformClick()
+                                                                If c.Visible Then c.Close()
+                                                            End Sub, Sub() f.menCustom_Click(f.menCustom, EventArgs.Empty))
+                                         Assert.Equal(999, M.configMode)
+                                         Assert.Equal(29, M.numGraphs)
+                                         Assert.Equal({"Custom", "29 ", "E1"}, File.ReadAllLines("c:/Temp/PEGrapher.cfg").Take(3).Select(Function(l) Split(l, ",")(0)))
+                                     End Sub))
+        Assert.Equal(CInt(colour), CInt(after))
+    End Sub
+
+    <Fact> Public Sub OverlayChoiceSwitchesToCustomAndRedrawsSections()
+        Dim sched = NewSchedule()
+        ' the section break lies on the model end 0.45 (LockConst "")
+        WriteRoad(sched, "Solo", split:=True, breaks:={0.45})
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         Modal("frmOverlay", Sub(o)
+                                                                 o.tvOverlays.SelectedNode = o.tvOverlays.Nodes("_" & LUV.detailLUV.overlayGranularAustroads2011)
+                                                                 o.butOK.PerformClick()
+                                                             End Sub, Sub() f.menOverlay_Click(f.menOverlay, EventArgs.Empty))
+                                         Assert.Equal(999, M.configMode)
+                                         Assert.StartsWith("Custom,Overlay Granular ", Cfg(sched, "Solo")(0))
+                                         ' drawSections passed the break on the model end: an unlocked boundary, drawn yellow
+                                         Assert.Equal(Color.Gold.ToArgb(), M.tcChart(0).Series(1)(0).Color.ToArgb())
+                                         Assert.Equal(0.45, M.tcChart(0).Series(1).XValues(0))
+                                     End Sub))
+    End Sub
+
+    <Fact> Public Sub PercentileKeyDrawsTheMedianPerSectionAndIsSaved()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo", breaks:={0.45})
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         f.frmMain_KeyDown(f, New KeyEventArgs(Keys.P))
+                                         ' square-wave points before each section end: .62 .48 .91 .55 .7 -> rank 3 of 5 = .62;
+                                         ' .83 .44 .97 .66 .59 -> .66
+                                         Assert.Equal({"0:0.62", "0.45:0.62", "0.45:0.66", "0.9:0.66"}, Points(ChartOf("D0s").Series(4)))
+                                         WinPEGrapher.modCommon.saveDisplayOptions()
+                                         Assert.Equal("1 0.5 0", Cfg(sched, "Solo")(4))
+                                         f.menAverage_Click(f.menAverage, EventArgs.Empty)
+                                         f.loadDisplayOptions()
+                                         Assert.True(f.menAverage.Checked)
+                                     End Sub))
+    End Sub
+
+    <Fact> Public Sub ReadoutZoomAndViewData()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain, d0 = M.tcChart.IndexOf(ChartOf("D0s"))
+                                         Handler("tcChart_MouseMove", M.tcChart(d0), New MouseEventArgs(MouseButtons.None, 0, CInt(0.3 / 0.9 * M.tcChart(0).Width), 10, 0))
+                                         Assert.Equal("Lifetime ESA: 2,000,000 (2.0E+6) - Client Supplied AADT", f.sbStatus.Items(0).Text)
+                                         Assert.Equal("Station: 0.3 (R)", f.sbStatus.Items(4).Text)
+                                         Assert.Equal("Ordinate: 0.55", f.sbStatus.Items(5).Text)
+                                         f.menZoom_Click(M.menZoom(0), EventArgs.Empty)
+                                         Assert.Equal({0.225, 0.675}, {M.tcChart(0).Axes.Bottom.Minimum, M.tcChart(0).Axes.Bottom.Maximum})
+                                         Modal("frmZoom", Sub(z)
+                                                              z.txtNewXMin.Text = "0.2" : z.txtNewXMax.Text = "0.5"
+                                                              z.butZoom.PerformClick()
+                                                          End Sub, Sub() f.menZoom_Click(M.menZoom(2), EventArgs.Empty))
+                                         Assert.Equal({0.2, 0.5}, {M.tcChart(0).Axes.Bottom.Minimum, M.tcChart(0).Axes.Bottom.Maximum})
+                                         f.ViewData(d0)
+                                         Assert.StartsWith("0.0000  0.62" & vbNewLine & "0.1000  0.48" & vbNewLine, Forms.frmView.rtbOutput.Text)
+                                         Forms.frmView.Close()
+                                     End Sub))
+    End Sub
+
+    <Fact> Public Sub EditModeInsertsAndLocksSectionBreaks()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo", breaks:={0.3})
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         If Not f.menEditMode.Checked Then f.menEditMode_Click(f.menEditMode, EventArgs.Empty)
+                                         ' snapped to the midpoint 0.65 between 0.6 and 0.7
+                                         Press(MouseButtons.Left, 0.62)
+                                         Assert.Equal({"0-0.3", "0.3-0.65", "0.65-0.9"}, Sections())
+                                         Assert.True(M.sectionsMod)
+                                         ' right-click next to the first break offers to lock the section ending there
+                                         Press(MouseButtons.Right, 0.3)
+                                         f.rmbMenu.Close()
+                                         Assert.True(f.menLockSection.Enabled)
+                                         f.menLockSection_Click(f.menLockSection, EventArgs.Empty)
+                                         Assert.Equal({"0-0.3L", "0.3-0.65", "0.65-0.9"}, Sections())
+                                         Assert.Equal(Color.Orange.ToArgb(), M.tcChart(0).Series(1)(0).Color.ToArgb())
+                                         M.sectionsMod = False
+                                     End Sub))
+    End Sub
+
+    <Fact> Public Sub AutoSectionBySurfacingBreaksBetweenTheHalves()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo", split:=True)
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         f.menAutoSurfacing_Click(f.menAutoSurfacing, EventArgs.Empty)
+                                         Assert.Equal({"0-0.45", "0.45-0.9"}, Sections())
+                                         Assert.Equal(0.45, M.tcChart(0).Series(1).XValues(0))
+                                         M.sectionsMod = False
+                                     End Sub))
+    End Sub
+
+    <Fact> Public Sub CoreClickWritesTheCoreFile()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         If Not f.menEditMode.Checked Then f.menEditMode_Click(f.menEditMode, EventArgs.Empty)
+                                         Handler("menModifyCoring_Click", f.menModifyCoring, EventArgs.Empty)
+                                         ' the nearest point to 0.41 is 0.4 (lane L); core type 1
+                                         Press(MouseButtons.Left, 0.41)
+                                         Assert.Equal({"1,0.4,L"}, File.ReadAllLines(Path.Combine(sched, "Solo", "Solo_TPCores.txt")))
+                                         Assert.Equal({0.4, 0.4, 0.4}, Enumerable.Range(0, 3).Select(Function(i) M.tcChart(0).Series(3).XValues(i)))
+                                     End Sub))
+    End Sub
+
+    <Fact> Public Sub SettingsGoToRoadsOfTheSameSurfacing()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA") : WriteRoad(sched, "RoadB")
+        ' first pass: RoadB has no program.cfg (CS -> granular); second: its copied program.cfg is read
+        Assert.Equal({"1 file(s) updated.", "1 file(s) updated."},
+                     StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         f.menDisplay_Click(M.menDisplay(4), EventArgs.Empty)
+                                         Handler("menUseConfigSame_Click", f.menUseConfigSame, EventArgs.Empty)
+                                         Assert.Equal(Cfg(sched, "RoadA"), Cfg(sched, "RoadB"))
+                                         Handler("menUseConfigSame_Click", f.menUseConfigSame, EventArgs.Empty)
+                                     End Sub))
+    End Sub
+
+    <Fact> Public Sub NextRoadSavesAStageTwoRoadAndItsSectionImage()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA", stage:=2) : WriteRoad(sched, "RoadB")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         f.butNextGraph_Click(f.butNextGraph, EventArgs.Empty)
+                                         Assert.EndsWith(LibPath("/RoadB/RoadB_Detail.xls"), Forms.frmMain.Text)
+                                     End Sub))
+        Assert.True(File.Exists(Path.Combine(sched, "zzzSections", "RoadA.png")))
+        LoadRoad(LibPath(Path.Combine(sched, "RoadA", "RoadA")))
+        Assert.Equal(3, CInt(Excel.dataGeneral.Rows(0)("Stage")))
+    End Sub
+End Class
