@@ -242,6 +242,7 @@ Partial Friend Class frmGraphs
                 Call refreshTCGraph()
             ElseIf ssTabs.SelectedIndex = 1 Then
                 tcDiagData = New List(Of teePoint)
+                tcDiag.Series(0).Clear()
                 Call createGraph("", False, "", -1, -1, -1)
             End If
         Else
@@ -250,6 +251,7 @@ Partial Friend Class frmGraphs
                 Call refreshTCGraph(specLane)
             ElseIf ssTabs.SelectedIndex = 1 Then
                 tcDiagData = New List(Of teePoint)
+                tcDiag.Series(0).Clear()
                 Call createGraph("", False, specLane, -1, -1, -1)
             End If
         End If

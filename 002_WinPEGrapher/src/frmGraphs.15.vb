@@ -270,7 +270,7 @@ Partial Friend Class frmGraphs
 
     End Sub
 
-    Private Sub tvOptions_DoubleClick(ByVal eventSender As System.Windows.Forms.TreeView, ByVal eventArgs As System.EventArgs)
+    Private Sub tvOptions_DoubleClick(ByVal eventSender As System.Windows.Forms.TreeView, ByVal eventArgs As System.EventArgs) Handles _tvOptions_0.DoubleClick, _tvOptions_1.DoubleClick, _tvOptions_2.DoubleClick, _tvOptions_3.DoubleClick, _tvOptions_4.DoubleClick, _tvOptions_5.DoubleClick
 
         ' The index is the third part of the control name. For example, "_tvOptions_3" splits into
         ' "", "tvOptions", "3", giving 3.

@@ -18,7 +18,7 @@ Partial Friend Class frmGraphs
     Public Sub importOptions(Optional ByVal cfgFile As String = "c:\Temp\graphOptions.cfg")
 
 
-        If Not File.Exists(cfgFile) Then Exit Sub
+        If Not File.Exists(Replace(cfgFile, "\", "/")) Then Exit Sub
 
         Dim tempText As String = My.Computer.FileSystem.ReadAllText(cfgFile)
         ' Saved variable lines are stored as "name|index". A file with no "|" at all is deleted

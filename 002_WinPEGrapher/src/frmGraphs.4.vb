@@ -87,27 +87,27 @@ Partial Friend Class frmGraphs
             Next
 
             If (graphType = 0) Then
-                dataResults(1, 0) = "Variable"
-                dataResults(1, 1) = "Data"
-                dataResults(1, 2) = "Percentile"
+                dataResults(0, 0) = "Variable"
+                dataResults(0, 1) = "Data"
+                dataResults(0, 2) = "Percentile"
             ElseIf (graphType = 1) Then
-                dataResults(1, 0) = "Variable"
-                dataResults(1, 1) = "Chainage"
-                dataResults(1, 2) = "Data"
+                dataResults(0, 0) = "Variable"
+                dataResults(0, 1) = "Chainage"
+                dataResults(0, 2) = "Data"
             ElseIf (graphType = 2) Then
                 MsgBox("Note: the bar chart export to Excel function hasn't been completed yet.")
-                dataResults(1, 0) = "Variable"
-                dataResults(1, 1) = "Bin"
-                dataResults(1, 2) = "Data"
+                dataResults(0, 0) = "Variable"
+                dataResults(0, 1) = "Bin"
+                dataResults(0, 2) = "Data"
             End If
 
         ElseIf (teeChartName.Name = "tcDiag") Then
             ' The cumulative view is recognised only by this exact axis title text.
             If (teeChartName.Axes.Left.Title.Text = "Percentage of samples < X") Then
                 cumData = True
-                dataResults(1, 0) = "Variable"
-                dataResults(1, 1) = "Data"
-                dataResults(1, 2) = "Percentile"
+                dataResults(0, 0) = "Variable"
+                dataResults(0, 1) = "Data"
+                dataResults(0, 2) = "Percentile"
             Else
                 cumData = False
                 Dim variableHasSampleInformation() As Object

@@ -391,11 +391,10 @@ Partial Friend Class frmGraphs
 
     Public Sub butStatRemove_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butStatRemove.Click
         If lstStats.SelectedIndex = -1 Then Exit Sub
-        ' The parallel lists are indexed one past the list box, so each lstStats entry n matches
-        ' statVariables and statPercentages entry n + 1. The list box item is removed last because
-        ' removing it changes SelectedIndex.
-        statVariables.RemoveAt(lstStats.SelectedIndex + 1)
-        statPercentages.RemoveAt(lstStats.SelectedIndex + 1)
+        ' Each lstStats entry n matches statVariables and statPercentages entry n. The list box
+        ' item is removed last because removing it changes SelectedIndex.
+        statVariables.RemoveAt(lstStats.SelectedIndex)
+        statPercentages.RemoveAt(lstStats.SelectedIndex)
         lstStats.Items.RemoveAt(lstStats.SelectedIndex)
         If lstStats.Items.Count > 0 Then lstStats.SelectedIndex = 0
     End Sub
@@ -498,7 +497,7 @@ Partial Friend Class frmGraphs
         selectedVariableNames(4) = New List(Of String)
         Dim tempV As Integer = LUV_id(tVariable, "Detail")
         selectedVariables(4).Add(tempV)
-        selectedVariableNames(4).Add(dataCols.Tables("Detail").Rows(tempV)("Title"))
+        selectedVariableNames(4).Add(getVarParam(tempV, "Title"))
         butStatAdd_Click(butStatAdd, New System.EventArgs())
     End Sub
 #End Region

@@ -239,8 +239,8 @@ Module modDecl
     ''' <summary>
     ''' Each element is Nothing until a list is created for it.
     ''' </summary>
-    Public selectedVariables(0 To 4) As List(Of Integer)
-    Public selectedVariableNames(0 To 4) As List(Of String)
+    Public selectedVariables(0 To 5) As List(Of Integer)
+    Public selectedVariableNames(0 To 5) As List(Of String)
     Public statVariables As New List(Of Double)
     Public statPercentages As New List(Of Double)
     Public oldAxes As New List(Of Double)

@@ -1,0 +1,199 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+Imports Common.lanneRio
+Imports Tests.RoadFixture
+Imports WinPEGrapher
+
+' J25-J38 (frmGraphs, "Statistics and Diagnosis") through the program's own forms: the road opens into
+' frmMain, Options > Statistics and Diagnosis shows frmGraphs modally and each body runs from a timer
+' tick inside that modal loop.
+<Collection("Road")>
+Public Class GraphsJobTests
+    Private Shared ReadOnly Property Forms As WinPEGrapher.My.MyProject.MyForms
+        Get
+            Return WinPEGrapher.My.MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>StartTests.Start with the WinPave placeholder under the working folder (the gate of J25).</summary>
+    Friend Shared Sub StartGated(sched As String)
+        Dim cwd = NewSchedule(), ini = Path.Combine(cwd, "c:", "Temp"), wp = Path.Combine(cwd, "C:", "Program Files (x86)", "Pavement Analysis")
+        Directory.CreateDirectory(ini) : Directory.CreateDirectory(wp)
+        File.WriteAllText(Path.Combine(ini, "WinPEGrapher.ini"), sched)
+        File.WriteAllText(Path.Combine(wp, "WinPave.exe"), "")
+        Environment.CurrentDirectory = cwd
+        Forms.mdiMain.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Options > Statistics and Diagnosis on a fresh frmGraphs; body runs inside ShowDialog, then the form closes.</summary>
+    Friend Shared Sub InGraphs(body As Action(Of frmGraphs))
+        Dim err As Exception = Nothing
+        Forms.frmGraphs = Nothing
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   t.Stop()
+                                   Dim g = Forms.frmGraphs
+                                   Try
+                                       body(g)
+                                   Catch ex As Exception
+                                       err = ex
+                                   End Try
+                                   g.Close()
+                               End Sub
+            t.Start()
+            Forms.frmMain.menOther.PerformClick()
+        End Using
+        If err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(err).Throw()
+    End Sub
+
+    ''' <summary>Opens list idx, double-clicks the variable of catalogue row id (Dev rows + 300).</summary>
+    Friend Shared Sub Pick(g As frmGraphs, idx As Integer, id As Integer)
+        g.ssTabs.SelectedIndex = {0, 1, 1, 2, 4, 1}(idx)
+        CType(g.Controls.Find("_butShowParams_" & idx, True)(0), Button).PerformClick()
+        Dim tv = CType(g.Controls.Find("_tvOptions_" & idx, True)(0), TreeView)
+        tv.SelectedNode = tv.Nodes.Find("_" & id, True)(0)
+        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(tv, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Runs action while a timer types file into Mono's save dialog and presses Save; returns the proposed name.</summary>
+    Friend Shared Function SaveTo(action As Action, file As String) As String
+        Dim seen = ""
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "DialogForm" AndAlso x.Visible).ToList()
+                                       seen &= f.Controls.OfType(Of ComboBox)().ElementAt(1).Text
+                                       f.Controls.OfType(Of ComboBox)().ElementAt(1).Text = file
+                                       f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save").PerformClick()
+                                   Next
+                               End Sub
+            t.Start()
+            action()
+        End Using
+        Return seen
+    End Function
+
+    Shared Function Pts(c As Steema.TeeChart.TChart, Optional i As Integer = 0) As (x As Double(), y As Double())
+        Dim s = c.Series(i), r = Enumerable.Range(0, s.XValues.Count)
+        Return (r.Select(Function(k) Math.Round(s.XValues(k), 6)).ToArray(), r.Select(Function(k) Math.Round(s.YValues(k), 6)).ToArray())
+    End Function
+
+    Shared Function Rows(file As String) As String()
+        Return Excel.ExcelToDataSet(file, False).Tables("Data").Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
+    End Function
+
+    Private Shared ReadOnly Sorted As Double() = D0s.OrderBy(Function(v) v).ToArray()
+
+    ' J25, J27, J28, J34: the gated menu opens frmGraphs; d0s picked in list 0 is drawn as its
+    ' cumulative distribution; a 10-90 % crop limits the bottom axis to the 2nd and 9th sorted values
+    <Fact> Public Sub CumulativePlotOfAPickedVariableAndItsCrop()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         Assert.True(Forms.frmMain.menOther.Enabled)
+                                         InGraphs(Sub(g)
+                                                      Assert.True(openAsReadOnly)
+                                                      Assert.Equal(1, g.ssTabs.SelectedIndex)
+                                                      Pick(g, 0, Excel_LUV.detailLUV.d0s)
+                                                      g._butHideParams_0.PerformClick()
+                                                      Assert.Equal(1, g.tcCum.SeriesCount)
+                                                      Assert.Equal(Sorted, Pts(g.tcCum).x)
+                                                      Assert.Equal(Enumerable.Range(0, 10).Select(Function(k) Math.Round(k * 100 / 9, 6)), Pts(g.tcCum).y)
+                                                      g._txtCrop_0.Text = "10" : g._txtCrop_1.Text = "90"
+                                                      g.butApply.PerformClick()
+                                                      Assert.Equal({0.48, 0.91}, {g.tcCum.Axes.Bottom.Minimum, g.tcCum.Axes.Bottom.Maximum})
+                                                  End Sub)
+                                         Assert.False(openAsReadOnly)
+                                     End Sub))
+    End Sub
+
+    ' J29, J39: X d0s and Y E1 give one point per test; lane R (frmMain's lane 2) redraws only its
+    ' five points instead of adding them to the ten shown
+    <Fact> Public Sub DiagnosisScatterAndItsLaneView()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(Sub(g)
+                                                      Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                                                      Assert.Equal(D0s, Pts(g.tcDiag).x)
+                                                      Assert.All(Pts(g.tcDiag).y, Sub(v) Assert.Equal(300.0, v))
+                                                      Assert.Equal("R", menLane(2).Text)
+                                                      g._menLane_2.PerformClick()
+                                                      Dim odd = Enumerable.Range(0, 5).Select(Function(k) D0s(2 * k + 1)).ToArray()
+                                                      Assert.Equal(odd, Pts(g.tcDiag).x)
+                                                      Assert.Equal(odd, tcDiagData.Select(Function(p) Math.Round(p.X, 6)))
+                                                  End Sub)
+                                     End Sub))
+    End Sub
+
+    ' J37: Graph on tab 0 (.xlsx) and Data on tab 1 (.xls) write the chart points under a header row
+    <Fact> Public Sub ExportWritesTheChartPointsUnderAHeader()
+        Dim sched = NewSchedule(), cum = Path.Combine(sched, "cum.xlsx"), diag = Path.Combine(sched, "diag.xls")
+        WriteRoad(sched, "RoadA")
+        Dim shown = StartTests.OnUi(Sub()
+                                        StartGated(sched)
+                                        InGraphs(Sub(g)
+                                                     Pick(g, 0, Excel_LUV.detailLUV.d0s)
+                                                     g._butHideParams_0.PerformClick()
+                                                     Assert.Equal("Cumulative Plot - RoadA", SaveTo(Sub() g.butExportGraph.PerformClick(), cum))
+                                                     Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                                                     Assert.Equal("Parameter Diagnosis - D0s vs. E1", SaveTo(Sub() g.butExportData.PerformClick(), diag))
+                                                 End Sub)
+                                    End Sub)
+        Assert.Equal(2, shown.Count)
+        Dim c = Rows(cum)
+        Assert.Equal("Variable|Data|Percentile", c(0))
+        Assert.Equal(Enumerable.Range(0, 10).Select(Function(k) Sorted(k) & "|" & (k * 100 / 9)), c.Skip(1).Select(Function(r) r.Substring(r.IndexOf("|"c) + 1)))
+        Dim d = Rows(diag)
+        Assert.Equal("Road Name|D0s|E1|Std Design MESA|E5|Subgrade Nonlinearity n", d(0))
+        Assert.Equal(D0s.OrderBy(Function(v) v), d.Skip(1).Select(Function(r) CDbl(r.Split("|"c)(1))).OrderBy(Function(v) v))
+        Assert.All(d.Skip(1), Sub(r) Assert.EndsWith("|300|0|80|0", r))
+    End Sub
+
+    ' J38: the diagnosis chart saved on redraw is restored by Recent in the next session
+    <Fact> Public Sub RecentRestoresTheLastDiagnosis()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(Sub(g)
+                                                      Assert.False(g.butLast.Enabled)
+                                                      Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                                                  End Sub)
+                                         Assert.Contains("d0s|47", File.ReadAllLines("c:/Temp/graphOptions.cfg"))
+                                         InGraphs(Sub(g)
+                                                      g.ssTabs.SelectedIndex = 0
+                                                      Assert.Equal(0, g.tcDiag.SeriesCount)
+                                                      g.butLast.PerformClick()
+                                                      Assert.Equal(1, g.ssTabs.SelectedIndex)
+                                                      Assert.Equal({"D0s", "E1"}, {g._txtOptions_1.Text, g._txtOptions_2.Text})
+                                                      Assert.Equal(D0s, Pts(g.tcDiag).x)
+                                                  End Sub)
+                                     End Sub))
+    End Sub
+
+    ' J36: the first preset lists 13 variables twice (average, median), Dev variables included;
+    ' Remove drops the chosen entry from the list and from the statistics
+    <Fact> Public Sub StatisticsPresetListsAndRemoves()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(Sub(g)
+                                                      g.ssTabs.SelectedIndex = 4
+                                                      g.cbStatPreset.SelectedIndex = 0
+                                                      Assert.Equal(26, g.lstStats.Items.Count)
+                                                      Assert.Equal(26, statVariables.Count)
+                                                      Assert.Contains(g.lstStats.Items.Cast(Of String), Function(t) t.StartsWith(CStr(Excel.getVarParam(Excel.LUV_id("VSD"), "Title")) & " - "))
+                                                      g.lstStats.SelectedIndex = 25
+                                                      g.butStatRemove.PerformClick()
+                                                      Assert.Equal(25, g.lstStats.Items.Count)
+                                                      Assert.Equal(25, statPercentages.Count)
+                                                  End Sub)
+                                     End Sub))
+    End Sub
+End Class
