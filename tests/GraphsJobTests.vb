@@ -196,4 +196,145 @@ Public Class GraphsJobTests
                                                   End Sub)
                                      End Sub))
     End Sub
+
+    ''' <summary>Raises a protected Control event method (a click on a check box, a mouse event on a chart).</summary>
+    Shared Sub Raise(c As Control, m As String, e As EventArgs)
+        GetType(Control).GetMethod(m, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
+    End Sub
+
+    ''' <summary>Mouse event of the left button at the pixel of chart value (x, y).</summary>
+    Shared Function At(c As Steema.TeeChart.TChart, x As Double, y As Double) As MouseEventArgs
+        Dim b = c.Axes.Bottom, l = c.Axes.Left, b0 = b.CalcPosPoint(0), l0 = l.CalcPosPoint(0)
+        Return New MouseEventArgs(MouseButtons.Left, 1, CInt((x - b0) / (b.CalcPosPoint(1000) - b0) * 1000), CInt((y - l0) / (l.CalcPosPoint(1000) - l0) * 1000), 0)
+    End Function
+
+    ' J28 Log Scale, J29 Network: a click (not a set Checked, which raises no CheckStateChanged
+    ' under Mono) makes tab 0's axis logarithmic from 10^Int(log 0.44) to 10^(Int(log 0.97) + 1),
+    ' and draws both scheduled roads on tab 1 (ten points each)
+    <Fact> Public Sub LogScaleAndNetworkFollowAClick()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA") : WriteRoad(sched, "RoadB")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         With Forms.frmSchedule
+                                             .listSched.SelectedNode = .listSched.Nodes(0)
+                                             .ListSched_DoubleClick(.listSched, EventArgs.Empty)
+                                         End With
+                                         InGraphs(Sub(g)
+                                                      Pick(g, 0, Excel_LUV.detailLUV.d0s)
+                                                      g._butHideParams_0.PerformClick()
+                                                      Raise(g.chkLogScale, "OnClick", EventArgs.Empty)
+                                                      Assert.True(g.tcCum.Axes.Bottom.Logarithmic)
+                                                      Assert.Equal({0.1, 1.0}, {Math.Round(g.tcCum.Axes.Bottom.Minimum, 9), Math.Round(g.tcCum.Axes.Bottom.Maximum, 9)})
+                                                      Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                                                      Raise(g.chkNetwork, "OnClick", EventArgs.Empty)
+                                                      Assert.Equal(D0s.Concat(D0s), Pts(g.tcDiag).x)
+                                                      Assert.Equal(10, tcDiagData.Where(Function(p) p.Label.StartsWith("Road Name: RoadB")).Count())
+                                                  End Sub)
+                                     End Sub))
+    End Sub
+
+    ' J32, J31: Y d0s over X chainage; the read-out names the one point under the cursor;
+    ' custom lines are parsed, extended by a click and trimmed;
+    ' a drag over 0.05-0.85 km by d0s 0.5-0.8 gives the cumulative plot of its three values and BACK restores the
+    ' axes; Zoom to Selection sets the axes to a dragged rectangle
+    <Fact> Public Sub ReadOutCustomLinesAndRegionSelection()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(Sub(g)
+                                                      Dim c = g.tcDiag
+                                                      Pick(g, 1, Excel_LUV.detailLUV.location) : Pick(g, 2, Excel_LUV.detailLUV.d0s)
+                                                      g.menShowMouse.PerformClick()
+                                                      Raise(c, "OnMouseMove", At(c, 0.4, 0.7))
+                                                      Assert.Contains("Chainage: .400" & vbNewLine & g._txtOptions_1.Text & ": 0.4" & vbNewLine & "D0s: 0.7" & vbNewLine, g.txtMouseover.Text)
+                                                      Assert.Single(Split(g.txtMouseover.Text, "Road Name:").Skip(1))
+                                                      g.menShowCustom.PerformClick()
+                                                      g.txtCustom.Text = "<A>" & vbNewLine & "0.3" & vbTab & "0.5" & vbNewLine & "0.4,0.6" & vbNewLine
+                                                      g.butCustomUpdate.PerformClick()
+                                                      Assert.Equal({0.3, 0.4}, Pts(c, 4).x)
+                                                      Raise(c, "OnMouseMove", At(c, 0.5, 0.7))
+                                                      Raise(c, "OnMouseDown", At(c, 0.5, 0.7))
+                                                      Assert.Equal(3, getCoords(g).Count)
+                                                      g.butCustomDelete.PerformClick()
+                                                      Assert.Equal({0.5F, 0.6F}, getCoords(g).Select(Function(p) p.Y))
+                                                      g.menShowCustom.PerformClick()
+                                                      Dim axes = {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum}
+                                                      Drag(c, At(c, 0.05, 0.8), At(c, 0.85, 0.5))
+                                                      g.rmbMenu.Close()
+                                                      g.rmbCumDist.PerformClick()
+                                                      Assert.Equal({0.55, 0.66, 0.7}, Pts(c, 1).x)
+                                                      Assert.Equal({0.0, 50, 100}, Pts(c, 1).y)
+                                                      g.butRefresh.PerformClick()
+                                                      Assert.Equal(axes, {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum})
+                                                      Dim a = At(c, 0.2, 0.9), z = At(c, 0.6, 0.6)
+                                                      Dim want = {c.Axes.Bottom.CalcPosPoint(a.X), c.Axes.Bottom.CalcPosPoint(z.X), c.Axes.Left.CalcPosPoint(z.Y), c.Axes.Left.CalcPosPoint(a.Y)}
+                                                      Drag(c, a, z)
+                                                      g.rmbMenu.Close()
+                                                      g.rmbZoomSel.PerformClick()
+                                                      Assert.Equal(want.Select(Function(v) Math.Round(v, 5)), {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum}.Select(Function(v) Math.Round(v, 5)))
+                                                  End Sub)
+                                     End Sub))
+    End Sub
+
+    Private Shared Function getCoords(g As frmGraphs) As List(Of Drawing.PointF)
+        Return g.getCustomCoords().Last().lineCoords
+    End Function
+
+    Shared Sub Drag(c As Control, a As MouseEventArgs, z As MouseEventArgs)
+        Raise(c, "OnMouseMove", a) : Raise(c, "OnMouseDown", a) : Raise(c, "OnMouseMove", z) : Raise(c, "OnMouseUp", z)
+    End Sub
+
+    ' J33: on tab 2, Normalise divides by the 50 % value so that
+    ' point reads 1; Mouseover Variables keeps the parameter double-clicked in frmGraphsParam (mended)
+    <Fact> Public Sub NetworkTabOptions()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(Sub(g)
+                                                      Pick(g, 3, Excel_LUV.detailLUV.d0s)
+                                                      Dim s = g.tcTotal.Series(0), k = Enumerable.Range(0, s.YValues.Count).First(Function(i) s.YValues(i) = 50)
+                                                      Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
+                                                      Assert.Equal(1.0, s.XValues(k))
+                                                      Assert.EndsWith(" - Normalised", g.tcTotal.Axes.Bottom.Title.Caption)
+                                                      Using t As New Timer With {.Interval = 100}
+                                                          AddHandler t.Tick, Sub()
+                                                                                 t.Stop()
+                                                                                 Dim p = Forms.frmGraphsParam, tv = p.tvOptions
+                                                                                 tv.SelectedNode = tv.Nodes.Find("_" & Excel_LUV.detailLUV.E1, True)(0)
+                                                                                 Raise(tv, "OnDoubleClick", EventArgs.Empty)
+                                                                                 p.butDone.PerformClick()
+                                                                             End Sub
+                                                          t.Start()
+                                                          Raise(g.chkTotalMouseover, "OnClick", EventArgs.Empty)
+                                                      End Using
+                                                      Assert.Equal({"E1"}, mouseoverVariables.Select(Function(m) m.title))
+                                                  End Sub)
+                                     End Sub))
+    End Sub
+
+    ' J38: a "<name>" block of prevSettings.cfg whose first line is ssTabs:1 is offered in the
+    ' tab-1 presets and restores that diagnosis
+    <Fact> Public Sub PresetRestoresASavedDiagnosis()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(Sub(g)
+                                                      Pick(g, 1, Excel_LUV.detailLUV.E1) : Pick(g, 2, Excel_LUV.detailLUV.d0s)
+                                                  End Sub)
+                                         File.WriteAllLines("c:/Temp/prevSettings.cfg", {"<Diag>"}.Concat(File.ReadAllLines("c:/Temp/graphOptions.cfg")))
+                                         File.Delete("c:/Temp/graphOptions.cfg")
+                                         InGraphs(Sub(g)
+                                                      Assert.Equal(0, g.tcDiag.SeriesCount)
+                                                      Assert.Equal({"Diag"}, g._cbPrevSettings_1.Items.Cast(Of String))
+                                                      g._cbPrevSettings_1.SelectedIndex = 0
+                                                      g._butPrevSettings_1.PerformClick()
+                                                      Assert.Equal({"E1", "D0s"}, {g._txtOptions_1.Text, g._txtOptions_2.Text})
+                                                      Assert.Equal(D0s, Pts(g.tcDiag).y)
+                                                  End Sub)
+                                     End Sub))
+    End Sub
 End Class

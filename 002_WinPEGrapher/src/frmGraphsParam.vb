@@ -10,8 +10,10 @@ Partial Friend Class frmGraphsParam
 
         Dim i As Integer
 
-        For i = 0 To tvOptions.Nodes.Count - 1
-            tvOptions.Nodes.Item(i).NodeFont = VB6.FontChangeBold(tvOptions.Nodes.Item(i).NodeFont, False)
+        ' Groups and their parameter nodes, in the order of the VB6 flat Nodes collection.
+        Dim allNodes = tvOptions.Nodes.Cast(Of TreeNode).SelectMany(Function(g) g.Nodes.Cast(Of TreeNode).Prepend(g)).ToList()
+        For i = 0 To allNodes.Count - 1
+            allNodes(i).NodeFont = VB6.FontChangeBold(allNodes(i).NodeFont, False)
         Next i
 
     End Sub
@@ -20,14 +22,17 @@ Partial Friend Class frmGraphsParam
         Dim nodeIndex As Integer
         Dim overVariable As mouseoverVariable
 
-        For nodeIndex = 0 To tvOptions.Nodes.Count - 1
-            If tvOptions.Nodes.Item(nodeIndex).NodeFont.Bold = True Then
-                If VB.Left(tvOptions.Nodes.Item(nodeIndex).Name, 1) <> "_" Then
-                    tvOptions.Nodes.Item(nodeIndex).NodeFont = VB6.FontChangeBold(tvOptions.Nodes.Item(nodeIndex).NodeFont, False)
+        ' Groups and their parameter nodes, in the order of the VB6 flat Nodes collection.
+        Dim allNodes = tvOptions.Nodes.Cast(Of TreeNode).SelectMany(Function(g) g.Nodes.Cast(Of TreeNode).Prepend(g)).ToList()
+        For nodeIndex = 0 To allNodes.Count - 1
+            If allNodes(nodeIndex).NodeFont.Bold = True Then
+                If VB.Left(allNodes(nodeIndex).Name, 1) <> "_" Then
+                    allNodes(nodeIndex).NodeFont = VB6.FontChangeBold(allNodes(nodeIndex).NodeFont, False)
                 Else
                     overVariable = New mouseoverVariable
                     With overVariable
-                        .add(CInt(tvOptions.Nodes.Item(nodeIndex).Text))
+                        ' The key is "_" followed by the Detail row index.
+                        .add(CInt(Mid(allNodes(nodeIndex).Name, 2)))
                     End With
                     mouseoverVariables.Add(overVariable)
                 End If
