@@ -192,6 +192,26 @@ Public Class SectioningTests
         Assert.Equal({0.0, 0.301, 0.899, 0.9}, Bounds())
     End Sub
 
+    <Fact> Public Sub LockedModelEndBecomesABreak()
+        Dim sched = NewSchedule()
+        ' model 1 ends at 0.45 with LockConst: already a construction break there -> unchanged
+        LoadRoad(WriteRoad(sched, "At", breaks:={0.45}))
+        Excel.dataModel.Rows(0)(modelLUV.LockConst) = "True"
+        ELXD.checkLockedSections()
+        Assert.Equal({0.0, 0.45, 0.9}, Bounds())
+        ' otherwise the section holding 0.45 is split there: 0-0.65 -> 0-0.45 and 0.45-0.65; a road of
+        ' one section likewise gets its second
+        LoadRoad(WriteRoad(sched, "Off", breaks:={0.65}))
+        Excel.dataModel.Rows(0)(modelLUV.LockConst) = "True"
+        ELXD.checkLockedSections()
+        Assert.Equal({0.0, 0.45, 0.65, 0.9}, Bounds())
+        Assert.Equal({3, 3}, {Excel.numConstruct, Excel.dataGeneral.Rows(0)("Construction")})
+        LoadRoad(WriteRoad(sched, "One"))
+        Excel.dataModel.Rows(0)(modelLUV.LockConst) = "True"
+        ELXD.checkLockedSections()
+        Assert.Equal({0.0, 0.45, 0.9}, Bounds())
+    End Sub
+
     <Fact> Public Sub LockedBreakSurvivesAutoSection()
         Dim sched = NewSchedule()
         ' autoSection deletes every break whose section before it is unlocked and keeps one locked

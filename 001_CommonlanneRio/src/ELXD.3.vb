@@ -272,14 +272,8 @@ Partial Public Class ELXD
                 End If
 
                 If addLock Then
-                    dataConstruction.Rows(j - 1).Item(constLUV.sectionEnd) = lockedChainage
-                    dataConstruction.Rows(j).Item(constLUV.sectionStart) = lockedChainage
-                    If j <= numConstruct Then
-                        dataConstruction.Rows(j).Item(constLUV.sectionEnd) = dataConstruction.Rows(j).Item(constLUV.sectionStart)
-                    Else
-                        dataConstruction.Rows(j).Item(constLUV.sectionEnd) = CDbl(dataGeneral.Rows(0).Item("End Chainage (m)"))
-                    End If
-                    numConstruct += 1
+                    ' The section holding the locked chainage is split there.
+                    insertSect(lockedChainage)
                 End If
             End If
         Next
