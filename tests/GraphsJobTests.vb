@@ -337,4 +337,42 @@ Public Class GraphsJobTests
                                                   End Sub)
                                      End Sub))
     End Sub
+
+    ''' <summary>Types v into t: the text, then a key release (the KeyUp handlers redraw).</summary>
+    Shared Sub Type(t As TextBox, v As String)
+        t.Text = v
+        Raise(t, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    ' J35: Wizard answers A-F (no, no, yes, no, no, yes) recommend GMP Precedent (option 1); on
+    ' "Testpit Information" CBR 10 and depth 264 give Na = 120 * 10^(264 / (219 - 211 + 58)) =
+    ' 1,200,000; Elmod2009Strain(Na) = 949 * 1.2^(-1/5.77) = 919.48 -> 919; Np 500,000: 919 /
+    ' (949 * 0.5^(-1/5.77) = 1070.13) = 0.859; Nf 2,000,000: 919.48 * 4^(-1/4.35) = 669, / (949 *
+    ' 2^(-1/5.77) = 841.58) = 0.795 < 1, so ratio 1 and strain 841.58 -> 842
+    <Fact> Public Sub WizardAndTestpitResidualLife()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(Sub(g)
+                                                      g.ssTabs.SelectedIndex = 3
+                                                      g.butWizard.PerformClick()
+                                                      For Each o In {g._optResA_1, g._optResB_1, g._optResC_0, g._optResD_1, g._optResE_1, g._optResF_0}
+                                                          o.Checked = True
+                                                      Next
+                                                      Assert.Equal("The best method for you is GMP Precedent - Post FWD Only", g.txtResult.Text)
+                                                      Assert.Equal(1, g.cbResOption.SelectedIndex)
+                                                      Assert.StartsWith("GMP PRECEDENT", g.lblRationale.Text)
+                                                      g.ssRes.SelectedIndex = 1
+                                                      Type(g.txtResNoPreCBR, "10") : Type(g.txtResNoPreDepth, "264")
+                                                      Assert.Equal("1200000", g.txtResNoPreNa.Text)
+                                                      g.txtResNoPreNp.Text = "500000" : g.txtResNoPreNf.Text = "2000000"
+                                                      Assert.Equal({"500000", "2000000"}, {g.txtResNp.Text, g.txtResNf.Text})
+                                                      Assert.Equal({"0.859", "1", "919"}, {g.txtResNoPreNpRatio.Text, g.txtResNoPreNfRatio.Text, g.txtResPreStr.Text})
+                                                      Assert.Equal("Implied critical subgrade strain is 842 microstrain", g.lblResNoPre.Text)
+                                                      Dim nf = Pts(g.tcResNoPre, g.tcResNoPre.SeriesCount - 1)
+                                                      Assert.Equal({2000000.0, 841.58}, {nf.x(0), Math.Round(nf.y(0), 2)})
+                                                  End Sub)
+                                     End Sub))
+    End Sub
 End Class

@@ -40,7 +40,7 @@ Partial Friend Class frmGraphs
         Dim relLifeWallace As Double
 
         tcResPost.RemoveAllSeries()
-        getParam(fileResPost, Location, 50, 1, False)
+        getParam(fileResPost, Common.lanneRio.Excel_LUV.detailLUV.location, 50, 1, False)
 
 
         ' Get the number of cycles to allowable strain value
