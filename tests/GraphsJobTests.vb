@@ -375,4 +375,135 @@ Public Class GraphsJobTests
                                                   End Sub)
                                      End Sub))
     End Sub
+    ''' <summary>Two fixture roads, the schedule opened on the first, then body in frmGraphs.</summary>
+    Friend Shared Sub InGraphsOfTwo(body As Action(Of frmGraphs))
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA") : WriteRoad(sched, "RoadB")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         With Forms.frmSchedule
+                                             .listSched.SelectedNode = .listSched.Nodes(0)
+                                             .ListSched_DoubleClick(.listSched, EventArgs.Empty)
+                                         End With
+                                         InGraphs(body)
+                                     End Sub))
+    End Sub
+
+    ''' <summary>One fixture road RoadA, then body in frmGraphs.</summary>
+    Friend Shared Sub InGraphsOfOne(body As Action(Of frmGraphs))
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(body)
+                                     End Sub))
+    End Sub
+
+    ' J28: Chainage puts d0s at k/10 km; Histogram with bin 0.25 (Update) counts 0.44, 0.48 | 0.55-0.7 |
+    ' 0.83-0.97 as 2, 5, 3 at 0.375, 0.625, 0.875; Network adds RoadB's equal bars
+    <Fact> Public Sub ChainageHistogramAndNetworkModes()
+        InGraphsOfTwo(Sub(g)
+                          Pick(g, 0, Excel_LUV.detailLUV.d0s)
+                          g._butHideParams_0.PerformClick()
+                          g.ssMode.SelectedIndex = 1
+                          Assert.True(g.chkLogScaleCh.Visible)
+                          Assert.Equal(Enumerable.Range(0, 10).Select(Function(k) k / 10), Pts(g.tcCum).x)
+                          Assert.Equal(D0s, Pts(g.tcCum).y)
+                          g.ssMode.SelectedIndex = 2
+                          Assert.False(g.chkLogScaleCh.Visible)
+                          g.txtBinSize.Text = "0.25"
+                          g.butBinUpdate.PerformClick()
+                          Assert.False(g.butBinUpdate.Enabled)
+                          Assert.Equal({0.375, 0.625, 0.875}, Pts(g.tcCum).x)
+                          Assert.Equal({2.0, 5, 3}, Pts(g.tcCum).y)
+                          Raise(g.chkNetworkCD, "OnClick", EventArgs.Empty)
+                          Assert.Equal("Histograms - D0s", g.tcCum.Header.Text)
+                          Assert.Equal(2, g.tcCum.SeriesCount)
+                          Assert.Equal({2.0, 5, 3}, Pts(g.tcCum, 1).y)
+                      End Sub)
+    End Sub
+
+    ' J33: d0s on both roads: a combined curve plus one per road, its 6 % point at rank 0.06 * 19 = 1.14 of
+    ' the 20 values 0.44, 0.44, 0.48, ... is 0.44 + 0.14 * 0.04 = 0.4456; Network off leaves RoadA alone,
+    ' rank 0.06 * 9 = 0.54, 0.4616; Multiple keeps E1 with d0s, and turned off keeps only the first
+    <Fact> Public Sub NetworkTotalsAndMultipleVariables()
+        InGraphsOfTwo(Sub(g)
+                          Pick(g, 3, Excel_LUV.detailLUV.d0s)
+                          Assert.Equal({3.0, 0.4456}, {g.tcTotal.SeriesCount, Pts(g.tcTotal).x(6)})
+                          Raise(g.chkTotalNetwork, "OnClick", EventArgs.Empty)
+                          Assert.Equal({2.0, 0.4616}, {g.tcTotal.SeriesCount, Pts(g.tcTotal).x(6)})
+                          Raise(g.chkMulti, "OnClick", EventArgs.Empty)
+                          Pick(g, 3, Excel_LUV.detailLUV.E1)
+                          Assert.Equal({"D0s", "E1"}, selectedVariableNames(3))
+                          Raise(g.chkMulti, "OnClick", EventArgs.Empty)
+                          Assert.Equal({"D0s"}, selectedVariableNames(3))
+                          Assert.Equal(2, g.tcTotal.SeriesCount)
+                      End Sub)
+    End Sub
+
+    ' J30: all ten points are current (built 2005, read 2023): Current off hides every point, on with an
+    ' E5 colour shows them again; a click on the expanded scale picture turns it to the plain one
+    ' (E5 has xOrder -1: green-red)
+    <Fact> Public Sub CurrentPointsAndExpandedScale()
+        InGraphsOfOne(Sub(g)
+                          Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                          Dim hidden = Function() Nulls(g.tcDiag.Series(0)).Count()
+                          Raise(g.chkCurrent, "OnClick", EventArgs.Empty)
+                          Assert.Equal(10, hidden())
+                          g.cbColourVar.SelectedIndex = 2
+                          Raise(g.chkCurrent, "OnClick", EventArgs.Empty)
+                          Assert.Equal(0, hidden())
+                          Dim order = CShort(Excel.getVarParam(Excel_LUV.detailLUV.E5, "xOrder"))
+                          Raise(g.pbScale, "OnClick", EventArgs.Empty)
+                          Assert.False(expandedColourScale)
+                          Assert.True(Same(g.pbScale.Image, {WinPEGrapher.My.Resources.ColorScaleGR, WinPEGrapher.My.Resources.ColorScaleRGR, WinPEGrapher.My.Resources.ColorScaleRG}(order + 1)))
+                          Raise(g.pbScale, "OnClick", EventArgs.Empty)
+                      End Sub)
+    End Sub
+
+    ''' <summary>Indexes of the points hidden by SetNull.</summary>
+    Shared Function Nulls(s As Steema.TeeChart.Styles.Series) As Integer()
+        Dim f = GetType(Steema.TeeChart.Styles.SeriesPoint).GetField("IsNull", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Return Enumerable.Range(0, s.XValues.Count).Where(Function(k) CBool(f.GetValue(s(k)))).ToArray()
+    End Function
+
+    Shared Function Same(a As Drawing.Image, b As Drawing.Image) As Boolean
+        Dim x = CType(a, Drawing.Bitmap), y = CType(b, Drawing.Bitmap)
+        Return x.Size = y.Size AndAlso Enumerable.Range(0, x.Width).All(Function(i) x.GetPixel(i, x.Height \ 2) = y.GetPixel(i, x.Height \ 2))
+    End Function
+
+    ' J41, J40: frmFunction's 2 * d0s ^ 1 as X doubles every d0s; with d0s a mouse-over variable, the
+    ' filter minimum 0.6 with Hide removes the four points 0.48, 0.55, 0.44, 0.59
+    <Fact> Public Sub FunctionAxisAndDataFilter()
+        InGraphsOfOne(Sub(g)
+                          Pick(g, 1, Excel_LUV.detailLUV.E1) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                          Using t As New Timer With {.Interval = 100}
+                              AddHandler t.Tick, Sub()
+                                                     t.Stop()
+                                                     Dim f = Forms.frmFunction
+                                                     f.cbFunction.SelectedIndex = 0
+                                                     f.txtFactorA.Text = "2"
+                                                     f.cbVarsX.SelectedIndex = f.cbVarsX.Items.Cast(Of String).ToList().FindIndex(Function(i) i.EndsWith(": D0s"))
+                                                     f.butOK.PerformClick()
+                                                 End Sub
+                              t.Start()
+                              g.butFunctionX.PerformClick()
+                          End Using
+                          Assert.Equal("2 * d0s ^ 1", functionX)
+                          Assert.Equal(D0s.Select(Function(v) 2 * v), Pts(g.tcDiag).x)
+                          Pick(g, 5, Excel_LUV.detailLUV.d0s)
+                          g._butHideParams_5.PerformClick()
+                          Dim k = mouseoverVariables.FindIndex(Function(m) m.title = "D0s")
+                          g.menDataFilter.PerformClick()
+                          Dim d = Forms.frmFilter.dgMOVar
+                          d.Rows(k).Cells(5).Value = True
+                          d.Rows(k).Cells(6).Value = True
+                          d.CurrentCell = d.Rows(k).Cells(3)
+                          d.BeginEdit(True)
+                          d.EditingControl.Text = "0.6"
+                          d.EndEdit()
+                          Forms.frmFilter.Close()
+                          Assert.Equal({1, 3, 6, 9}, Nulls(g.tcDiag.Series(0)))
+                      End Sub)
+    End Sub
 End Class

@@ -383,6 +383,12 @@ Partial Friend Class frmGraphs
 
     End Sub
 
+    Private Sub butBinUpdate_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butBinUpdate.Click
+        If selectedVariables(0).Count > 0 Then updateChart(0)
+        ' After the redraw, which writes the bin width back into txtBinSize and so re-enables this button.
+        butBinUpdate.Enabled = False
+    End Sub
+
     'Listen for a change to the differnet cropping methods
     'UPGRADE_WARNING: Event txtCrop.TextChanged may fire when form is initialized. Click for more: 'ms-help://MS.VSCC.v80/dv_commoner/local/redirect.htm?keyword="88B12AE1-6DE0-48A0-86F1-60C0686C026A"'
     'UPGRADE_NOTE: Handles was upgraded to handle other events. Click for more: 'ms-help://MS.VSCC.v80/dv_commoner/local/redirect.htm?keyword="1ED89476-DCCD-4310-8C8A-9EB415FAE18C"'

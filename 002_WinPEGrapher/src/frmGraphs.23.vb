@@ -358,6 +358,11 @@ Partial Friend Class frmGraphs
 
     End Function
 
+    Private Sub pbScale_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbScale.Click
+        expandedColourScale = Not expandedColourScale
+        chkColourLog_CheckedChanged(eventSender, eventArgs)
+    End Sub
+
     Public Sub chkColourLog_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkColourLog.CheckedChanged
 
         Dim grayed As Int64 = 0

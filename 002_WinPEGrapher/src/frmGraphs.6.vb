@@ -349,6 +349,15 @@ Partial Friend Class frmGraphs
         populateOptions(thisIndex)
     End Sub
 
+    Private Sub butFunction_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butFunctionX.Click, butFunctionY.Click
+        If eventSender Is butFunctionX Then functionX = "x" Else functionY = "x"
+        frmFunction.ShowDialog()
+    End Sub
+
+    Private Sub menDataFilter_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menDataFilter.Click
+        If tcDiagData.Count > 0 And mouseoverVariables.Count > 0 Then frmFilter.Show()
+    End Sub
+
     Private Sub butStatAbort_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butStatAbort.Click
         abortNetwork = True
         butStatAbort.Visible = False

@@ -460,6 +460,36 @@ Partial Friend Class frmGraphs
         updateChart(1)
     End Sub
 
+    Private Sub chkNetworkCD_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkNetworkCD.CheckStateChanged
+        If noUpdate Then Exit Sub
+        updateChart(0)
+    End Sub
+
+    Private Sub chkTotalNetwork_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkTotalNetwork.CheckStateChanged
+        If noUpdate Then Exit Sub
+        If selectedVariables(3).Count = 0 Then Exit Sub
+        updateChart(3)
+    End Sub
+
+    Private Sub chkMulti_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkMulti.CheckStateChanged
+        If noUpdate Then Exit Sub
+        If Not chkMulti.Checked And selectedVariables(3).Count > 1 Then
+            selectedVariables(3).RemoveRange(1, selectedVariables(3).Count - 1)
+            selectedVariableNames(3).RemoveRange(1, selectedVariableNames(3).Count - 1)
+            updateChart(3)
+        End If
+        If _butHideParams_3.Visible Then populateOptions(3)
+    End Sub
+
+    Private Sub chkCurrent_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkCurrent.CheckedChanged, chkObsolete.CheckedChanged
+        If noUpdate Then Exit Sub
+        Select Case ssTabs.SelectedIndex
+            Case 0 : refreshTCGraph("")
+            Case 1 : updateChart(1)
+            Case 2 : updateChart(3)
+        End Select
+    End Sub
+
     Private Sub chkShowCurrent_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkShowCurrent.CheckStateChanged
         If noUpdate Then
             Exit Sub
@@ -536,5 +566,17 @@ Partial Friend Class frmGraphs
         txtRehab.Visible = cbDisplay.SelectedIndex = 2
         refreshTCGraph("")
 
+    End Sub
+
+    Private Sub cbRehab_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cbRehab.CheckedChanged
+        If noUpdate Then Exit Sub
+        refreshTCGraph("")
+    End Sub
+
+    Private Sub ssMode_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ssMode.SelectedIndexChanged
+        If noUpdate Then Exit Sub
+        graphType = ssMode.SelectedIndex
+        chkLogScaleCh.Visible = graphType = 1
+        updateChart(0)
     End Sub
 End Class
