@@ -154,6 +154,19 @@ Public Class GraphsJobTests
         Assert.All(d.Skip(1), Sub(r) Assert.EndsWith("|300|0|80|0", r))
     End Sub
 
+    ' Picture: the window as a bitmap of its size, saved where the dialog says
+    <Fact> Public Sub PictureSavesTheWindowAsABitmap()
+        Dim bmp = Path.Combine(NewSchedule(), "pic.bmp"), size As Drawing.Size
+        InGraphsOfOne(Sub(g)
+                          g.ssTabs.SelectedIndex = 1
+                          size = g.Size
+                          SaveTo(Sub() g.butExport.PerformClick(), bmp)
+                      End Sub)
+        Using b As New Drawing.Bitmap(bmp)
+            Assert.Equal({Drawing.Imaging.ImageFormat.Bmp.Guid, size}, {b.RawFormat.Guid, b.Size})
+        End Using
+    End Sub
+
     ' J38: the diagnosis chart saved on redraw is restored by Recent in the next session
     <Fact> Public Sub RecentRestoresTheLastDiagnosis()
         Dim sched = NewSchedule()

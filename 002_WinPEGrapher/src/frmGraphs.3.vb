@@ -28,6 +28,17 @@ Partial Friend Class frmGraphs
 
 #Region "Export Data"
 
+    Private Sub butExport_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles butExport.Click
+        'Take a screenshot of this window, as Alt+PrntScn does, and save it as a bitmap
+        Dim shot As New Bitmap(Me.Width, Me.Height)
+        Graphics.FromImage(shot).CopyFromScreen(Me.Location, Point.Empty, shot.Size)
+        With cdExportSave
+            .Title = "Save Picture As... "
+            .Filter = "Windows Bitmap Files (*.bmp)|*.bmp"
+            If .ShowDialog() = System.Windows.Forms.DialogResult.OK Then shot.Save(Path.GetFullPath(.FileName), System.Drawing.Imaging.ImageFormat.Bmp)
+        End With
+    End Sub
+
     Private Sub butExportData_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles butExportGraph.Click, butExportData.Click
         ' Both buttons share this handler; forceName is True only for butExportGraph.
         Dim forceName As Boolean = (eventSender.name = "butExportGraph")
