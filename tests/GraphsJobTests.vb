@@ -19,7 +19,7 @@ Public Class GraphsJobTests
 
     ''' <summary>StartTests.Start with the WinPave placeholder under the working folder (the gate of J25).</summary>
     Friend Shared Sub StartGated(sched As String)
-        Dim cwd = NewSchedule(), ini = Path.Combine(cwd, "c:", "Temp"), wp = Path.Combine(cwd, "C:", "Program Files (x86)", "Pavement Analysis")
+        Dim cwd = NewSchedule(), ini = Path.Combine(cwd, "c:", "Temp"), wp = Path.Combine(cwd, "c:", "Program Files (x86)", "Pavement Analysis")
         Directory.CreateDirectory(ini) : Directory.CreateDirectory(wp)
         File.WriteAllText(Path.Combine(ini, "WinPEGrapher.ini"), sched)
         File.WriteAllText(Path.Combine(wp, "WinPave.exe"), "")
@@ -152,6 +152,29 @@ Public Class GraphsJobTests
         Assert.Equal("Road Name|D0s|E1|Std Design MESA|E5|Subgrade Nonlinearity n", d(0))
         Assert.Equal(D0s.OrderBy(Function(v) v), d.Skip(1).Select(Function(r) CDbl(r.Split("|"c)(1))).OrderBy(Function(v) v))
         Assert.All(d.Skip(1), Sub(r) Assert.EndsWith("|300|0|80|0", r))
+    End Sub
+
+    ' J38: "+" saves the diagnosis as a preset named in the input box, at the end of prevSettings.cfg
+    ' ("<Mine>" then graphOptions.cfg, first line ssTabs:1, so it lists under tab 1); "-" removes it
+    <Fact> Public Sub PresetAddedAndRemoved()
+        InGraphsOfOne(Sub(g)
+                          Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                          Dim cfg = Path.Combine(Environment.CurrentDirectory, "c:", "Temp", "prevSettings.cfg")
+                          Using t As New Timer With {.Interval = 100}
+                              AddHandler t.Tick, Sub()
+                                                     For Each f In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.Text = "Preset Settings").ToList()
+                                                         Dim box = f.Controls.OfType(Of TextBox).First()
+                                                         If box.Text = "Mine" Then f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick() Else box.Text = "Mine"
+                                                     Next
+                                                 End Sub
+                              t.Start()
+                              g._butAddSettings_1.PerformClick()
+                          End Using
+                          Assert.Equal({"Mine"}, g._cbPrevSettings_1.Items.Cast(Of String))
+                          Assert.Equal({"<Mine>", "ssTabs:1"}, File.ReadAllLines(cfg).Take(2))
+                          g._butDeleteSettings_1.PerformClick()
+                          Assert.Equal({0, 0}, {g._cbPrevSettings_1.Items.Count, File.ReadAllLines(cfg).Length})
+                      End Sub)
     End Sub
 
     ' Picture: the window as a bitmap of its size, saved where the dialog says

@@ -347,6 +347,29 @@ Partial Friend Class frmGraphs
         importOptions("c:\Temp\graphOptions.cfg")
     End Sub
 
+    Private Sub butAddSettings_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _butAddSettings_0.Click, _butAddSettings_1.Click, _butAddSettings_2.Click
+        Dim Index As Short = CShort(Val(Split(eventSender.name, "_")(2)))
+        ' The current chart's options, saved as graphOptions.cfg, become a named preset.
+        exportOptions()
+        Dim tName As String = InputBox("Name for these settings:", "Preset Settings")
+        If tName = "" Then Exit Sub
+        File.AppendAllText("c:\Temp\prevSettings.cfg", "<" & tName & ">" & vbCrLf & File.ReadAllText("c:\Temp\graphOptions.cfg"))
+        loadPrevSettings()
+        CType(Controls.Find("_cbPrevSettings_" & Index, True)(0), ComboBox).SelectedItem = tName
+    End Sub
+
+    Private Sub butDeleteSettings_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _butDeleteSettings_0.Click, _butDeleteSettings_1.Click, _butDeleteSettings_2.Click
+        Dim cb As ComboBox = Controls.Find("_cbPrevSettings_" & Split(eventSender.name, "_")(2), True)(0)
+        If cb.SelectedIndex < 0 Then Exit Sub
+        ' The "<name>" line and the lines up to the next header are removed.
+        Dim s As New List(Of String)(File.ReadAllLines("c:\Temp\prevSettings.cfg"))
+        Dim i As Integer = s.IndexOf("<" & cb.SelectedItem & ">")
+        Dim j As Integer = s.FindIndex(i + 1, Function(l) Strings.Left(l, 1) = "<")
+        s.RemoveRange(i, If(j < 0, s.Count, j) - i)
+        File.WriteAllLines("c:\Temp\prevSettings.cfg", s)
+        loadPrevSettings()
+    End Sub
+
     ''' <summary>
     ''' This mirrors the next-zoom step: the window moves left until its minimum reaches the
     ''' smallest X.

@@ -314,10 +314,10 @@ Partial Friend Class frmMain
             If Not IsError(Me.Controls.Item("_lblMin_" & ii)) Then lblMin.Add(Me.Controls.Item("_lblMin_" & ii))
             If Not IsError(Me.Controls.Item("_lblMax_" & ii)) Then lblMax.Add(Me.Controls.Item("_lblMax_" & ii))
         Next ii
-        If System.IO.File.Exists("C:/Program Files (x86)/Pavement Analysis/WinPave.exe") Then 'WinPave 64bit version on 32bit machine
+        If System.IO.File.Exists("c:/Program Files (x86)/Pavement Analysis/WinPave.exe") Then 'WinPave 64bit version on 32bit machine
             menOther.Enabled = True
         Else
-            If System.IO.File.Exists("C:/Program Files (x86)/Pavement Analysis/WinPave.exe") Then 'WinPave 32bit version on 64bit machine
+            If System.IO.File.Exists("c:/Program Files (x86)/Pavement Analysis/WinPave.exe") Then 'WinPave 32bit version on 64bit machine
                 menOther.Enabled = True
             Else
                 menOther.Enabled = False
