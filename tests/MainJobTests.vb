@@ -239,6 +239,20 @@ Public Class MainJobTests
                                      End Sub))
     End Sub
 
+    ' J20: File > Export to Picture writes the main window as a bitmap of its size where the dialog says
+    <Fact> Public Sub ExportToPictureSavesTheWindow()
+        Dim sched = NewSchedule(), bmp = Path.Combine(sched, "pic.bmp"), size As Size
+        WriteRoad(sched, "Solo")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         size = Forms.mdiMain.Size
+                                         Assert.Equal("Solo.bmp", GraphsJobTests.SaveTo(Sub() Forms.frmMain.menExport.PerformClick(), bmp))
+                                     End Sub))
+        Using b As New Bitmap(bmp)
+            Assert.Equal({Imaging.ImageFormat.Bmp.Guid, size}, {b.RawFormat.Guid, b.Size})
+        End Using
+    End Sub
+
     <Fact> Public Sub NextRoadSavesAStageTwoRoadAndItsSectionImage()
         Dim sched = NewSchedule()
         WriteRoad(sched, "RoadA", stage:=2) : WriteRoad(sched, "RoadB")
