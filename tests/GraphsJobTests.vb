@@ -113,21 +113,16 @@ Public Class GraphsJobTests
     ' J29, J39: X d0s and Y E1 give one point per test; lane R (frmMain's lane 2) redraws only its
     ' five points instead of adding them to the ten shown
     <Fact> Public Sub DiagnosisScatterAndItsLaneView()
-        Dim sched = NewSchedule()
-        WriteRoad(sched, "RoadA")
-        Assert.Empty(StartTests.OnUi(Sub()
-                                         StartGated(sched)
-                                         InGraphs(Sub(g)
-                                                      Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
-                                                      Assert.Equal(D0s, Pts(g.tcDiag).x)
-                                                      Assert.All(Pts(g.tcDiag).y, Sub(v) Assert.Equal(300.0, v))
-                                                      Assert.Equal("R", menLane(2).Text)
-                                                      g._menLane_2.PerformClick()
-                                                      Dim odd = Enumerable.Range(0, 5).Select(Function(k) D0s(2 * k + 1)).ToArray()
-                                                      Assert.Equal(odd, Pts(g.tcDiag).x)
-                                                      Assert.Equal(odd, tcDiagData.Select(Function(p) Math.Round(p.X, 6)))
-                                                  End Sub)
-                                     End Sub))
+        InGraphsOfOne(Sub(g)
+                          Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                          Assert.Equal(D0s, Pts(g.tcDiag).x)
+                          Assert.All(Pts(g.tcDiag).y, Sub(v) Assert.Equal(300.0, v))
+                          Assert.Equal("R", menLane(2).Text)
+                          g._menLane_2.PerformClick()
+                          Dim odd = Enumerable.Range(0, 5).Select(Function(k) D0s(2 * k + 1)).ToArray()
+                          Assert.Equal(odd, Pts(g.tcDiag).x)
+                          Assert.Equal(odd, tcDiagData.Select(Function(p) Math.Round(p.X, 6)))
+                      End Sub)
     End Sub
 
     ' J37: Graph on tab 0 (.xlsx) and Data on tab 1 (.xls) write the chart points under a header row
@@ -215,22 +210,17 @@ Public Class GraphsJobTests
     ' J36: the first preset lists 13 variables twice (average, median), Dev variables included;
     ' Remove drops the chosen entry from the list and from the statistics
     <Fact> Public Sub StatisticsPresetListsAndRemoves()
-        Dim sched = NewSchedule()
-        WriteRoad(sched, "RoadA")
-        Assert.Empty(StartTests.OnUi(Sub()
-                                         StartGated(sched)
-                                         InGraphs(Sub(g)
-                                                      g.ssTabs.SelectedIndex = 4
-                                                      g.cbStatPreset.SelectedIndex = 0
-                                                      Assert.Equal(26, g.lstStats.Items.Count)
-                                                      Assert.Equal(26, statVariables.Count)
-                                                      Assert.Contains(g.lstStats.Items.Cast(Of String), Function(t) t.StartsWith(CStr(Excel.getVarParam(Excel.LUV_id("VSD"), "Title")) & " - "))
-                                                      g.lstStats.SelectedIndex = 25
-                                                      g.butStatRemove.PerformClick()
-                                                      Assert.Equal(25, g.lstStats.Items.Count)
-                                                      Assert.Equal(25, statPercentages.Count)
-                                                  End Sub)
-                                     End Sub))
+        InGraphsOfOne(Sub(g)
+                          g.ssTabs.SelectedIndex = 4
+                          g.cbStatPreset.SelectedIndex = 0
+                          Assert.Equal(26, g.lstStats.Items.Count)
+                          Assert.Equal(26, statVariables.Count)
+                          Assert.Contains(g.lstStats.Items.Cast(Of String), Function(t) t.StartsWith(CStr(Excel.getVarParam(Excel.LUV_id("VSD"), "Title")) & " - "))
+                          g.lstStats.SelectedIndex = 25
+                          g.butStatRemove.PerformClick()
+                          Assert.Equal(25, g.lstStats.Items.Count)
+                          Assert.Equal(25, statPercentages.Count)
+                      End Sub)
     End Sub
 
     ''' <summary>Raises a protected Control event method (a click on a check box, a mouse event on a chart).</summary>
@@ -248,26 +238,17 @@ Public Class GraphsJobTests
     ' under Mono) makes tab 0's axis logarithmic from 10^Int(log 0.44) to 10^(Int(log 0.97) + 1),
     ' and draws both scheduled roads on tab 1 (ten points each)
     <Fact> Public Sub LogScaleAndNetworkFollowAClick()
-        Dim sched = NewSchedule()
-        WriteRoad(sched, "RoadA") : WriteRoad(sched, "RoadB")
-        Assert.Empty(StartTests.OnUi(Sub()
-                                         StartGated(sched)
-                                         With Forms.frmSchedule
-                                             .listSched.SelectedNode = .listSched.Nodes(0)
-                                             .ListSched_DoubleClick(.listSched, EventArgs.Empty)
-                                         End With
-                                         InGraphs(Sub(g)
-                                                      Pick(g, 0, Excel_LUV.detailLUV.d0s)
-                                                      g._butHideParams_0.PerformClick()
-                                                      Raise(g.chkLogScale, "OnClick", EventArgs.Empty)
-                                                      Assert.True(g.tcCum.Axes.Bottom.Logarithmic)
-                                                      Assert.Equal({0.1, 1.0}, {Math.Round(g.tcCum.Axes.Bottom.Minimum, 9), Math.Round(g.tcCum.Axes.Bottom.Maximum, 9)})
-                                                      Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
-                                                      Raise(g.chkNetwork, "OnClick", EventArgs.Empty)
-                                                      Assert.Equal(D0s.Concat(D0s), Pts(g.tcDiag).x)
-                                                      Assert.Equal(10, tcDiagData.Where(Function(p) p.Label.StartsWith("Road Name: RoadB")).Count())
-                                                  End Sub)
-                                     End Sub))
+        InGraphsOfTwo(Sub(g)
+                          Pick(g, 0, Excel_LUV.detailLUV.d0s)
+                          g._butHideParams_0.PerformClick()
+                          Raise(g.chkLogScale, "OnClick", EventArgs.Empty)
+                          Assert.True(g.tcCum.Axes.Bottom.Logarithmic)
+                          Assert.Equal({0.1, 1.0}, {Math.Round(g.tcCum.Axes.Bottom.Minimum, 9), Math.Round(g.tcCum.Axes.Bottom.Maximum, 9)})
+                          Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                          Raise(g.chkNetwork, "OnClick", EventArgs.Empty)
+                          Assert.Equal(D0s.Concat(D0s), Pts(g.tcDiag).x)
+                          Assert.Equal(10, tcDiagData.Where(Function(p) p.Label.StartsWith("Road Name: RoadB")).Count())
+                      End Sub)
     End Sub
 
     ' J32, J31: Y d0s over X chainage; the read-out names the one point under the cursor;
@@ -275,43 +256,38 @@ Public Class GraphsJobTests
     ' a drag over 0.05-0.85 km by d0s 0.5-0.8 gives the cumulative plot of its three values and BACK restores the
     ' axes; Zoom to Selection sets the axes to a dragged rectangle
     <Fact> Public Sub ReadOutCustomLinesAndRegionSelection()
-        Dim sched = NewSchedule()
-        WriteRoad(sched, "RoadA")
-        Assert.Empty(StartTests.OnUi(Sub()
-                                         StartGated(sched)
-                                         InGraphs(Sub(g)
-                                                      Dim c = g.tcDiag
-                                                      Pick(g, 1, Excel_LUV.detailLUV.location) : Pick(g, 2, Excel_LUV.detailLUV.d0s)
-                                                      g.menShowMouse.PerformClick()
-                                                      Raise(c, "OnMouseMove", At(c, 0.4, 0.7))
-                                                      Assert.Contains("Chainage: .400" & vbNewLine & g._txtOptions_1.Text & ": 0.4" & vbNewLine & "D0s: 0.7" & vbNewLine, g.txtMouseover.Text)
-                                                      Assert.Single(Split(g.txtMouseover.Text, "Road Name:").Skip(1))
-                                                      g.menShowCustom.PerformClick()
-                                                      g.txtCustom.Text = "<A>" & vbNewLine & "0.3" & vbTab & "0.5" & vbNewLine & "0.4,0.6" & vbNewLine
-                                                      g.butCustomUpdate.PerformClick()
-                                                      Assert.Equal({0.3, 0.4}, Pts(c, 4).x)
-                                                      Raise(c, "OnMouseMove", At(c, 0.5, 0.7))
-                                                      Raise(c, "OnMouseDown", At(c, 0.5, 0.7))
-                                                      Assert.Equal(3, getCoords(g).Count)
-                                                      g.butCustomDelete.PerformClick()
-                                                      Assert.Equal({0.5F, 0.6F}, getCoords(g).Select(Function(p) p.Y))
-                                                      g.menShowCustom.PerformClick()
-                                                      Dim axes = {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum}
-                                                      Drag(c, At(c, 0.05, 0.8), At(c, 0.85, 0.5))
-                                                      g.rmbMenu.Close()
-                                                      g.rmbCumDist.PerformClick()
-                                                      Assert.Equal({0.55, 0.66, 0.7}, Pts(c, 1).x)
-                                                      Assert.Equal({0.0, 50, 100}, Pts(c, 1).y)
-                                                      g.butRefresh.PerformClick()
-                                                      Assert.Equal(axes, {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum})
-                                                      Dim a = At(c, 0.2, 0.9), z = At(c, 0.6, 0.6)
-                                                      Dim want = {c.Axes.Bottom.CalcPosPoint(a.X), c.Axes.Bottom.CalcPosPoint(z.X), c.Axes.Left.CalcPosPoint(z.Y), c.Axes.Left.CalcPosPoint(a.Y)}
-                                                      Drag(c, a, z)
-                                                      g.rmbMenu.Close()
-                                                      g.rmbZoomSel.PerformClick()
-                                                      Assert.Equal(want.Select(Function(v) Math.Round(v, 5)), {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum}.Select(Function(v) Math.Round(v, 5)))
-                                                  End Sub)
-                                     End Sub))
+        InGraphsOfOne(Sub(g)
+                          Dim c = g.tcDiag
+                          Pick(g, 1, Excel_LUV.detailLUV.location) : Pick(g, 2, Excel_LUV.detailLUV.d0s)
+                          g.menShowMouse.PerformClick()
+                          Raise(c, "OnMouseMove", At(c, 0.4, 0.7))
+                          Assert.Contains("Chainage: .400" & vbNewLine & g._txtOptions_1.Text & ": 0.4" & vbNewLine & "D0s: 0.7" & vbNewLine, g.txtMouseover.Text)
+                          Assert.Single(Split(g.txtMouseover.Text, "Road Name:").Skip(1))
+                          g.menShowCustom.PerformClick()
+                          g.txtCustom.Text = "<A>" & vbNewLine & "0.3" & vbTab & "0.5" & vbNewLine & "0.4,0.6" & vbNewLine
+                          g.butCustomUpdate.PerformClick()
+                          Assert.Equal({0.3, 0.4}, Pts(c, 4).x)
+                          Raise(c, "OnMouseMove", At(c, 0.5, 0.7))
+                          Raise(c, "OnMouseDown", At(c, 0.5, 0.7))
+                          Assert.Equal(3, getCoords(g).Count)
+                          g.butCustomDelete.PerformClick()
+                          Assert.Equal({0.5F, 0.6F}, getCoords(g).Select(Function(p) p.Y))
+                          g.menShowCustom.PerformClick()
+                          Dim axes = {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum}
+                          Drag(c, At(c, 0.05, 0.8), At(c, 0.85, 0.5))
+                          g.rmbMenu.Close()
+                          g.rmbCumDist.PerformClick()
+                          Assert.Equal({0.55, 0.66, 0.7}, Pts(c, 1).x)
+                          Assert.Equal({0.0, 50, 100}, Pts(c, 1).y)
+                          g.butRefresh.PerformClick()
+                          Assert.Equal(axes, {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum})
+                          Dim a = At(c, 0.2, 0.9), z = At(c, 0.6, 0.6)
+                          Dim want = {c.Axes.Bottom.CalcPosPoint(a.X), c.Axes.Bottom.CalcPosPoint(z.X), c.Axes.Left.CalcPosPoint(z.Y), c.Axes.Left.CalcPosPoint(a.Y)}
+                          Drag(c, a, z)
+                          g.rmbMenu.Close()
+                          g.rmbZoomSel.PerformClick()
+                          Assert.Equal(want.Select(Function(v) Math.Round(v, 5)), {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum}.Select(Function(v) Math.Round(v, 5)))
+                      End Sub)
     End Sub
 
     Private Shared Function getCoords(g As frmGraphs) As List(Of Drawing.PointF)
@@ -325,30 +301,25 @@ Public Class GraphsJobTests
     ' J33: on tab 2, Normalise divides by the 50 % value so that
     ' point reads 1; Mouseover Variables keeps the parameter double-clicked in frmGraphsParam (mended)
     <Fact> Public Sub NetworkTabOptions()
-        Dim sched = NewSchedule()
-        WriteRoad(sched, "RoadA")
-        Assert.Empty(StartTests.OnUi(Sub()
-                                         StartGated(sched)
-                                         InGraphs(Sub(g)
-                                                      Pick(g, 3, Excel_LUV.detailLUV.d0s)
-                                                      Dim s = g.tcTotal.Series(0), k = Enumerable.Range(0, s.YValues.Count).First(Function(i) s.YValues(i) = 50)
-                                                      Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
-                                                      Assert.Equal(1.0, s.XValues(k))
-                                                      Assert.EndsWith(" - Normalised", g.tcTotal.Axes.Bottom.Title.Caption)
-                                                      Using t As New Timer With {.Interval = 100}
-                                                          AddHandler t.Tick, Sub()
-                                                                                 t.Stop()
-                                                                                 Dim p = Forms.frmGraphsParam, tv = p.tvOptions
-                                                                                 tv.SelectedNode = tv.Nodes.Find("_" & Excel_LUV.detailLUV.E1, True)(0)
-                                                                                 Raise(tv, "OnDoubleClick", EventArgs.Empty)
-                                                                                 p.butDone.PerformClick()
-                                                                             End Sub
-                                                          t.Start()
-                                                          Raise(g.chkTotalMouseover, "OnClick", EventArgs.Empty)
-                                                      End Using
-                                                      Assert.Equal({"E1"}, mouseoverVariables.Select(Function(m) m.title))
-                                                  End Sub)
-                                     End Sub))
+        InGraphsOfOne(Sub(g)
+                          Pick(g, 3, Excel_LUV.detailLUV.d0s)
+                          Dim s = g.tcTotal.Series(0), k = Enumerable.Range(0, s.YValues.Count).First(Function(i) s.YValues(i) = 50)
+                          Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
+                          Assert.Equal(1.0, s.XValues(k))
+                          Assert.EndsWith(" - Normalised", g.tcTotal.Axes.Bottom.Title.Caption)
+                          Using t As New Timer With {.Interval = 100}
+                              AddHandler t.Tick, Sub()
+                                                     t.Stop()
+                                                     Dim p = Forms.frmGraphsParam, tv = p.tvOptions
+                                                     tv.SelectedNode = tv.Nodes.Find("_" & Excel_LUV.detailLUV.E1, True)(0)
+                                                     Raise(tv, "OnDoubleClick", EventArgs.Empty)
+                                                     p.butDone.PerformClick()
+                                                 End Sub
+                              t.Start()
+                              Raise(g.chkTotalMouseover, "OnClick", EventArgs.Empty)
+                          End Using
+                          Assert.Equal({"E1"}, mouseoverVariables.Select(Function(m) m.title))
+                      End Sub)
     End Sub
 
     ' J38: a "<name>" block of prevSettings.cfg whose first line is ssTabs:1 is offered in the
@@ -386,30 +357,25 @@ Public Class GraphsJobTests
     ' (949 * 0.5^(-1/5.77) = 1070.13) = 0.859; Nf 2,000,000: 919.48 * 4^(-1/4.35) = 669, / (949 *
     ' 2^(-1/5.77) = 841.58) = 0.795 < 1, so ratio 1 and strain 841.58 -> 842
     <Fact> Public Sub WizardAndTestpitResidualLife()
-        Dim sched = NewSchedule()
-        WriteRoad(sched, "RoadA")
-        Assert.Empty(StartTests.OnUi(Sub()
-                                         StartGated(sched)
-                                         InGraphs(Sub(g)
-                                                      g.ssTabs.SelectedIndex = 3
-                                                      g.butWizard.PerformClick()
-                                                      For Each o In {g._optResA_1, g._optResB_1, g._optResC_0, g._optResD_1, g._optResE_1, g._optResF_0}
-                                                          o.Checked = True
-                                                      Next
-                                                      Assert.Equal("The best method for you is GMP Precedent - Post FWD Only", g.txtResult.Text)
-                                                      Assert.Equal(1, g.cbResOption.SelectedIndex)
-                                                      Assert.StartsWith("GMP PRECEDENT", g.lblRationale.Text)
-                                                      g.ssRes.SelectedIndex = 1
-                                                      Type(g.txtResNoPreCBR, "10") : Type(g.txtResNoPreDepth, "264")
-                                                      Assert.Equal("1200000", g.txtResNoPreNa.Text)
-                                                      g.txtResNoPreNp.Text = "500000" : g.txtResNoPreNf.Text = "2000000"
-                                                      Assert.Equal({"500000", "2000000"}, {g.txtResNp.Text, g.txtResNf.Text})
-                                                      Assert.Equal({"0.859", "1", "919"}, {g.txtResNoPreNpRatio.Text, g.txtResNoPreNfRatio.Text, g.txtResPreStr.Text})
-                                                      Assert.Equal("Implied critical subgrade strain is 842 microstrain", g.lblResNoPre.Text)
-                                                      Dim nf = Pts(g.tcResNoPre, g.tcResNoPre.SeriesCount - 1)
-                                                      Assert.Equal({2000000.0, 841.58}, {nf.x(0), Math.Round(nf.y(0), 2)})
-                                                  End Sub)
-                                     End Sub))
+        InGraphsOfOne(Sub(g)
+                          g.ssTabs.SelectedIndex = 3
+                          g.butWizard.PerformClick()
+                          For Each o In {g._optResA_1, g._optResB_1, g._optResC_0, g._optResD_1, g._optResE_1, g._optResF_0}
+                              o.Checked = True
+                          Next
+                          Assert.Equal("The best method for you is GMP Precedent - Post FWD Only", g.txtResult.Text)
+                          Assert.Equal(1, g.cbResOption.SelectedIndex)
+                          Assert.StartsWith("GMP PRECEDENT", g.lblRationale.Text)
+                          g.ssRes.SelectedIndex = 1
+                          Type(g.txtResNoPreCBR, "10") : Type(g.txtResNoPreDepth, "264")
+                          Assert.Equal("1200000", g.txtResNoPreNa.Text)
+                          g.txtResNoPreNp.Text = "500000" : g.txtResNoPreNf.Text = "2000000"
+                          Assert.Equal({"500000", "2000000"}, {g.txtResNp.Text, g.txtResNf.Text})
+                          Assert.Equal({"0.859", "1", "919"}, {g.txtResNoPreNpRatio.Text, g.txtResNoPreNfRatio.Text, g.txtResPreStr.Text})
+                          Assert.Equal("Implied critical subgrade strain is 842 microstrain", g.lblResNoPre.Text)
+                          Dim nf = Pts(g.tcResNoPre, g.tcResNoPre.SeriesCount - 1)
+                          Assert.Equal({2000000.0, 841.58}, {nf.x(0), Math.Round(nf.y(0), 2)})
+                      End Sub)
     End Sub
     ''' <summary>Two fixture roads, the schedule opened on the first, then body in frmGraphs.</summary>
     Friend Shared Sub InGraphsOfTwo(body As Action(Of frmGraphs))
