@@ -6,12 +6,15 @@ Imports Common.lanneRio
 Partial Friend Class frmGraphsParam
 	Inherits System.Windows.Forms.Form
     Dim justChecked As Boolean
+    ''' <summary>Groups and their parameter nodes, in the order of the VB6 flat Nodes collection.</summary>
+    Private Function flatNodes() As List(Of TreeNode)
+        Return tvOptions.Nodes.Cast(Of TreeNode).SelectMany(Function(g) g.Nodes.Cast(Of TreeNode).Prepend(g)).ToList()
+    End Function
     Private Sub butClear_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butClear.Click
 
         Dim i As Integer
 
-        ' Groups and their parameter nodes, in the order of the VB6 flat Nodes collection.
-        Dim allNodes = tvOptions.Nodes.Cast(Of TreeNode).SelectMany(Function(g) g.Nodes.Cast(Of TreeNode).Prepend(g)).ToList()
+        Dim allNodes = flatNodes()
         For i = 0 To allNodes.Count - 1
             allNodes(i).NodeFont = VB6.FontChangeBold(allNodes(i).NodeFont, False)
         Next i
@@ -22,8 +25,7 @@ Partial Friend Class frmGraphsParam
         Dim nodeIndex As Integer
         Dim overVariable As mouseoverVariable
 
-        ' Groups and their parameter nodes, in the order of the VB6 flat Nodes collection.
-        Dim allNodes = tvOptions.Nodes.Cast(Of TreeNode).SelectMany(Function(g) g.Nodes.Cast(Of TreeNode).Prepend(g)).ToList()
+        Dim allNodes = flatNodes()
         For nodeIndex = 0 To allNodes.Count - 1
             If allNodes(nodeIndex).NodeFont.Bold = True Then
                 If VB.Left(allNodes(nodeIndex).Name, 1) <> "_" Then
