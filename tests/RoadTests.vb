@@ -141,6 +141,17 @@ Public Class RoadMathTests
         Assert.Equal(2023 + 73 / 365, Excel.calcPercentile(detailLUV.reading_date, 0.5), 9)
         Assert.Equal(0.0, Excel.calcPercentile(detailLUV.d0s, 0.5, 6, 5))  ' empty range
     End Sub
+
+    <Fact> Public Sub RppLifeAndCriticalLayerReachTheCaller()
+        LoadRoad(WriteRoad(NewSchedule()))                           ' n = 0 on the current row
+        Excel.currRec = 0
+        Dim cdf(5) As Double, life = 0.0, layer = 0
+        Dim rpp = New ELPRO_Curves().calcRPP(1000000.0, 25, {0, 300, 150, 80}, {0, 0.0005, 0, 0.0009}, {0, -0.0002, -0.0001, 0},
+                                             New Double(5) {}, 3, cdf, New Double(5) {}, life, layer, 0, 0, 500)
+        ' both outputs are scaled by the governing CDF; the critical layer is the one that governs
+        Assert.Equal(25 * rpp / 1000000.0, life, 9)
+        Assert.Equal(If(cdf(5) > cdf(1), 5, 1), layer)
+    End Sub
 End Class
 
 <Collection("Road")>

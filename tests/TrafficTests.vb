@@ -105,5 +105,11 @@ Public Class PercentileTests
         Dim t = Table(10, 40, 20, 50, 30), col = 0, s = 0, e = 4, idx = 0
         Assert.Equal(30.0, Excel.calcPercentile(col, 0.5, s, e, idx, t))
         Assert.Equal(4, idx)                                        ' row holding 30
+        ' dates in one year: the median (1 May) is matched as a fraction of the year, at row 4
+        Dim d As New DataTable()
+        d.Columns.Add("v", GetType(Date))
+        For Each m In {3, 1, 11, 7, 5} : d.Rows.Add(New Date(2021, m, 1)) : Next
+        Excel.calcPercentile(col, 0.5, s, e, idx, d)
+        Assert.Equal(4, idx)
     End Sub
 End Class

@@ -5,7 +5,7 @@
 ''' </summary>
 Public Class ELPRO_Curves
     'Function to calculate overlays using the RPP procedure from ELPRO
-    Function calcRPP(designTraffic As Double, DesignLife As Double, E() As Double, vStrain() As Double, hStrain() As Double, tShear() As Double, tLayers As Long, tCDF() As Double, tLDE() As Double, Optional lifeRPP As Double = 0, Optional criticalLayer As Integer = 0, Optional cementedModulus As Double = 0, Optional cementedStrain As Double = 0, Optional shearStrainFunctionSubgrade As Double = 0) As Double
+    Function calcRPP(designTraffic As Double, DesignLife As Double, E() As Double, vStrain() As Double, hStrain() As Double, tShear() As Double, tLayers As Long, tCDF() As Double, tLDE() As Double, Optional ByRef lifeRPP As Double = 0, Optional ByRef criticalLayer As Integer = 0, Optional cementedModulus As Double = 0, Optional cementedStrain As Double = 0, Optional shearStrainFunctionSubgrade As Double = 0) As Double
         ' Only indexes 1 (base) and 5 (subgrade) are used. tShear, tCDF and tLDE must therefore
         ' have at least six elements. E and vStrain are indexed by layer up to tLayers.
         Dim tMESA(5) As Object

@@ -948,8 +948,8 @@ Public Class Excel
             xDiff = 9.99E+99
             tIndex = 0
             For i = tStart To tEnd
-                If Math.Abs(TypeFunctions.date2Year(tDataTable.Rows(i)(tVariable)) - calcPercentile) < xDiff Then
-                    xDiff = Math.Abs(TypeFunctions.date2Year(tDataTable.Rows(i)(tVariable)) - calcPercentile)
+                If Math.Abs(TypeFunctions.date2Year(tDataTable.Rows(i)(tVariable), False) - calcPercentile) < xDiff Then
+                    xDiff = Math.Abs(TypeFunctions.date2Year(tDataTable.Rows(i)(tVariable), False) - calcPercentile)
                     tIndex = i
                     If xDiff = 0 Then Exit For
                 End If
