@@ -402,7 +402,7 @@ Public Class GraphsJobTests
     End Sub
 
     ' J28: Chainage puts d0s at k/10 km; Histogram with bin 0.25 (Update) counts 0.44, 0.48 | 0.55-0.7 |
-    ' 0.83-0.97 as 2, 5, 3 at 0.375, 0.625, 0.875; Network adds RoadB's equal bars
+    ' 0.83-0.97 as 2, 5, 3 at 0.375, 0.625, 0.875, on a count axis from 0; Network adds RoadB's equal bars
     <Fact> Public Sub ChainageHistogramAndNetworkModes()
         InGraphsOfTwo(Sub(g)
                           Pick(g, 0, Excel_LUV.detailLUV.d0s)
@@ -418,6 +418,7 @@ Public Class GraphsJobTests
                           Assert.False(g.butBinUpdate.Enabled)
                           Assert.Equal({0.375, 0.625, 0.875}, Pts(g.tcCum).x)
                           Assert.Equal({2.0, 5, 3}, Pts(g.tcCum).y)
+                          Assert.Equal(0.0, g.tcCum.Axes.Left.Minimum)
                           Raise(g.chkNetworkCD, "OnClick", EventArgs.Empty)
                           Assert.Equal("Histograms - D0s", g.tcCum.Header.Text)
                           Assert.Equal(2, g.tcCum.SeriesCount)
@@ -506,6 +507,105 @@ Public Class GraphsJobTests
                           d.EndEdit()
                           Forms.frmFilter.Close()
                           Assert.Equal({1, 3, 6, 9}, Nulls(g.tcDiag.Series(0)))
+                      End Sub)
+    End Sub
+
+    ' J27: on a fresh form the first axis chosen leaves the chart empty, so E5 (a mouse-over variable)
+    ' as the second, X or Y, draws the chart instead of swapping values into points it has not got
+    <Fact> Public Sub MouseoverVariableChosenOnAnEmptyChart()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         For Each first In {1, 2}
+                                             InGraphs(Sub(g)
+                                                          Pick(g, first, Excel_LUV.detailLUV.E1) : Pick(g, 3 - first, Excel_LUV.detailLUV.E5)
+                                                          Dim p = Pts(g.tcDiag)
+                                                          Assert.Equal(If(first = 1, {300.0, 80}, {80.0, 300}), {p.x.Distinct().Single(), p.y.Distinct().Single()})
+                                                      End Sub)
+                                         Next
+                                     End Sub))
+    End Sub
+
+    ' J39: Back closes the form through its closing code (read-only mode restored) and leaves frmMain
+    ' usable, zoomed to 0.2-0.6 of the 0.9 km
+    <Fact> Public Sub BackReturnsToAUsableZoomedMain()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(Sub(g)
+                                                      minZ = 0.2 : maxZ = 0.6
+                                                      g.butOK.PerformClick()
+                                                  End Sub)
+                                         Assert.False(openAsReadOnly)
+                                         Assert.True(Forms.frmMain.Enabled And Forms.mdiMain.Enabled)
+                                         Assert.Equal("44.4%", Forms.frmMain._sbZoom.Text)
+                                     End Sub))
+    End Sub
+
+    ' J30: with Log X the 1:1 line rises geometrically from 1e-6 to the smaller axis maximum, 1
+    <Fact> Public Sub OneToOneLineOnALogAxis()
+        InGraphsOfOne(Sub(g)
+                          Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                          Raise(g.chkLogScaleX, "OnClick", EventArgs.Empty)
+                          Raise(g.chkLine, "OnClick", EventArgs.Empty)
+                          Dim p = Pts(g.tcDiag, 2)
+                          Assert.Equal({0.000001, 0.001, 1.0, 1.0}, {p.x(0), p.x(25), p.x.Max(), p.y.Max()})
+                      End Sub)
+    End Sub
+
+    ' J37: Data as .csv writes the workbook's rows, comma-separated: from Parameter Diag. the header
+    ' and a line per point, from Network Data the header and the 101 composite percentiles
+    <Fact> Public Sub ExportDataAsCsv()
+        Dim sched = NewSchedule(), diag = Path.Combine(sched, "diag.csv"), net = Path.Combine(sched, "net.csv")
+        WriteRoad(sched, "RoadA")
+        Dim shown = StartTests.OnUi(Sub()
+                                        StartGated(sched)
+                                        InGraphs(Sub(g)
+                                                     Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                                                     SaveTo(Sub() g.butExportData.PerformClick(), diag)
+                                                     Pick(g, 3, Excel_LUV.detailLUV.d0s)
+                                                     SaveTo(Sub() g.butExportData.PerformClick(), net)
+                                                 End Sub)
+                                    End Sub)
+        Assert.Equal(2, shown.Count)
+        Dim d = File.ReadAllLines(diag), n = File.ReadAllLines(net)
+        Assert.Equal("Road Name,D0s,E1,Std Design MESA,E5,Subgrade Nonlinearity n", d(0))
+        Assert.Equal(D0s.OrderBy(Function(v) v), d.Skip(1).Select(Function(r) CDbl(r.Split(","c)(1))).OrderBy(Function(v) v))
+        Assert.All(d.Skip(1), Sub(r) Assert.EndsWith(",300,0,80,0", r))
+        Assert.Equal({"Road Name,D0s,Percentile,,,", "Composite Plot,0.44,0,,,"}, n.Take(2))
+        Assert.Equal(102, n.Length)
+    End Sub
+
+    ' J40: E5 (80 at every point), the second of the three mouse-over rows, enabled with minimum 100
+    ' greys all ten points though the row after it stays off
+    <Fact> Public Sub DataFilterGreysFromAnEarlierRow()
+        InGraphsOfOne(Sub(g)
+                          Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                          g.menDataFilter.PerformClick()
+                          Dim d = Forms.frmFilter.dgMOVar
+                          d.CurrentCell = d.Rows(1).Cells(3)
+                          d.BeginEdit(True)
+                          d.EditingControl.Text = "100"
+                          d.EndEdit()
+                          Forms.frmFilter.Close()
+                          Assert.Equal("0 points shown out of 10 (0%)", g.ToolTip1.GetToolTip(g.lblFilter))
+                      End Sub)
+    End Sub
+
+    ' J33: Histogram on Network Data bins RoadA's ten d0s: the bin of 10 set on ticking holds all ten
+    ' at 5; bin 0.2 from Round(0.48 / 0.2) * 0.2 = 0.4 counts 4, 3, 3 at 0.5, 0.7, 0.9 and replaces it
+    <Fact> Public Sub NetworkHistogram()
+        InGraphsOfOne(Sub(g)
+                          Pick(g, 3, Excel_LUV.detailLUV.d0s)
+                          Raise(g.chkHistogram, "OnClick", EventArgs.Empty)
+                          Dim bars = Function() Pts(g.tcTotal, g.tcTotal.SeriesCount - 1)
+                          Assert.Equal({5.0, 10}, {bars().x.Single(), bars().y.Single()})
+                          g.txtNetBin.Text = "0.2"
+                          Assert.Equal({0.5, 0.7, 0.9}, bars().x)
+                          Assert.Equal({4.0, 3, 3}, bars().y)
+                          Assert.Equal(3, g.tcTotal.SeriesCount)
                       End Sub)
     End Sub
 End Class

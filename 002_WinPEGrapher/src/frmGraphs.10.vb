@@ -291,6 +291,8 @@ Partial Friend Class frmGraphs
             Next variableTChart
             If abortNetwork Then Exit For
         Next currentFile
+        ' The network values of the first variable are what the histogram (txtNetBin) bins.
+        cumCompData = tpArray(0)
 
         inFileBase = currFileBase
 

@@ -499,9 +499,8 @@ Partial Friend Class frmGraphs
         ' A bin size of zero is ignored, which also avoids dividing by zero below.
         If binSize = 0 Then Exit Sub
 
-        ' The last series of tcTotal is taken to be the histogram and is replaced.
-        barSeries = CType(tcTotal.Series(tcTotal.SeriesCount - 1), Styles.Bar)
-        barSeries.Dispose()
+        ' The last series of tcTotal, once it is the histogram, is replaced.
+        If TypeOf tcTotal.Series(tcTotal.SeriesCount - 1) Is Styles.Bar Then tcTotal.Series(tcTotal.SeriesCount - 1).Dispose()
 
         'Add a new series
         barSeries = New Styles.Bar(tcTotal.Chart)
@@ -516,7 +515,7 @@ Partial Friend Class frmGraphs
 
         Dim bins As Short = 0
 
-        For i = 0 To cumCurrData.Count - 1
+        For i = 0 To cumCompData.Count - 1
 
             If cumCompData(i) < maxval Then
                 currentChecking = currentChecking + 1
@@ -533,6 +532,8 @@ Partial Friend Class frmGraphs
                 i = i - 1
             End If
         Next i
+        ' The end of the data closes the last bin.
+        barSeries.Add(minval + binSize / 2, currentChecking, CStr(minval) & " - " & CStr(maxval), getColour(vbEDBlue))
 
     End Sub
 

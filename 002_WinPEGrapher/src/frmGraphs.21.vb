@@ -111,6 +111,8 @@ Partial Friend Class frmGraphs
             End If
             m = yMax
             For j = 0 To Chart.SeriesCount - 1
+                ' Bars (histogram counts) rise from 0, so the axis starts there at the highest.
+                If TypeOf Chart.Series(j) Is Styles.Bar Then yMin = Math.Min(yMin, 0)
                 For k = 0 To Chart.Series(j).YValues.Count - 1
                     yMouse = Chart.Series(j).YValues.Value(k)
                     If yMouse > 0 Then m = Math.Min(m, yMouse)

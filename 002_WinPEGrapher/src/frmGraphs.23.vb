@@ -347,7 +347,8 @@ Partial Friend Class frmGraphs
                             pointColour = -1
                         End If
                     End If
-                Else
+                ElseIf pointColour <> -1 Then
+                    ' A row that is not enabled keeps the grey an earlier enabled row gave.
                     pointColour = tcDiagData(i).Colour
                 End If
             Next

@@ -25,7 +25,6 @@ Partial Friend Class frmGraphs
     ''' passed back to the caller.
     ''' </summary>
     Public Sub ExportData(ByRef teeChartName As TChart, ByRef outputFileName As String, ByRef exportGraph As Boolean, Optional ByRef chartName As String = "")
-        Dim numVariables As Short
         ' Later DoEvents calls let the form handle input mid-export, so these controls stay
         ' disabled until the end.
         butSwitchAxes.Enabled = False
@@ -720,18 +719,12 @@ Partial Friend Class frmGraphs
 
         Else
             FileOpen(1, outputFileName, OpenMode.Output)
-            PrintLine(1, "Network Data Comparisons - " & selectedVariableNames(3)(0))
 
-            For i As Integer = 0 To totalPoints
-                Dim newDataRow As String = ""
-                For j As Integer = 0 To (numVariables * 2) - 1
-                    Dim entryFirst As String
-                    If (i > (dataResults(1, 2 * Int((j + 1) / 2)) + 1)) Then
-                        entryFirst = ","
-                    Else
-                        entryFirst = dataResults(i, j) & ","
-                    End If
-                    newDataRow += entryFirst
+            ' The same header row and data rows as the workbook's data sheet, one line each.
+            For i As Integer = 0 To actualPlottedYValues
+                Dim newDataRow As String = dataResults(i, 0)
+                For j As Integer = 1 To 2 + mouseoverVariables.Count()
+                    newDataRow += "," & dataResults(i, j)
                 Next
 
                 PrintLine(1, newDataRow)

@@ -43,8 +43,9 @@ Partial Friend Class frmGraphs
             ' The chart is rebuilt only when something was chosen and madeChanges is set.
             If selectedVariableNames(Index).Count > 0 And madeChanges = True Then
                 ' If the newly chosen X variable is already a mouseover variable, its values are
-                ' swapped with the X values in place instead of rebuilding the chart.
-                If Index = 1 Then
+                ' swapped with the X values in place instead of rebuilding the chart, once the
+                ' chart has its points.
+                If Index = 1 And tcDiag.SeriesCount > 0 Then
                     For j = 0 To mouseoverVariables.Count - 1
                         If selectedVariableNames(1)(0) = mouseoverVariables(j).title Then
                             pointSeries = tcDiag.Series(0)
@@ -74,7 +75,7 @@ Partial Friend Class frmGraphs
                             Exit For
                         End If
                     Next j
-                ElseIf Index = 2 Then
+                ElseIf Index = 2 And tcDiag.SeriesCount > 0 Then
                     For j = 0 To mouseoverVariables.Count - 1
                         If selectedVariableNames(2)(0) = mouseoverVariables(j).title Then
                             pointSeries = tcDiag.Series(0)
@@ -289,8 +290,9 @@ Partial Friend Class frmGraphs
     End Sub
 
     Public Sub butOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butOK.Click
-        ' The form is disposed before the main window is zoomed to minZ and maxZ.
-        Me.Dispose()
+        ' The form is closed (its closing code runs) before the main window is zoomed to minZ and
+        ' maxZ.
+        Me.Close()
         frmMain.zoomGraphs(minZ, maxZ)
     End Sub
 

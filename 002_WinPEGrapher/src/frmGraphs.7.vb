@@ -354,12 +354,13 @@ Partial Friend Class frmGraphs
                     ' In the log case the step grows geometrically between log10(min) and
                     ' log10(max) rather than linearly.
                     inc = 10 ^ (i * (Math.Log10(max) - Math.Log10(min)) / 50)
+                    lineSeries.Add(min * inc, min * inc, "min45", getColour(vbERed))
                 Else
                     ' In the linear case, min 0 and max 100 gives inc = 2i, so the points run 0,
                     ' 2, ..., 98 and then 100.
                     inc = i * (max - min) / 50
+                    lineSeries.Add(min + inc, min + inc, "min45", getColour(vbERed))
                 End If
-                lineSeries.Add(min + inc, min + inc, "min45", getColour(vbERed))
             Next i
             lineSeries.Add(max, max, "max45", getColour(vbERed))
             lineSeries.Visible = True
