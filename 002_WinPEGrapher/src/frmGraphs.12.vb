@@ -282,6 +282,8 @@ Partial Friend Class frmGraphs
         Dim fName As String
         Dim rPosition As Double
         fName = FileBase + "_Detail.xls"
+        ' Each call refills the list, so a missing file leaves it empty.
+        cumCompData.Clear()
         If System.IO.File.Exists(fName) = False Then
             MsgBox("File not found")
             Exit Function

@@ -47,8 +47,8 @@ Partial Friend Class frmGraphs
 			checkVal = 6
 		End If
 		
-		' Each recommendation selects option index checkVal - 1. Case 0 clears the selection with
-		' -1.
+		' Each recommendation selects option index checkVal - 1, but case 6 (Simplified Deflection)
+		' names item 4 as case 5 does. Case 0 clears the selection with -1.
 		Select Case checkVal
 			Case 0
 				txtResult.Text = "More information is required before the expected life can be determined."
@@ -71,7 +71,7 @@ Partial Friend Class frmGraphs
 				cbResOption.SelectedIndex = 4
 			Case 6
 				txtResult.Text = "The best method for you is Austroads Simplified Deflection"
-				cbResOption.SelectedIndex = 5
+				cbResOption.SelectedIndex = 4
 		End Select
 		
 	End Sub
@@ -175,10 +175,11 @@ Partial Friend Class frmGraphs
 		
 		' Position of the percentile in the sorted strains, interpolated linearly between
 		' neighbours using the fractional part. E.g. 11 values at the 50th percentile give 0.5 *
-		' 10 + 1 = 6, so both neighbours are index 6 and 7 with fraction 0.
+		' 10 + 1 = 6, so both neighbours are positions 6 and 7 (list indexes 5 and 6) with
+		' fraction 0.
 		LUVFactor = currX / 100 * (cumCompData.Count - 1) + 1
-		upperLimit = cumCompData(Math.Max(Math.Min(Int(LUVFactor) + 1, cumCompData.Count), 1))
-		lowerLimit = cumCompData(Math.Max(Math.Min(Int(LUVFactor), cumCompData.Count), 1))
+		upperLimit = cumCompData(Math.Max(Math.Min(Int(LUVFactor) + 1, cumCompData.Count), 1) - 1)
+		lowerLimit = cumCompData(Math.Max(Math.Min(Int(LUVFactor), cumCompData.Count), 1) - 1)
 		
 		subgradeStrain = lowerLimit + (upperLimit - lowerLimit) * (LUVFactor - Int(LUVFactor))
 		lineSeries = New Steema.TeeChart.Styles.Line(tcResPre.Chart)
@@ -300,6 +301,8 @@ Partial Friend Class frmGraphs
 			MsgBox("This subroutine needs to be updated.")
         End If
 
+        ' The strains replace whatever an earlier getParam left in the list.
+        cumCompData.Clear()
         For currRec = 0 To tempDetail.Rows.Count - 1
             LUVFactor = tempDetail.Rows(currRec)(detailLUV.location)
             'calculate thickness

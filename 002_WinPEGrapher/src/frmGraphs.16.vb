@@ -147,8 +147,10 @@ Partial Friend Class frmGraphs
         ReDim sortDeflMESA(Excel.numPoints)
 
         getParam(fileResPost, Excel_LUV.detailLUV.d0s, 50, 1, True)
+        ' Without a post-rehab file there is nothing to draw.
+        If cumCompData.Count = 0 Then Exit Sub
 
-        For i = 0 To cumCurrData.Count - 1
+        For i = 0 To cumCompData.Count - 1
             ' Divide by the factor before the inverse lookup to undo the scaling applied to the
             ' plotted Fig 10.3 curve.
             sortDeflMESA(i) = ELPRO_Curves.AustFig103Inv(cumCompData(i) / deflFactor, surfaceIndex)
@@ -157,7 +159,7 @@ Partial Friend Class frmGraphs
         If surface103 Then
             getParam(fileResPost, Excel_LUV.detailLUV.curvature, 50, 1, True)
 
-            For i = 0 To cumCurrData.Count - 1
+            For i = 0 To cumCompData.Count - 1
                 ' Keep the lower of the deflection and curvature traffic, so whichever criterion
                 ' is stricter governs each point.
                 sortDeflMESA(i) = Math.Min(sortDeflMESA(i), ELPRO_Curves.AustFig104Inv(cumCompData(i) / curvFactor))
@@ -173,7 +175,7 @@ Partial Friend Class frmGraphs
         devLength = cumCompData(1) * 1000000
         k = devLength
 
-        For i = 0 To cumCurrData.Count - 1
+        For i = 0 To cumCompData.Count - 1
 
             ' normalise the deflMESA value by the design ESA
             sortDeflMESA(i) = sortDeflMESA(i) / (cumCompData(i) * 1000000)

@@ -33,6 +33,11 @@ Partial Friend Class frmGraphs
         updateResPre()
     End Sub
 
+    Private Sub vsSections_Scroll(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ScrollEventArgs) Handles vsSections.Scroll
+        ' The spin's value goes into the box, whose TextChanged redraws.
+        txtSections.Text = CStr(eventArgs.NewValue)
+    End Sub
+
     Private Sub txtSuppSc_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtSuppSc.TextChanged
         If noUpdate Then Exit Sub
         ' Val gives 0 for empty or non-numeric text, so those values are ignored. Sc is also a

@@ -193,8 +193,8 @@ Partial Friend Class frmGraphs
     End Sub
 
     Private Sub butMaximise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _butMaximise_0.Click, _butMaximise_1.Click, _butMaximise_2.Click
-        ' Width is the layout state. At 981 the side panels are closed to 673 first. At 673 the
-        ' form is maximised, and any other width is restored to 673 by 780.
+        ' Width is the layout state. At 981 the side panels are closed to 673 first. Short of the
+        ' screen's width the form is maximised, and at that width it is restored to 673 by 780.
         If Width = 981 Then
             menShowMouse.Text = Replace(menShowMouse.Text, "Hide", "Show")
             menShowCustom.Text = Replace(menShowCustom.Text, "Hide", "Show")
@@ -203,8 +203,9 @@ Partial Friend Class frmGraphs
             txtCustom.Visible = False
             frmCustom.Visible = False
         End If
-        ' After the check above, a width of 673 means maximise and anything else means restore.
-        Dim maximise As Boolean = Width = 673
+        ' After the check above, any width but the screen's means maximise (the first width
+        ' follows the form's scaling), and the screen's means restore.
+        Dim maximise As Boolean = Width <> Screen.PrimaryScreen.WorkingArea.Width
         If maximise Then
             Location = Screen.PrimaryScreen.WorkingArea.Location
             Size = Screen.PrimaryScreen.WorkingArea.Size
@@ -345,6 +346,14 @@ Partial Friend Class frmGraphs
         Loop
         FileClose(1)
         importOptions("c:\Temp\graphOptions.cfg")
+    End Sub
+
+    Private Sub STLGraphsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles STLGraphsToolStripMenuItem.Click
+        ' The STL graphs are the Parameter Diag. preset of that name, drawn as its own button
+        ' draws it (the preset's ssTabs line brings up the tab).
+        If Not _cbPrevSettings_1.Items.Contains("STL Overlay and LDEs") Then Exit Sub
+        _cbPrevSettings_1.SelectedItem = "STL Overlay and LDEs"
+        butPrevSettings_Click(_butPrevSettings_1, eventArgs)
     End Sub
 
     Private Sub butAddSettings_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _butAddSettings_0.Click, _butAddSettings_1.Click, _butAddSettings_2.Click

@@ -158,11 +158,13 @@ Partial Friend Class frmGraphs
 
         If Index = 0 Then
             currResultsFile = currFileBase
+            fileResPre = currResultsFile
             ' The box shows only the last directory, and the tooltip keeps the full path.
             txtResPre.Text = ".." & lastNDirs(currResultsFile, 1)
             ToolTip1.SetToolTip(txtResPre, currResultsFile)
         Else
             currResultsFile = currFileBase
+            fileResPost = currResultsFile
             txtResPost.Text = ".." & lastNDirs(currResultsFile, 1)
             ToolTip1.SetToolTip(txtResPost, currResultsFile)
         End If
@@ -262,10 +264,12 @@ Partial Friend Class frmGraphs
             ' "_Detail.xls" is 11 characters, so this keeps the base path that the detail file
             ' name is built on.
             newText1 = Strings.Left(newText & newSub, Len(newText & newSub) - 11)
+            fileResPre = newText1
             txtResPre.Text = ".." & lastNDirs(newText1, 1)
             ToolTip1.SetToolTip(txtResPre, newText1)
         Else
             newText1 = Strings.Left(newText & newSub, Len(newText & newSub) - 11)
+            fileResPost = newText1
             txtResPost.Text = ".." & lastNDirs(newText1, 1)
             ToolTip1.SetToolTip(txtResPost, newText1)
         End If

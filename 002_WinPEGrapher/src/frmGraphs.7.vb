@@ -373,6 +373,27 @@ Partial Friend Class frmGraphs
     End Sub
 
     ''' <summary>
+    ''' As Lines copies the points of series 0 into series 1, the hidden line series createGraph
+    ''' adds, and shows that line in place of the points; cleared, the points come back.
+    ''' </summary>
+    Private Sub chkLinesDiag_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkLinesDiag.CheckedChanged
+        Dim i As Integer
+
+        If noUpdate Or tcDiag.SeriesCount < 2 Then Exit Sub
+        lineSeries = tcDiag.Series(1)
+        lineSeries.Clear()
+        If chkLinesDiag.Checked Then
+            For i = 0 To tcDiag.Series(0).XValues.Count - 1
+                ' Points hidden by filteredPoint are left out, as in the quick cumulative plot.
+                If Not filteredPoint(i, 0) Then lineSeries.Add(tcDiag.Series(0).XValues(i), tcDiag.Series(0).YValues(i), tcDiag.Series(0).Labels(i), tcDiag.Series(0)(i).Color)
+            Next i
+        End If
+        tcDiag.Series(0).Visible = Not chkLinesDiag.Checked
+        lineSeries.Visible = chkLinesDiag.Checked
+        tcDiag.Refresh()
+    End Sub
+
+    ''' <summary>
     ''' While noUpdate is set, only the axis flag follows the checkbox and tidyAxes is skipped.
     ''' </summary>
     Private Sub chkLogScale_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkLogScale.CheckStateChanged
@@ -458,6 +479,12 @@ Partial Friend Class frmGraphs
         ' The progress bar is reset before updateChart so it starts again from zero.
         pbNetwork.Value = 0
         updateChart(1)
+    End Sub
+
+    Private Sub chkHighlightDiag_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkHighlightDiag.CheckedChanged
+        If noUpdate Then Exit Sub
+        ' Only the network scatter has other roads for the current one to stand out from.
+        If chkNetwork.Checked Then updateChart(1)
     End Sub
 
     Private Sub chkNetworkCD_CheckStateChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkNetworkCD.CheckStateChanged

@@ -16,11 +16,14 @@ Partial Friend Class frmGraphs
         Select Case cbResOption.SelectedIndex
             Case 0
                 butResGenerate.Enabled = File.Exists(fileResPre + "_Detail.xls")
+                ' The first page's caption picks updateResPre's branch.
+                ssRes.TabPages(0).Text = "Pre-Rehab"
                 lblRationale.Text = "TNZ PRECEDENT" & vbNewLine & vbNewLine
                 lblRationale.Text = lblRationale.Text & "This is the standard TNZ method and applies where deflection data are available both before and after rehabilitation, and good pavement profile data are recorded. The TNZ Supplement (Chapter 10, Ref. 3) documents the procedure. The allowable design strain (edes) is given by Eqn. 10.3 (Ref. 3) ie: " & "  edes =  ecvs (Nf/Np)-0.23 and Eqn 10.4 (Ref. 3) depending on the percentage of the road that is in a terminal serviceability condition." & "(Where adequate numbers of deflection tests, say 30 or more, have been obtained the relevant percentiles could be adopted, as there is then no need to rely on the theoretical distribution assumption of the Supplement.) The required inputs are the cumulative distributions of strains at the top of the subgrade (ecvs) from deflection bowl analyses (before and after rehabilitation), the percentage of the road in terminal condition and the Future/Past traffic ratio (Nf/Np)."
                 lblRationale.Text = lblRationale.Text & "The calculations are straightforward and an example calculation with graphical output is shown in Figure B1 and B2."
                 lblRationale.Visible = True
             Case 1
+                ssRes.TabPages(0).Text = "GMP Precedent"
                 lblRationale.Text = "GMP PRECEDENT" & vbNewLine & vbNewLine
                 lblRationale.Text = lblRationale.Text & "This may be applied where post rehabilitation deflections only are available. The post-construction deflection bowls are used with the as-built pavement layering to back-calculate the post construction strains at the top of the subgrade in the usual manner using layered elastic theory. The layering is then reduced by the known overlay thickness, to determine the subgrade strains prior to overlay, which in conjunction with the past traffic loading define the precedent strain criterion. The usual TNZ supplement method (Eqn 10.3 as given below) is then followed to determine allowable strains and hence residual life under the future traffic. A complication arises where the overlay thickness  (ho) is large compared to the pavement thickness after overlay (Hf), ie where ho/Hf is large. In this case non-linearity of the layer moduli may become significant and a strain correction factor (Fc) should be applied."
                 lblRationale.Text = lblRationale.Text & "The strain correction factor must be found from precedent from similar forms of construction on similar subgrades (same geological formation), but is typically about 0.5-0.7. Higher values give more conservative results. A calibrated fit to the back-calculated strains prior to overlay is obtained by multiplying the nominally calculated strains by (1-Fc* ho/Hf)."
@@ -105,7 +108,9 @@ Partial Friend Class frmGraphs
     Private Sub frmGraphs_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim hCrit As mouseoverVariable
 
-        Me.Width = 673
+        ' 673 is the width at the designed font; the form's scaling widens the controls by the
+        ' same ratio when the font in use is wider (Mono's stand-in for Tahoma).
+        Me.Width = 673 * CurrentAutoScaleDimensions.Width / 6
         ' Lets the form see Escape and F8 before the focused control handles them.
         KeyPreview = True
         ' This stays set while the combo boxes below get their starting indexes, so their change
@@ -213,6 +218,8 @@ Partial Friend Class frmGraphs
             ' A case-insensitive match on the current base marks that file as current. If several
             ' match, the last one wins.
             If InStr(UCase(dataString), UCase(currFileBase)) > 0 Then currFile = i
+            ' Highlight draws the current road in green, as dispCurrent does on Network Data.
+            If chkHighlightDiag.Checked And currFile = i Then tColour = vbEGreen
 
             dataString = getGraphTitle(fName, 0, False)
 

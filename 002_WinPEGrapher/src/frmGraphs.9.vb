@@ -233,6 +233,8 @@ Partial Friend Class frmGraphs
             lineSeries.Visible = False
 
         End If
+        ' A redrawn chart keeps As Lines.
+        If chkLinesDiag.Checked Then chkLinesDiag_CheckedChanged(chkLinesDiag, New System.EventArgs)
 
 
     End Sub

@@ -1,0 +1,142 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports Xunit
+Imports Common.lanneRio
+Imports Tests.RoadFixture
+Imports Tests.GraphsJobTests
+Imports WinPEGrapher
+
+' Issue 9 in frmGraphs: the As Lines, Highlight, sections spin and STL Graphs handlers, the residual
+' life file bases, page caption, wizard and deflection-curvature, and the width the form opens at.
+<Collection("Road")>
+Public Class GraphsPanelTests
+    ' As Lines: the ten points drawn as the line of series 1 (joined in X order) instead of points;
+    ' lane R redraws it with its five; cleared, the points are back and the line empty
+    <Fact> Public Sub AsLinesJoinsThePoints()
+        InGraphsOfOne(Sub(g)
+                          Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                          Raise(g.chkLinesDiag, "OnClick", EventArgs.Empty)
+                          Assert.Equal({False, True}, {g.tcDiag.Series(0).Visible, g.tcDiag.Series(1).Visible})
+                          Assert.Equal(D0s.OrderBy(Function(v) v), Pts(g.tcDiag, 1).x)
+                          g._menLane_2.PerformClick()
+                          Assert.Equal({0.48, 0.55, 0.59, 0.83, 0.97}, Pts(g.tcDiag, 1).x)
+                          Raise(g.chkLinesDiag, "OnClick", EventArgs.Empty)
+                          Assert.Equal({True, False}, {g.tcDiag.Series(0).Visible, g.tcDiag.Series(1).Visible})
+                          Assert.Empty(Pts(g.tcDiag, 1).x)
+                      End Sub)
+    End Sub
+
+    ' Highlight on the network scatter: the current road's ten points turn green, the other road's
+    ' keep their colour; cleared, none is green
+    <Fact> Public Sub HighlightGreensTheCurrentRoad()
+        InGraphsOfTwo(Sub(g)
+                          Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                          Raise(g.chkNetwork, "OnClick", EventArgs.Empty)
+                          Dim green = Function() Enumerable.Range(0, g.tcDiag.Series(0).XValues.Count).Where(Function(k) g.tcDiag.Series(0)(k).Color = Colours.getColour(Colours.vbEGreen)).Select(Function(k) tcDiagData(k).Label.Split(ControlChars.Lf)(0).Trim()).ToArray()
+                          Assert.Empty(green())
+                          Raise(g.chkHighlightDiag, "OnClick", EventArgs.Empty)
+                          Assert.Equal(Enumerable.Repeat("Road Name: RoadA (15/03/2023)", 10), green())
+                          Assert.Equal(20, g.tcDiag.Series(0).XValues.Count)
+                          Raise(g.chkHighlightDiag, "OnClick", EventArgs.Empty)
+                          Assert.Empty(green())
+                      End Sub)
+    End Sub
+
+    ' STL Graphs: without the preset nothing changes; with "STL Overlay and LDEs" in prevSettings.cfg
+    ' it brings up Parameter Diag. with that preset chosen and drawn
+    <Fact> Public Sub STLGraphsDrawsItsPreset()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         StartGated(sched)
+                                         InGraphs(Sub(g)
+                                                      Pick(g, 1, Excel_LUV.detailLUV.E1) : Pick(g, 2, Excel_LUV.detailLUV.d0s)
+                                                      g.ssTabs.SelectedIndex = 0
+                                                      g.STLGraphsToolStripMenuItem.PerformClick()
+                                                      Assert.Equal(0, g.ssTabs.SelectedIndex)
+                                                  End Sub)
+                                         File.WriteAllLines("c:/Temp/prevSettings.cfg", {"<STL Overlay and LDEs>"}.Concat(File.ReadAllLines("c:/Temp/graphOptions.cfg")))
+                                         File.Delete("c:/Temp/graphOptions.cfg")
+                                         InGraphs(Sub(g)
+                                                      g.ssTabs.SelectedIndex = 0
+                                                      g.STLGraphsToolStripMenuItem.PerformClick()
+                                                      Assert.Equal(1, g.ssTabs.SelectedIndex)
+                                                      Assert.Equal("STL Overlay and LDEs", g._cbPrevSettings_1.Text)
+                                                      Assert.Equal({"E1", "D0s"}, {g._txtOptions_1.Text, g._txtOptions_2.Text})
+                                                      Assert.Equal(D0s, Pts(g.tcDiag).y)
+                                                  End Sub)
+                                     End Sub))
+    End Sub
+
+    ''' <summary>Residual Life with the road drawn once on Parameter Diag. (its routines read the
+    ''' road in memory); returns the messages shown.</summary>
+    Friend Shared Function InResidualLife(body As Action(Of frmGraphs)) As List(Of String)
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA")
+        Return StartTests.OnUi(Sub()
+                                   StartGated(sched)
+                                   InGraphs(Sub(g)
+                                                Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                                                g.ssTabs.SelectedIndex = 3
+                                                body(g)
+                                            End Sub)
+                               End Sub)
+    End Function
+
+    ' J35: Use Current and the pre-rehab folder button set the file bases Generate tests; wizard
+    ' answers A No, H No choose item 4; TNZ and GMP Precedent caption the first page for their branch
+    ' of updateResPre, whose 100th percentile is the largest strain; the sections spin fills its box
+    ' and redraws
+    <Fact> Public Sub ResidualLifeFilesMethodAndPage()
+        Dim shown = InResidualLife(Sub(g)
+                                       g._butResCurrent_1.PerformClick()
+                                       Assert.Equal(currFileBase, fileResPost)
+                                       Assert.True(g.butResGenerate.Enabled)
+                                       Assert.Equal(1, StartTests.Folders(Sub() g._butResSelect_0.PerformClick(), DialogResult.OK))
+                                       Assert.True(File.Exists(fileResPre & "_Detail.xls"))
+                                       g.butWizard.PerformClick()
+                                       g._optResA_0.Checked = True : g._optResH_0.Checked = True
+                                       Assert.Equal({"4", "The best method for you is Austroads Simplified Deflection"}, {CStr(g.cbResOption.SelectedIndex), g.txtResult.Text})
+                                       g.cbResOption.SelectedIndex = 0
+                                       Assert.Equal("Pre-Rehab", g.ssRes.TabPages(0).Text)
+                                       g.ssRes.SelectedIndex = 0
+                                       Assert.Equal("Implied critical subgrade strain at 100% is 0 microstrain", g.lblResPre.Text)
+                                       g.cbResOption.SelectedIndex = 1
+                                       Assert.Equal("GMP Precedent", g.ssRes.TabPages(0).Text)
+                                       GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g.vsSections, {New ScrollEventArgs(ScrollEventType.SmallIncrement, 1, 2)})
+                                       Assert.Equal("2", g.txtSections.Text)
+                                       Assert.Equal("Implied critical subgrade strain at 100% is 8574 microstrain", g.lblResPre.Text)
+                                       Assert.Equal(10, Pts(g.tcResPre).x.Length)
+                                   End Sub)
+        Assert.All(shown, Sub(m) Assert.Equal("This subroutine needs to be updated.", m))
+    End Sub
+
+    ' J35 Deflection and Curvature: with no post-rehab file the unbound surface only says so (once per
+    ' redraw); with Use Current every point's design traffic reads 2 MESA, and the weakest point's
+    ' life (after the spare zero) is Fig 10.3's traffic for its 0.97 mm over those 2,000,000 ESA
+    <Fact> Public Sub DeflectionCurvatureWithAndWithoutItsFile()
+        Dim shown = InResidualLife(Sub(g)
+                                       g.cbResOption.SelectedIndex = 4
+                                       g._optResDCSurface_2.Checked = True
+                                       Assert.Equal("2", g.txtCurvFac.Text)
+                                       g._butResCurrent_1.PerformClick()
+                                       g._optResDCSurface_0.Checked = True
+                                       Assert.Equal({"Design ESA = 2000000", "2000000"}, {g.lblResDCTraffic.Text, g.txtResNf.Text})
+                                       Assert.Equal(Math.Round(ELPRO_Curves.AustFig103Inv(0.97, False) / 2000000, 6), Pts(g.tcResDC, 2).x(1))
+                                   End Sub)
+        Assert.Equal({"File not found", "File not found"}, shown.Where(Function(m) m = "File not found"))
+    End Sub
+
+    ' The form opens wide enough for every control shown under Mono's font scaling (the custom-lines
+    ' panel stands beyond, for Show Custom Lines), and its maximise button still maximises at once
+    <Fact> Public Sub FormOpensWideEnoughForItsControls()
+        InGraphsOfOne(Sub(g)
+                          Dim all As Func(Of Control, IEnumerable(Of Control)) = Nothing
+                          all = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(all(k)))
+                          Dim cut = all(g).Where(Function(c) c.Visible AndAlso Not g.frmCustom.Contains(c) AndAlso c IsNot g.frmCustom AndAlso g.PointToClient(c.PointToScreen(Drawing.Point.Empty)).X + c.Width > g.ClientSize.Width).Select(Function(c) c.Name)
+                          Assert.Empty(cut)
+                          g._butMaximise_1.PerformClick()
+                          Assert.Equal(Screen.PrimaryScreen.WorkingArea.Width, g.Width)
+                      End Sub)
+    End Sub
+End Class
