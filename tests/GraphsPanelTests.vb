@@ -68,15 +68,14 @@ Public Class GraphsPanelTests
                                      End Sub))
     End Sub
 
-    ''' <summary>Residual Life with the road drawn once on Parameter Diag. (its routines read the
-    ''' road in memory); returns the messages shown.</summary>
+    ''' <summary>Residual Life on a fresh form (its routines read the files chosen); returns the
+    ''' messages shown.</summary>
     Friend Shared Function InResidualLife(body As Action(Of frmGraphs)) As List(Of String)
         Dim sched = NewSchedule()
         WriteRoad(sched, "RoadA")
         Return StartTests.OnUi(Sub()
                                    StartGated(sched)
                                    InGraphs(Sub(g)
-                                                Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
                                                 g.ssTabs.SelectedIndex = 3
                                                 body(g)
                                             End Sub)

@@ -291,6 +291,7 @@ Partial Friend Class frmGraphs
             If fName = lanneRio.Excel.xlDetailFile Then
             Else
                 MsgBox("This subroutine needs to be updated.")
+                lanneRio.Excel.loadExcelDetails(FileBase, lanneRio.Excel.tempDetail)
             End If
 
             For lanneRio.Excel.currRec = 0 To lanneRio.Excel.tempDetail.Rows.Count - 1

@@ -299,6 +299,7 @@ Partial Friend Class frmGraphs
             'if file is full then use in memory tempDetail
         Else
 			MsgBox("This subroutine needs to be updated.")
+			loadExcelDetails(fileResPost, tempDetail)
         End If
 
         ' The strains replace whatever an earlier getParam left in the list.
