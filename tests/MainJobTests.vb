@@ -18,7 +18,7 @@ Public Class MainJobTests
     End Property
 
     ''' <summary>Runs action while a timer (ticking inside the modal loop) acts once on the first visible form named name.</summary>
-    Private Shared Sub Modal(name As String, act As Action(Of Object), action As Action)
+    Friend Shared Sub Modal(name As String, act As Action(Of Object), action As Action)
         Dim done = False
         Using t As New Timer With {.Interval = 100}
             AddHandler t.Tick, Sub()
@@ -45,7 +45,7 @@ Public Class MainJobTests
     End Sub
 
     ''' <summary>Sections as "start-end" with "L" when locked.</summary>
-    Private Shared Function Sections() As String()
+    Friend Shared Function Sections() As String()
         Return Excel.dataConstruction.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0) & "-" & r(1)) & If(r(LUV.constLUV.sectionLock).ToString() = "True", "L", "")).ToArray()
     End Function
 
@@ -58,7 +58,7 @@ Public Class MainJobTests
     End Function
 
     ''' <summary>Starts the program on sched and opens its first road.</summary>
-    Private Shared Sub Open(sched As String)
+    Friend Shared Sub Open(sched As String)
         StartTests.Start(sched)
         If Forms.m_frmMain Is Nothing Then
             With Forms.frmSchedule

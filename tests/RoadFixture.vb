@@ -7,7 +7,7 @@ Imports Common.lanneRio
 ''' Writes a small road folder as the program expects it (notes data.md 2-5) with the library's own
 ''' Excel.GenerateExcelFile: schedule/Road/Road_Header.xls, Road_Data.xls, Road_Detail.xls.
 ''' Ten test points k = 0..9 at k/10 km, lanes L (even k) and R, 2 lanes, read 15/03/2023.
-''' Model 1: 0-0.45 km, model 2: 0.45-0.9 km; both CS 12 mm over UB 150/100/100, built 2005,
+''' Model 1: 0-0.45 km, model 2: 0.45-0.9 km; both CS (model 2: <c>surface2</c>) 12 mm over UB 150/100/100, built 2005,
 ''' surfaced 2015, design life 25, rural; road width 8 m and 6 m. Construction sections run between
 ''' 0, each of <c>breaks</c> and 0.9 (default: one section). General Start/End Chainage are written in
 ''' km (0 and 0.9) like checkData writes them, because the code compares them with chainages.
@@ -49,7 +49,7 @@ Public Module RoadFixture
     ''' in library form ("\tmp\sched_x\Road\Road").
     ''' </summary>
     Public Function WriteRoad(schedule As String, Optional road As String = "Road", Optional stage As Integer = 3,
-                              Optional split As Boolean = False, Optional breaks As Double() = Nothing) As String
+                              Optional split As Boolean = False, Optional breaks As Double() = Nothing, Optional surface2 As String = "CS") As String
         UseVariables()
         Dim dir = Path.Combine(schedule, road), fb = Path.Combine(dir, road)
         Directory.CreateDirectory(dir)
@@ -85,7 +85,7 @@ Public Module RoadFixture
         Save(fb & "_Data.xls", g,
              Sheet("Coring", "Chainage,SurfType,L1Type,L2Type,L3Type,L4Type,SGType", New Object()() {}),
              Sheet("Model", model, New Object()() {New Object() {0.0, 0.45, "CS", 12.0, 2015.0, 8.0, 3, 150.0, "UB", 100.0, "UB", 100.0, "UB", "UN", 2005.0, 25.0, "Rural", 1000.0, "", New Date(2023, 1, 1)},
-                                    New Object() {0.45, 0.9, "CS", 12.0, 2015.0, 6.0, 3, 150.0, "UB", 100.0, "UB", 100.0, "UB", "UN", 2005.0, 25.0, "Rural", 1000.0, "", New Date(2023, 1, 1)}}),
+                                    New Object() {0.45, 0.9, surface2, 12.0, 2015.0, 6.0, 3, 150.0, "UB", 100.0, "UB", 100.0, "UB", "UN", 2005.0, 25.0, "Rural", 1000.0, "", New Date(2023, 1, 1)}}),
              Sheet("Construction", "sectionStart,sectionEnd,sectionLength,sectionLock",
                    Enumerable.Range(0, bounds.Length - 1).Select(Function(i) New Object() {bounds(i), bounds(i + 1), Math.Round(bounds(i + 1) - bounds(i), 4), False})))
 

@@ -301,7 +301,7 @@ Partial Public Class ELXD
         Do While section <= numConstruct
 
 
-            If dataConstruction.Rows(section - 1).Item(treatmentRehabilitation) = "Overlay" Then
+            If dataConstruction.Rows(section - 1).Item(treatmentRehabilitation).ToString() = "Overlay" Then
                 Dim breakPoint1, ov1, ov2, ov3, ovlSum, bestOvlSum, sectOverlay, shortestLength, lastEnd As Double
 
                 bestOvlSum = 999

@@ -83,7 +83,7 @@ Partial Friend Class frmMain
         Dim tempArray(,) As Object
         Dim tempScore(,) As Object
         Dim tempVals() As Object
-        Dim k, graph, i As Integer
+        Dim k, graph, i, prevPt, nextPt As Integer
         Dim prevScore, nextScore, depScore As Double
 
         ' Cancel, a blank or any non-numeric entry gives 0, which deletes the saved test pit file
@@ -122,16 +122,20 @@ Partial Friend Class frmMain
             ' negative score.
             tempArray(lanneRio.Excel.currRec, 5) = (40 - lanneRio.Excel.dataDetail.Rows(lanneRio.Excel.currRec).Item(lanneRio.Excel_LUV.detailLUV.CBR)) * 8
         Next
-        arraySort2D(tempArray, 1, False, False, 1, lanneRio.Excel.numPoints)
+        ' The points are rows 0 to numPoints - 1.
+        arraySort2D(tempArray, 1, False, False, 0, lanneRio.Excel.numPoints - 1)
         For i = 0 To lanneRio.Excel.numPoints - 1
-            prevScore = Val(tempArray(i - 1, 2))
+            ' The first and last points have one neighbour, which stands on both sides.
+            prevPt = If(i = 0, i + 1, i - 1)
+            nextPt = If(i = lanneRio.Excel.numPoints - 1, i - 1, i + 1)
+            prevScore = Val(tempArray(prevPt, 2))
             depScore = Val(tempArray(i, 2))
-            nextScore = Val(tempArray(i + 1, 2))
+            nextScore = Val(tempArray(nextPt, 2))
 
             If depScore > 0 Then
                 ' The neighbour ratio is only taken when all three rows share a lane. For example,
                 ' 50 × 60 / 40 gives 75.
-                If tempArray(i - 1, 1) = tempArray(i, 1) And tempArray(i, 1) = tempArray(i + 1, 1) Then
+                If tempArray(prevPt, 1) = tempArray(i, 1) And tempArray(i, 1) = tempArray(nextPt, 1) Then
                     tempArray(i, 6) = System.Math.Round(prevScore * nextScore / depScore, 0)
                 Else
                     tempArray(i, 6) = 0

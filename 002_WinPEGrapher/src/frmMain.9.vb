@@ -337,9 +337,11 @@ Partial Friend Class frmMain
             frmView.rtbOutput.AppendText(Trim(Str(Excel.dataConstruction.Rows(i).Item(constLUV.sectionEnd))) & vbCrLf)
         Next
 
-        frmView.ShowDialog()
+        ' Escape drops the edit.
+        If frmView.ShowDialog() = DialogResult.Abort Then Exit Sub
 
-        strOut = Split(frmView.rtbOutput.Text, vbCrLf)
+        ' Lines also splits the LF endings that lines typed under Mono have.
+        strOut = frmView.rtbOutput.Lines
 
         sCollection = New List(Of Double)
 
@@ -366,11 +368,17 @@ Partial Friend Class frmMain
         Next i
 
         ' Sorted break i is compared with the start of construction row j, which begins at row 1.
-        ' An equal value leaves the section as it is.
+        ' An equal value leaves the section as it is; a break not found there is inserted.
         j = 1
 
         For i = 0 To sCollection.Count - 1
-            If sCollection.Item(i) < Excel.dataConstruction.Rows(j).Item(constLUV.sectionStart) Then
+            ' Rows are deleted at j until row j no longer starts before the break.
+            Do While j < Excel.numConstruct AndAlso sCollection.Item(i) > Excel.dataConstruction.Rows(j).Item(constLUV.sectionStart)
+                sectionsMod = True
+
+                ELXD.deleteSect(j)
+            Loop
+            If j = Excel.numConstruct OrElse sCollection.Item(i) < Excel.dataConstruction.Rows(j).Item(constLUV.sectionStart) Then
 
                 sectionsMod = True
 
@@ -378,17 +386,14 @@ Partial Friend Class frmMain
                 ' insertSect.
                 Excel.currStat = sCollection.Item(i)
                 ELXD.insertSect(-1, False, "", Nothing, Nothing)
-            ElseIf sCollection.Item(i) > Excel.dataConstruction.Rows(j).Item(constLUV.sectionStart) Then
-
-                ' Rows are deleted at j until row j no longer starts before the break.
-                Do While sCollection.Item(i) > Excel.dataConstruction.Rows(j).Item(constLUV.sectionStart)
-                    sectionsMod = True
-
-                    ELXD.deleteSect(j)
-                Loop
             End If
             j = j + 1
         Next i
+        ' Breaks after the last listed one are deleted.
+        Do While j < Excel.numConstruct
+            sectionsMod = True
+            ELXD.deleteSect(j)
+        Loop
 
         ' Locks are checked and sections are redrawn before the workbook is saved. This happens
         ' only if sectionsMod is set.
@@ -403,7 +408,9 @@ Partial Friend Class frmMain
 
         ' viewFilename is set only for this dialog and is cleared once it closes.
         viewFilename = Excel.inFileBase & "_TPCores.txt"
-        frmView.ShowDialog()
+        frmView.rtbOutput.Text = If(File.Exists(viewFilename), File.ReadAllText(viewFilename), "")
+        ' What is left in the view is saved back, unless Escape drops it.
+        If frmView.ShowDialog() <> DialogResult.Abort Then File.WriteAllText(viewFilename, frmView.rtbOutput.Text)
         drawSections()
 
         viewFilename = ""
