@@ -5,7 +5,7 @@ Imports Xunit
 Imports Tests.RoadFixture
 Imports Tests.StartTests
 
-' J03, J04, J26 (schedule list, Refresh Road Names, Defaults) through frmSchedule's own handlers, on roads
+' J02, J03, J04, J26 (Add Files, schedule list, Refresh Road Names, Defaults) through frmSchedule's own handlers, on roads
 ' written by RoadFixture and listed by the start (ini naming the folder).
 <Collection("Road")>
 Public Class ScheduleJobTests
@@ -103,5 +103,27 @@ Public Class ScheduleJobTests
                               Sched.MenOptDef.PerformClick()
                               Assert.Equal({1, 1, 0, 1, 0, 1, 0}, WinPEGrapher.modDecl.displayOpt.Skip(1))
                           End Sub))
+    End Sub
+
+    <Fact> Public Sub AddFilesOnAFolderWithoutRoadsThenTwiceOnTheSameRoads()
+        Dim s = NewSchedule(), empty = NewSchedule(), cfg = WinPEGrapher.My.MySettings.Default, last = cfg.lastDir
+        WriteRoad(s, "RoadA") : WriteRoad(s, "RoadB")
+        Try
+            Assert.Equal({"No files found in this folder."}, OnUi(Sub()
+                                                                      Start(Nothing)
+                                                                      cfg.lastDir = LibPath(empty) & "\"
+                                                                      Folders(Sub() Sched.butBrowse.PerformClick(), DialogResult.OK)
+                                                                      Assert.True(Sched.listSched.Visible AndAlso Sched.Enabled)
+                                                                      Assert.False(Sched.lblProgress.Visible)
+                                                                      ' the second time every road is listed already
+                                                                      cfg.lastDir = LibPath(s) & "\"
+                                                                      For i = 1 To 2
+                                                                          Folders(Sub() Sched.butBrowse.PerformClick(), DialogResult.OK)
+                                                                          Assert.Equal({"RoadA" & String.Format(Title, "RoadA"), "RoadB" & String.Format(Title, "RoadB")}, Listed())
+                                                                      Next
+                                                                  End Sub))
+        Finally
+            cfg.lastDir = last : cfg.Save()
+        End Try
     End Sub
 End Class

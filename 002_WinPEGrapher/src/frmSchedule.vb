@@ -58,10 +58,11 @@ Partial Friend Class frmSchedule
                 newNode = listSched.Nodes.Add(ChildDir, StringFunctions.LChop(DirSearch.lastNDirs(ChildDir, 1), 1))
             Else
                 ' Several files can share one directory. Only the first of them creates a node, so
-                ' each road folder is listed once.
+                ' each road folder is listed once; a road already listed has its node reloaded.
                 For i = 0 To listSched.Nodes.Count - 1
                     If listSched.Nodes.Item(i).Name = ChildDir Then
                         FoundSim = True
+                        newNode = listSched.Nodes.Item(i)
                         Exit For
                     End If
                 Next i
@@ -82,15 +83,14 @@ Partial Friend Class frmSchedule
         frmLoading.Hide()
         If listSched.Nodes.Count = 0 Then
             MsgBox("No files found in this folder.", MsgBoxStyle.Information)
-        Else
-            ' Enable main form.
-            ' Enable the treelist
-            Me.Enabled = True
-            lblProgress.Visible = False
-
-            listSched.Refresh()
-            listSched.Visible = True
         End If
+        ' Enable main form.
+        ' Enable the treelist
+        Me.Enabled = True
+        lblProgress.Visible = False
+
+        listSched.Refresh()
+        listSched.Visible = True
 
 
     End Sub
