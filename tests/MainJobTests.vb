@@ -161,6 +161,12 @@ Public Class MainJobTests
                                          Assert.Equal("Lifetime ESA: 2,000,000 (2.0E+6) - Client Supplied AADT", f.sbStatus.Items(0).Text)
                                          Assert.Equal("Station: 0.3 (R)", f.sbStatus.Items(4).Text)
                                          Assert.Equal("Ordinate: 0.55", f.sbStatus.Items(5).Text)
+                                         ' the read-out strip, then (pointer on the status box) the strip with the zoom items, lie in the box
+                                         Assert.True(f.gbStatus.ClientRectangle.Contains(f.sbStatus.Bounds) AndAlso f.gbStatus.Bottom <= f.ClientSize.Height)
+                                         Assert.InRange(f._sbStatus_Panel7.Bounds.Right, 1, f.sbStatus.Width)
+                                         Handler("gbStatus_MouseMove", f.gbStatus, New MouseEventArgs(MouseButtons.None, 0, 5, 5, 0))
+                                         Assert.True(f.gbStatus.ClientRectangle.Contains(f.sbStatusOff.Bounds) AndAlso f.sbStatusOff.Visible)
+                                         Assert.InRange(f._sbZoomIn.Bounds.Right, 1, f.sbStatusOff.Width)
                                          f.menZoom_Click(M.menZoom(0), EventArgs.Empty)
                                          Assert.Equal({0.225, 0.675}, {M.tcChart(0).Axes.Bottom.Minimum, M.tcChart(0).Axes.Bottom.Maximum})
                                          Modal("frmZoom", Sub(z)
@@ -261,9 +267,96 @@ Public Class MainJobTests
                                          Dim f = Forms.frmMain
                                          f.butNextGraph_Click(f.butNextGraph, EventArgs.Empty)
                                          Assert.EndsWith(LibPath("/RoadB/RoadB_Detail.xls"), Forms.frmMain.Text)
+                                         ' leaving RoadB (stage 3, unchanged) re-analyses and re-saves nothing
+                                         Dim saved = File.GetLastWriteTimeUtc(Path.Combine(sched, "RoadB", "RoadB_Data.xls"))
+                                         Forms.frmMain.butPrevGraph.PerformClick()
+                                         Assert.EndsWith(LibPath("/RoadA/RoadA_Detail.xls"), Forms.frmMain.Text)
+                                         Assert.Equal(saved, File.GetLastWriteTimeUtc(Path.Combine(sched, "RoadB", "RoadB_Data.xls")))
                                      End Sub))
         Assert.True(File.Exists(Path.Combine(sched, "zzzSections", "RoadA.png")))
         LoadRoad(LibPath(Path.Combine(sched, "RoadA", "RoadA")))
         Assert.Equal(3, CInt(Excel.dataGeneral.Rows(0)("Stage")))
+    End Sub
+
+    ' J22: Import Recent Settings closes the road and reopens it in the imported configuration
+    <Fact> Public Sub ImportRecentSettingsReopensTheRoad()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         File.WriteAllLines("c:/Temp/PEGrapher.cfg", {"Moduli,Overlay Granular GMP"})
+                                         f.menImportConfig.PerformClick()
+                                         Assert.True(f.IsDisposed AndAlso Forms.frmMain.Visible)
+                                         Assert.Equal(13, M.numGraphs)
+                                         Assert.Equal("Moduli,Overlay Granular GMP", Cfg(sched, "Solo")(0))
+                                     End Sub))
+    End Sub
+
+    ' J23: File > Refresh Sections saves the modified sections and reopens the road; Cancel leaves it open as it is
+    <Fact> Public Sub RefreshSectionsSavesAndReopensOrStaysOnCancel()
+        Dim sched = NewSchedule(), fb = WriteRoad(sched, "Solo", split:=True)
+        For Each answer In {DialogResult.Cancel, DialogResult.Yes}
+            Assert.Equal({"Sections were modified. Save changes?"},
+                         StartTests.OnUi(Sub()
+                                             Open(sched)
+                                             Dim f = Forms.frmMain
+                                             f.menAutoSurfacing.PerformClick() : f.menLabels.PerformClick()
+                                             f.menFile.PerformClick() : f.menELXD.PerformClick()
+                                             ' Yes: saved and opened again with labels off; Cancel: the same window, nothing reloaded
+                                             Assert.Equal(answer = DialogResult.Yes, f.IsDisposed)
+                                             Assert.False(Forms.frmMain.menLabels.Checked)
+                                             Assert.Equal(answer = DialogResult.Cancel, M.sectionsMod)
+                                             Assert.Equal({"0-0.45", "0.45-0.9"}, Sections())
+                                             M.sectionsMod = False
+                                         End Sub, answer))
+        Next
+        LoadRoad(fb)
+        Assert.Equal({"0-0.45", "0.45-0.9"}, Sections())
+    End Sub
+
+    ' J24: File > Open closes the (only) road and browses; the chosen folder's road joins the schedule, which shows
+    <Fact> Public Sub FileOpenClosesTheRoadAndBrowses()
+        Dim sched = NewSchedule(), other = NewSchedule(), last = WinPEGrapher.My.MySettings.Default.lastDir
+        WriteRoad(sched, "Solo") : WriteRoad(other, "RoadC")
+        Try
+            Assert.Empty(StartTests.OnUi(Sub()
+                                             Open(sched)
+                                             Dim f = Forms.frmMain
+                                             WinPEGrapher.My.MySettings.Default.lastDir = LibPath(other) & "\"
+                                             Assert.Equal(1, StartTests.Folders(Sub() f.menOpen.PerformClick(), DialogResult.OK))
+                                             Assert.True(f.IsDisposed AndAlso Forms.frmSchedule.Visible)
+                                             Assert.Equal({"Solo", "RoadC"}, StartTests.Listed().Select(Function(t) t.Split(" "c)(0)))
+                                         End Sub))
+        Finally
+            WinPEGrapher.My.MySettings.Default.lastDir = last : WinPEGrapher.My.MySettings.Default.Save()
+        End Try
+    End Sub
+
+    ' J09: each Life Prediction item draws its own preset and saves its own name
+    <Fact> Public Sub LifePredictionItemsReachTheirPresets()
+        Dim sched = NewSchedule(), got As New List(Of String)
+        WriteRoad(sched, "Solo")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         For i = 7 To 10
+                                             M.menDisplay(i).PerformClick()
+                                             got.Add(Split(Cfg(sched, "Solo")(0), ",")(0) & " " & M.numGraphs & " " & M.graphSel(M.numGraphs))
+                                         Next
+                                     End Sub))
+        Assert.Equal({"LifePredictionTotalMESA 11 " & LUV.detailLUV.totalMESACBAustroads, "LifePredictionRemainingMESA 17 " & LUV.detailLUV.remainingMESAPotholing,
+                      "LifePredictionTotalLife 11 " & LUV.detailLUV.totalLifeCBAustroads, "LifePredictionRemainingLife 17 " & LUV.detailLUV.remainingLifePotholing}, got)
+    End Sub
+
+    ' J12: a road saved with labels off opens with its chart titles hidden
+    <Fact> Public Sub LabelsSavedOffStayOff()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo")
+        File.WriteAllLines(Path.Combine(sched, "Solo", "program.cfg"), {"Moduli,Overlay Granular GMP", "False", "1", "1", "0", "1", "0", "0", "0"})
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Assert.False(Forms.frmMain.menLabels.Checked)
+                                         Assert.DoesNotContain(M.tcChart.Take(M.numGraphs), Function(c) c.Header.Visible)
+                                     End Sub))
     End Sub
 End Class

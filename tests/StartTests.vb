@@ -33,14 +33,14 @@ Public Class StartTests
     End Property
 
     ''' <summary>Runs body on the UI thread from fresh forms (current folder restored after) and
-    ''' returns the texts of the message boxes it showed, each closed by RoadFixture.MsgBoxes.</summary>
-    Friend Shared Function OnUi(body As Action) As List(Of String)
+    ''' returns the texts of the message boxes it showed, each answered (Cancel unless given) by RoadFixture.MsgBoxes.</summary>
+    Friend Shared Function OnUi(body As Action, Optional answer As DialogResult = DialogResult.Cancel) As List(Of String)
         Dim err As Exception = Nothing, shown As List(Of String) = Nothing, done As New ManualResetEventSlim()
         Work.Add(Sub()
                      Dim dir = Environment.CurrentDirectory
                      Try
                          Fresh()
-                         shown = MsgBoxes(body)
+                         shown = MsgBoxes(body, answer)
                      Catch ex As Exception
                          err = ex
                      Finally

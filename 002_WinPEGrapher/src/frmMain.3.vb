@@ -95,7 +95,9 @@ Partial Friend Class frmMain
         ' negativeDisplay forces the background toggle even when option 5 is 0; with both set it
         ' still runs only once.
         If displayOpt(5) = 1 Or negativeDisplay Then Call menToggle_Click(menToggle, New System.EventArgs())
-        If displayOpt(6) = 1 Then Call menLabels_Click(menLabels, New System.EventArgs())
+        ' Labels are switched from the opposite state, so a saved 0 hides the chart titles too.
+        menLabels.Checked = (displayOpt(6) <> 1)
+        Call menLabels_Click(menLabels, New System.EventArgs())
         ' displayOpt(7) is one-based with 0 meaning none, so 2 selects menCUSUM item 1.
         If displayOpt(7) > 0 Then Call menCUSUM_Click(menCUSUM.Item(CShort(displayOpt(7) - 1)), New System.EventArgs())
         Call refreshPanel(False)

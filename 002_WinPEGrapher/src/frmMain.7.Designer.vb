@@ -214,6 +214,8 @@ Partial Class frmMain
         '
         'sbStatusOff
         '
+        Me.sbStatusOff.AutoSize = False
+        Me.sbStatusOff.Font = New System.Drawing.Font("Segoe UI", 9.0!)
         Me.sbStatusOff.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me._sbStatusOffEditMode, Me.cbModify, Me._sbStatusOff_Panel1, Me._sbStatusOff_Panel2, Me._sbStatusOff_Panel3, Me._sbStatusOff_Panel4, Me._sbStatusOff_Panel5, Me._sbZoomCaption, Me._sbZoomExtents, Me._sbZoomOut, Me._sbZoom, Me._sbZoomIn})
         Me.sbStatusOff.Location = New System.Drawing.Point(3, 5)
         Me.sbStatusOff.Name = "sbStatusOff"
@@ -380,6 +382,7 @@ Partial Class frmMain
         '
         'sbStatus
         '
+        Me.sbStatus.AutoSize = False
         Me.sbStatus.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.sbStatus.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me._sbStatus_Panel1, Me._sbStatus_Panel2, Me._sbStatus_Panel3, Me._sbStatus_Panel4, Me._sbStatus_Panel5, Me._sbStatus_Panel6, Me._sbStatus_Panel7})
         Me.sbStatus.Location = New System.Drawing.Point(3, 29)

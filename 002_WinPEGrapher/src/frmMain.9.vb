@@ -156,6 +156,8 @@ Partial Friend Class frmMain
                     sbStatus.Items.Item(i).Width = incItem
                 End If
             Next i
+            ' The new widths take effect only once the strip is laid out again.
+            sbStatus.PerformLayout()
 
             Cursor = Cursors.Cross
             Application.DoEvents()

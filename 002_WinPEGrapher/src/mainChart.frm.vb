@@ -25,6 +25,7 @@ Partial Class frmMain
         End If
 
         'Save the date if it was changed.
+        runELXD = False
         If sectionsMod Then
             tmpVar = MsgBox("Sections were modified. Save changes?", MsgBoxStyle.YesNoCancel)
             ' Cancel sets dlgError, which stops the unload before anything is saved.
@@ -229,7 +230,9 @@ errHandler:
             menDisplay(configMode).Checked = True
         End If
         noUpdate = False
+        clickedPrevNext = True
         Me.Close()
+        clickedPrevNext = False
         displaySwitch = False
         Call frmSchedule.runModel()
 
@@ -237,7 +240,7 @@ errHandler:
     Public Sub importSettings()
 
         ' check to see if file c:\temp\PEGrapher.cfg exists
-        Dim fileName As String = "c:\Temp\PEGrapher.cfg"
+        Dim fileName As String = "c:/Temp/PEGrapher.cfg"
 
         ' A missing settings file is skipped silently.
         If File.Exists(fileName) Then Call modPaveEval.CustomGraph(fileName)
@@ -439,7 +442,11 @@ errHandler:
     End Sub
     Public Sub menOpen_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menOpen.Click
 
+        clickedSchedule = True
         Me.Close()
+        clickedSchedule = False
+        ' With a single road unloadCurrent leaves the schedule hidden; it holds what Browse lists.
+        frmSchedule.Visible = True
         Call frmSchedule.butBrowse_Click(Nothing, New System.EventArgs())
     End Sub
     Public Sub menOther_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menOther.Click
@@ -493,8 +500,15 @@ errHandler:
             ' is rebuilt.
             changedConfig = True
 
+            clickedPrevNext = True
             Me.Close()
+            clickedPrevNext = False
             System.Windows.Forms.Application.DoEvents()
+            ' Cancel at the save prompt keeps the road open as it is.
+            If dlgError Then
+                dlgError = False
+                Exit Sub
+            End If
 
             Call frmSchedule.getExcelInfo(False)
             Call frmSchedule.runModel()

@@ -25,7 +25,7 @@ Module modDeclConstants
     Public showDevVariables As Boolean
     Public configTypes(0 To 10) As String
     ''' <summary>
-    ''' justDefault is not used. Only indices 0 to 8 are filled; 9 and 10 stay Nothing.
+    ''' justDefault is not used. Indices 0 to 10 follow the Configuration menu items.
     ''' </summary>
     Public Sub setDefaultConstants(Optional ByRef justDefault As Object = Nothing)
         configTypes(0) = "Moduli"
@@ -35,7 +35,9 @@ Module modDeclConstants
         configTypes(4) = "NZPrecedent"
         configTypes(5) = "NewConstruction"
         configTypes(6) = "Reconstruction"
-        configTypes(7) = "LifePredictionRemainingMESA"
-        configTypes(8) = "LifePredictionRemainingLife"
+        configTypes(7) = "LifePredictionTotalMESA"
+        configTypes(8) = "LifePredictionRemainingMESA"
+        configTypes(9) = "LifePredictionTotalLife"
+        configTypes(10) = "LifePredictionRemainingLife"
     End Sub
 End Module

@@ -29,12 +29,9 @@ Module modPaveEval
                 newConstruction()
             Case 6 'Reconstruction
                 reconstruction()
-            Case 7 'Pavement Life Prediction-TNZ and Precedent
-                ' Option 1 adds the remaining-MESA graphs and option 2 the remaining-life graphs.
-                Dim tOption As Object = 1
-                lifePrediction(tOption)
-            Case 8 'Pavement Life Prediction-mechanistic
-                Dim tOption As Object = 2
+            Case 7 To 10 'Pavement Life Prediction - Total MESA, Remaining MESA, Total Life, Remaining Life
+                ' Options 1 to 4 add the total-MESA, remaining-MESA, total-life or remaining-life graphs.
+                Dim tOption As Object = configMode - 6
                 lifePrediction(tOption)
         End Select
 
@@ -470,7 +467,7 @@ endWriteError:
 
     Public Sub lifePrediction(ByRef lifeOption As Object)
 
-        ' Seven graphs are shared. lifeOption then adds ten more, giving 17.
+        ' Seven graphs are shared. lifeOption then adds four totals or ten remaining graphs, giving 11 or 17.
         graphTotal = 0
         graphTotal = graphTotal + 1
         graphSel(graphTotal) = detailLUV.E1
@@ -487,10 +484,19 @@ endWriteError:
         graphSel(graphTotal) = detailLUV.rutDepthLWP
         graphTotal = graphTotal + 1
         graphSel(graphTotal) = detailLUV.IRI
-        ' A lifeOption other than 1 or 2 leaves only the seven shared graphs. The default,
+        ' A lifeOption other than 1 to 4 leaves only the seven shared graphs. The default,
         ' overlayGranularGMP (slot 4), is still found.
         Select Case lifeOption
             Case 1
+                graphTotal = graphTotal + 1
+                graphSel(graphTotal) = detailLUV.totalMESABoundBaseCracking
+                graphTotal = graphTotal + 1
+                graphSel(graphTotal) = detailLUV.totalMESAAustroads2011
+                graphTotal = graphTotal + 1
+                graphSel(graphTotal) = detailLUV.totalMESAAustroads2011Mod
+                graphTotal = graphTotal + 1
+                graphSel(graphTotal) = detailLUV.totalMESACBAustroads
+            Case 2
                 graphTotal = graphTotal + 1
                 graphSel(graphTotal) = detailLUV.remainingMESAGMP
                 graphTotal = graphTotal + 1
@@ -511,7 +517,16 @@ endWriteError:
                 graphSel(graphTotal) = detailLUV.remainingMESAFlexure
                 graphTotal = graphTotal + 1
                 graphSel(graphTotal) = detailLUV.remainingMESAPotholing
-            Case 2
+            Case 3
+                graphTotal = graphTotal + 1
+                graphSel(graphTotal) = detailLUV.totalLifeBoundBaseCracking
+                graphTotal = graphTotal + 1
+                graphSel(graphTotal) = detailLUV.totalLifeAustroads2011
+                graphTotal = graphTotal + 1
+                graphSel(graphTotal) = detailLUV.totalLifeAustroads2011Mod
+                graphTotal = graphTotal + 1
+                graphSel(graphTotal) = detailLUV.totalLifeCBAustroads
+            Case 4
                 graphTotal = graphTotal + 1
                 graphSel(graphTotal) = detailLUV.remainingLifeGMP
                 graphTotal = graphTotal + 1
