@@ -325,23 +325,32 @@ Public Class GraphsJobTests
     ' J38: a "<name>" block of prevSettings.cfg whose first line is ssTabs:1 is offered in the
     ' tab-1 presets and restores that diagnosis
     <Fact> Public Sub PresetRestoresASavedDiagnosis()
+        WithPreset("Diag", Sub(g)
+                           End Sub,
+                   Sub(g)
+                       Assert.Equal(0, g.tcDiag.SeriesCount)
+                       Assert.Equal({"Diag"}, g._cbPrevSettings_1.Items.Cast(Of String))
+                       g._cbPrevSettings_1.SelectedIndex = 0
+                       g._butPrevSettings_1.PerformClick()
+                       Assert.Equal({"E1", "D0s"}, {g._txtOptions_1.Text, g._txtOptions_2.Text})
+                       Assert.Equal(D0s, Pts(g.tcDiag).y)
+                   End Sub)
+    End Sub
+
+    ''' <summary>On RoadA, draws E1 against d0s (then runs before), saves that diagnosis as the preset
+    ''' <c>name</c> of prevSettings.cfg and runs after on a fresh frmGraphs.</summary>
+    Friend Shared Sub WithPreset(name As String, before As Action(Of frmGraphs), after As Action(Of frmGraphs))
         Dim sched = NewSchedule()
         WriteRoad(sched, "RoadA")
         Assert.Empty(StartTests.OnUi(Sub()
                                          StartGated(sched)
                                          InGraphs(Sub(g)
                                                       Pick(g, 1, Excel_LUV.detailLUV.E1) : Pick(g, 2, Excel_LUV.detailLUV.d0s)
+                                                      before(g)
                                                   End Sub)
-                                         File.WriteAllLines("c:/Temp/prevSettings.cfg", {"<Diag>"}.Concat(File.ReadAllLines("c:/Temp/graphOptions.cfg")))
+                                         File.WriteAllLines("c:/Temp/prevSettings.cfg", {"<" & name & ">"}.Concat(File.ReadAllLines("c:/Temp/graphOptions.cfg")))
                                          File.Delete("c:/Temp/graphOptions.cfg")
-                                         InGraphs(Sub(g)
-                                                      Assert.Equal(0, g.tcDiag.SeriesCount)
-                                                      Assert.Equal({"Diag"}, g._cbPrevSettings_1.Items.Cast(Of String))
-                                                      g._cbPrevSettings_1.SelectedIndex = 0
-                                                      g._butPrevSettings_1.PerformClick()
-                                                      Assert.Equal({"E1", "D0s"}, {g._txtOptions_1.Text, g._txtOptions_2.Text})
-                                                      Assert.Equal(D0s, Pts(g.tcDiag).y)
-                                                  End Sub)
+                                         InGraphs(after)
                                      End Sub))
     End Sub
 

@@ -45,27 +45,20 @@ Public Class GraphsPanelTests
     ' STL Graphs: without the preset nothing changes; with "STL Overlay and LDEs" in prevSettings.cfg
     ' it brings up Parameter Diag. with that preset chosen and drawn
     <Fact> Public Sub STLGraphsDrawsItsPreset()
-        Dim sched = NewSchedule()
-        WriteRoad(sched, "RoadA")
-        Assert.Empty(StartTests.OnUi(Sub()
-                                         StartGated(sched)
-                                         InGraphs(Sub(g)
-                                                      Pick(g, 1, Excel_LUV.detailLUV.E1) : Pick(g, 2, Excel_LUV.detailLUV.d0s)
-                                                      g.ssTabs.SelectedIndex = 0
-                                                      g.STLGraphsToolStripMenuItem.PerformClick()
-                                                      Assert.Equal(0, g.ssTabs.SelectedIndex)
-                                                  End Sub)
-                                         File.WriteAllLines("c:/Temp/prevSettings.cfg", {"<STL Overlay and LDEs>"}.Concat(File.ReadAllLines("c:/Temp/graphOptions.cfg")))
-                                         File.Delete("c:/Temp/graphOptions.cfg")
-                                         InGraphs(Sub(g)
-                                                      g.ssTabs.SelectedIndex = 0
-                                                      g.STLGraphsToolStripMenuItem.PerformClick()
-                                                      Assert.Equal(1, g.ssTabs.SelectedIndex)
-                                                      Assert.Equal("STL Overlay and LDEs", g._cbPrevSettings_1.Text)
-                                                      Assert.Equal({"E1", "D0s"}, {g._txtOptions_1.Text, g._txtOptions_2.Text})
-                                                      Assert.Equal(D0s, Pts(g.tcDiag).y)
-                                                  End Sub)
-                                     End Sub))
+        WithPreset("STL Overlay and LDEs",
+                   Sub(g)
+                       g.ssTabs.SelectedIndex = 0
+                       g.STLGraphsToolStripMenuItem.PerformClick()
+                       Assert.Equal(0, g.ssTabs.SelectedIndex)
+                   End Sub,
+                   Sub(g)
+                       g.ssTabs.SelectedIndex = 0
+                       g.STLGraphsToolStripMenuItem.PerformClick()
+                       Assert.Equal(1, g.ssTabs.SelectedIndex)
+                       Assert.Equal("STL Overlay and LDEs", g._cbPrevSettings_1.Text)
+                       Assert.Equal({"E1", "D0s"}, {g._txtOptions_1.Text, g._txtOptions_2.Text})
+                       Assert.Equal(D0s, Pts(g.tcDiag).y)
+                   End Sub)
     End Sub
 
     ''' <summary>Residual Life on a fresh form (its routines read the files chosen); returns the
