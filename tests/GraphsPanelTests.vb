@@ -120,15 +120,21 @@ Public Class GraphsPanelTests
     End Sub
 
     ' The form opens wide enough for every control shown under Mono's font scaling (the custom-lines
-    ' panel stands beyond, for Show Custom Lines), and its maximise button still maximises at once
+    ' panel stands beyond, for Show Custom Lines), and its maximise button still maximises at once;
+    ' Restore, and Show then Hide Mouseover, come back to that width with nothing cut (Back included)
     <Fact> Public Sub FormOpensWideEnoughForItsControls()
         InGraphsOfOne(Sub(g)
                           Dim all As Func(Of Control, IEnumerable(Of Control)) = Nothing
                           all = Function(c) c.Controls.Cast(Of Control).SelectMany(Function(k) {k}.Concat(all(k)))
-                          Dim cut = all(g).Where(Function(c) c.Visible AndAlso Not g.frmCustom.Contains(c) AndAlso c IsNot g.frmCustom AndAlso g.PointToClient(c.PointToScreen(Drawing.Point.Empty)).X + c.Width > g.ClientSize.Width).Select(Function(c) c.Name)
+                          Dim cut = all(g).Where(Function(c) c.Visible AndAlso Not g.frmCustom.Contains(c) AndAlso c IsNot g.frmCustom AndAlso Not g.ClientRectangle.Contains(New Drawing.Rectangle(g.PointToClient(c.PointToScreen(Drawing.Point.Empty)), c.Size))).Select(Function(c) c.Name)
                           Assert.Empty(cut)
+                          Dim w = g.Width
                           g._butMaximise_1.PerformClick()
                           Assert.Equal(Screen.PrimaryScreen.WorkingArea.Width, g.Width)
+                          g._butMaximise_1.PerformClick()
+                          Assert.Equal({w, 0}, {g.Width, cut.Count()})
+                          g.menShowMouse.PerformClick() : g.menShowMouse.PerformClick()
+                          Assert.Equal({w, 0}, {g.Width, cut.Count()})
                       End Sub)
     End Sub
 End Class

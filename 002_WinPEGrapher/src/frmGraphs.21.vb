@@ -339,7 +339,7 @@ Partial Friend Class frmGraphs
 
         If VB.Left(menShowMouse.Text, 4) = "Hide" And VB.Left(menShowCustom.Text, 4) = "Hide" Then
             ' The window widens to 981 while any panel shows and goes back to 673 when none does.
-            Me.Width = 981
+            Me.Width = scaledWidth(981)
             txtMouseover.Top = MainMenu1.Height + ssTabs.Top + Chart.Top
             ' With both panels open, each takes half the chart height, less 3, and a 6-pixel gap
             ' separates them.
@@ -351,14 +351,14 @@ Partial Friend Class frmGraphs
             frmCustom.Top = txtCustom.Top + txtCustom.Height
             frmCustom.Visible = True
         ElseIf VB.Left(menShowMouse.Text, 4) = "Hide" Then
-            Me.Width = 981
+            Me.Width = scaledWidth(981)
             txtMouseover.Top = MainMenu1.Height + ssTabs.Top + Chart.Top
             txtMouseover.Height = Chart.Height
             txtMouseover.Visible = True
             txtCustom.Visible = False
             frmCustom.Visible = False
         ElseIf VB.Left(menShowCustom.Text, 4) = "Hide" Then
-            Me.Width = 981
+            Me.Width = scaledWidth(981)
             txtCustom.Top = MainMenu1.Height + ssTabs.Top + Chart.Top
             txtCustom.Height = Chart.Height
             txtCustom.Visible = True
@@ -366,7 +366,7 @@ Partial Friend Class frmGraphs
             frmCustom.Visible = True
             txtMouseover.Visible = False
         Else
-            Me.Width = 673
+            Me.Width = scaledWidth(673)
             txtMouseover.Visible = False
             txtCustom.Visible = False
             frmCustom.Visible = False

@@ -196,10 +196,10 @@ Partial Friend Class frmGraphs
     Private Sub butMaximise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles _butMaximise_0.Click, _butMaximise_1.Click, _butMaximise_2.Click
         ' Width is the layout state. At 981 the side panels are closed to 673 first. Short of the
         ' screen's width the form is maximised, and at that width it is restored to 673 by 780.
-        If Width = 981 Then
+        If Width = scaledWidth(981) Then
             menShowMouse.Text = Replace(menShowMouse.Text, "Hide", "Show")
             menShowCustom.Text = Replace(menShowCustom.Text, "Hide", "Show")
-            Width = 673
+            Width = scaledWidth(673)
             txtMouseover.Visible = False
             txtCustom.Visible = False
             frmCustom.Visible = False
@@ -214,8 +214,8 @@ Partial Friend Class frmGraphs
             tcDiag.BringToFront()
             tcTotal.BringToFront()
         Else
-            Width = 673
-            Height = 780
+            Width = scaledWidth(673)
+            Height = 780 * CurrentAutoScaleDimensions.Height / 13
             CenterToScreen()
             tcCum.SendToBack()
             tcDiag.SendToBack()
@@ -271,6 +271,11 @@ Partial Friend Class frmGraphs
         _butMaximise_2.Top = tcTotal.Top + 6
 
     End Sub
+
+    ''' <summary>A width of the designed layout in the form's scaling (the controls' font ratio).</summary>
+    Private Function scaledWidth(ByVal designed As Integer) As Integer
+        Return designed * CurrentAutoScaleDimensions.Width / 6
+    End Function
 
     ''' <summary>
     ''' The window steps right by the zoom value, for example 100–200 with a step of 50 becomes
