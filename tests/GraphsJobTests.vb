@@ -386,10 +386,11 @@ Public Class GraphsJobTests
                           Assert.Equal({2000000.0, 841.58}, {nf.x(0), Math.Round(nf.y(0), 2)})
                       End Sub)
     End Sub
-    ''' <summary>Two fixture roads, the schedule opened on the first, then body in frmGraphs.</summary>
-    Friend Shared Sub InGraphsOfTwo(body As Action(Of frmGraphs))
+    ''' <summary>Two fixture roads (and <c>third</c> if given), the schedule opened on the first, then body in frmGraphs.</summary>
+    Friend Shared Sub InGraphsOfTwo(body As Action(Of frmGraphs), Optional third As String = Nothing)
         Dim sched = NewSchedule()
         WriteRoad(sched, "RoadA") : WriteRoad(sched, "RoadB")
+        If third IsNot Nothing Then WriteRoad(sched, third)
         Assert.Empty(StartTests.OnUi(Sub()
                                          StartGated(sched)
                                          With Forms.frmSchedule

@@ -26,8 +26,8 @@ Public Class GraphsPanelTests
                       End Sub)
     End Sub
 
-    ' Highlight on the network scatter: the current road's ten points turn green, the other road's
-    ' keep their colour; cleared, none is green
+    ' Highlight on the network scatter of three roads: the current road's ten points turn green, the
+    ' other roads' twenty grey (RoadC's rainbow colour is a green too); cleared, none is green
     <Fact> Public Sub HighlightGreensTheCurrentRoad()
         InGraphsOfTwo(Sub(g)
                           Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
@@ -36,10 +36,10 @@ Public Class GraphsPanelTests
                           Assert.Empty(green())
                           Raise(g.chkHighlightDiag, "OnClick", EventArgs.Empty)
                           Assert.Equal(Enumerable.Repeat("Road Name: RoadA (15/03/2023)", 10), green())
-                          Assert.Equal(20, g.tcDiag.Series(0).XValues.Count)
+                          Assert.Equal(20, Enumerable.Range(10, 20).Count(Function(k) g.tcDiag.Series(0)(k).Color = Colours.getColour(Colours.vbEDGray)))
                           Raise(g.chkHighlightDiag, "OnClick", EventArgs.Empty)
                           Assert.Empty(green())
-                      End Sub)
+                      End Sub, "RoadC")
     End Sub
 
     ' STL Graphs: without the preset nothing changes; with "STL Overlay and LDEs" in prevSettings.cfg

@@ -218,8 +218,10 @@ Partial Friend Class frmGraphs
             ' A case-insensitive match on the current base marks that file as current. If several
             ' match, the last one wins.
             If InStr(UCase(dataString), UCase(currFileBase)) > 0 Then currFile = i
-            ' Highlight draws the current road in green, as dispCurrent does on Network Data.
-            If chkHighlightDiag.Checked And currFile = i Then tColour = vbEGreen
+            ' Highlight draws the current road in green and every other road in grey: a rainbow
+            ' colour can be green as well, and the points of one series share one size. The match
+            ' itself is tested, as currFile still holds an earlier value before the current road.
+            If chkHighlightDiag.Checked Then tColour = If(InStr(UCase(dataString), UCase(currFileBase)) > 0, vbEGreen, vbEDGray)
 
             dataString = getGraphTitle(fName, 0, False)
 
