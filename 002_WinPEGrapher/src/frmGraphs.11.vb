@@ -419,6 +419,8 @@ Partial Friend Class frmGraphs
     Private Sub frmGraphs_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         '' Added to ensure that memory is released when form closes
         Me.Dispose()
+        ' The Data Filter window edits this form's chart, so it closes with it.
+        frmFilter.Close()
 
         '' Set to cumulative distribution graph mode; user must specify chainage plots or histograms each time if desired
         graphType = 0

@@ -319,7 +319,9 @@ Partial Friend Class frmGraphs
                 End If
             Else
                 ' Any index of 5 or above fills the mouseover variable list instead of a selection
-                ' list.
+                ' list. The Data Filter grid was built from the old list, so it closes (Data Filter
+                ' then shows the new one).
+                frmFilter.Close()
                 mouseoverVariables = New List(Of mouseoverVariable)
                 For Each firstNode As System.Windows.Forms.TreeNode In eventSender.Nodes
                     For Each secondNode As TreeNode In firstNode.Nodes

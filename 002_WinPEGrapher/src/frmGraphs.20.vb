@@ -136,6 +136,8 @@ Partial Friend Class frmGraphs
                 chkNetwork.Checked = convert2Bool(getConfigData(lineData, "chkNetwork"))
                 cbColourVar.Items.Clear()
                 cbColourVar.Items.Add("< Default >")
+                ' As the list is rebuilt, the Data Filter grid built from the old one closes.
+                frmFilter.Close()
                 mouseoverVariables = New List(Of mouseoverVariable)
                 ' A missing or non-numeric count gives 0, so no mouseover variables are loaded.
                 numberOfGraphSeries = Val(getConfigData(lineData, "mouseOverVars", nextLine))
@@ -208,6 +210,7 @@ Partial Friend Class frmGraphs
                 ' and the variables come after it.
                 chkTotalMouseover.Checked = convert2Bool(getConfigData(lineData, "chkTotalMouseover", nextLine))
                 If chkTotalMouseover.Checked Then
+                    frmFilter.Close()
                     mouseoverVariables = New List(Of mouseoverVariable)
                     numberOfGraphSeries = Val(lineData(nextLine + 1))
                     For index = 1 To numberOfGraphSeries

@@ -278,6 +278,8 @@ Partial Friend Class frmGraphs
 
     Private Sub chkTotalMouseover_CheckStateChanged(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles chkTotalMouseover.CheckStateChanged
         If noUpdate = True Then Exit Sub
+        ' Both branches rebuild the hover list, so the Data Filter grid built from it closes.
+        frmFilter.Close()
         If chkTotalMouseover.Checked Then
             ' Marks the chosen variables in the parameter dialog before it opens modally.
             For Each selectedVariableName As String In selectedVariableNames(5)
