@@ -33,15 +33,23 @@ Public Class MainJobTests
     End Sub
 
     ''' <summary>Calls frmMain's (private) handler name with args.</summary>
-    Private Shared Sub Handler(name As String, ParamArray args As Object())
+    Friend Shared Sub Handler(name As String, ParamArray args As Object())
         GetType(WinPEGrapher.frmMain).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(Forms.frmMain, args)
     End Sub
 
-    ''' <summary>A mouse press on chart 0 at chainage km, as tcChart_MouseDown receives it.</summary>
-    Private Shared Sub Press(btn As MouseButtons, km As Double)
+    ''' <summary>A mouse press on chart 0 at chainage km, as tcChart_MouseDown receives it; with shift, Shift is
+    ''' held where Control.ModifierKeys reads it under Mono (the X11 keyboard's key state table).</summary>
+    Friend Shared Sub Press(btn As MouseButtons, km As Double, Optional shift As Boolean = False)
         Dim c = M.tcChart(M.numGraphs - 1)
         Dim x = CInt((km - c.Axes.Bottom.Minimum) / (c.Axes.Bottom.Maximum - c.Axes.Bottom.Minimum) * c.Width)
-        Handler("tcChart_MouseDown", M.tcChart(0), New MouseEventArgs(btn, 1, x, 10, 0))
+        Dim kb = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim state As Byte() = kb.GetType().GetField("key_state_table", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(kb)
+        state(&H10) = If(shift, &H80, 0)
+        Try
+            Handler("tcChart_MouseDown", M.tcChart(0), New MouseEventArgs(btn, 1, x, 10, 0))
+        Finally
+            state(&H10) = 0
+        End Try
     End Sub
 
     ''' <summary>Sections as "start-end" with "L" when locked.</summary>
@@ -49,7 +57,7 @@ Public Class MainJobTests
         Return Excel.dataConstruction.Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0) & "-" & r(1)) & If(r(LUV.constLUV.sectionLock).ToString() = "True", "L", "")).ToArray()
     End Function
 
-    Private Shared Function ChartOf(title As String) As Steema.TeeChart.TChart
+    Friend Shared Function ChartOf(title As String) As Steema.TeeChart.TChart
         Return M.tcChart.Take(M.numGraphs).Single(Function(c) c.Header.Text = title)
     End Function
 
@@ -68,7 +76,7 @@ Public Class MainJobTests
         End If
     End Sub
 
-    Private Shared Function Cfg(sched As String, road As String) As String()
+    Friend Shared Function Cfg(sched As String, road As String) As String()
         Return File.ReadAllLines(Path.Combine(sched, road, "program.cfg"))
     End Function
 

@@ -156,8 +156,10 @@ Exiting:
 		Select Case MsgBox("Do you wish to apply these settings to the whole network?" & vbCrLf & "(Click No to only apply to files with the same surfacing)", MsgBoxStyle.YesNoCancel)
 			
 			Case MsgBoxResult.Yes
+				configName = "Custom" : configMode = 999
 				frmMain.applyNetwork(False)
 			Case MsgBoxResult.No
+				configName = "Custom" : configMode = 999
 				frmMain.applyNetwork(True)
 		End Select
 		

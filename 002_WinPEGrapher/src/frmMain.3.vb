@@ -372,6 +372,11 @@ Partial Friend Class frmMain
             Call showModuli()
         End If
     End Sub
+    Private Sub frmMain_EnabledChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.EnabledChanged
+        ' A modal window enables frmMain again as it closes; Mono then leaves no window focused, so
+        ' frmMain takes the focus back for its keys.
+        If Enabled Then Focus()
+    End Sub
     Private Sub frmMain_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.Resize
         If updateGraphs Then Call adjustGraphs()
     End Sub

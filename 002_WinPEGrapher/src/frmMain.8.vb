@@ -152,13 +152,13 @@ Partial Friend Class frmMain
 									lastLowerZ = Math.Abs(dataConstruction.Rows(i)(constLUV.sectionEnd) - xPos)
 									' This index is 1-based, so Rows(sectFound) is the row after
 									' the matched section end. Its start decides whether the
-									' deletion is allowed.
+									' deletion is allowed; the last end is the road's end, no break.
 									sectFound = CShort(i + 1)
 								End If
 							End If
 						Next i
 
-						If sectFound <> 0 Then
+						If sectFound <> 0 And sectFound < numConstruct Then
 							If checkSection(dataConstruction.Rows(sectFound)(constLUV.sectionStart), False) = vbEYellow Then
 								sectionsMod = True
 								Call ELXD.deleteSect(sectFound)

@@ -16,6 +16,8 @@ Partial Friend Class frmMain
         ' The chart index comes from the control name: "_tcChart_12" splits into "", "tcChart",
         ' "12", so every chart handled here must keep the _tcChart_N naming.
         iChart = Val(Split(sender.name, "_")(2))
+        ' A move can still reach a chart that a rebuild has emptied and hidden; it has nothing to read out.
+        If tcChart(iChart).Series.Count = 0 Then Exit Sub
 
         'x- and y-Koordinate auf Bildschirm
         mouseX = e.X

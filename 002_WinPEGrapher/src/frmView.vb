@@ -9,8 +9,9 @@ Friend Class frmView
 		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		
 		' KeyPreview lets Escape reach the form while the text box has focus. A modal view ends with
-		' Abort, which drops its edit; without it Mono leaves the owner disabled after Dispose.
-		If KeyCode = System.Windows.Forms.Keys.Escape Then DialogResult = System.Windows.Forms.DialogResult.Abort : Dispose()
+		' Abort, which drops its edit; without it Mono leaves the owner disabled after Dispose. Mono
+		' focuses no window after Dispose, so the window beneath takes the focus back for its keys.
+		If KeyCode = System.Windows.Forms.Keys.Escape Then DialogResult = System.Windows.Forms.DialogResult.Abort : Dispose() : mdiMain.ActiveMdiChild?.Focus()
 	End Sub
 	
 	Private Sub frmView_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
