@@ -361,30 +361,32 @@ Public Class GraphsJobTests
     End Sub
 
     ' J35: Wizard answers A-F (no, no, yes, no, no, yes) recommend GMP Precedent (option 1); on
-    ' "Testpit Information" CBR 10 and depth 264 give Na = 120 * 10^(264 / (219 - 211 + 58)) =
-    ' 1,200,000; Elmod2009Strain(Na) = 949 * 1.2^(-1/5.77) = 919.48 -> 919; Np 500,000: 919 /
-    ' (949 * 0.5^(-1/5.77) = 1070.13) = 0.859; Nf 2,000,000: 919.48 * 4^(-1/4.35) = 669, / (949 *
-    ' 2^(-1/5.77) = 841.58) = 0.795 < 1, so ratio 1 and strain 841.58 -> 842
+    ' "Testpit Information" the post-rehab road's CBR 8 and depth 264 give Na = 120 * 10^(264 /
+    ' (219 - 211 log 8 + 58 log² 8 = 75.751)) = 366,671; Elmod2009Strain(Na) = 949 *
+    ' 0.366671^(-1/5.77) = 1129.23 -> 1129; Np 500,000: 1129 / (949 * 0.5^(-1/5.77) = 1070.13) =
+    ' 1.055; Nf 2,000,000: 1129.23 * 4^(-1/4.35) = 821, / (949 * 2^(-1/5.77) = 841.58) = 0.976 < 1,
+    ' so ratio 1 and strain 841.58 -> 842
     <Fact> Public Sub WizardAndTestpitResidualLife()
-        InGraphsOfOne(Sub(g)
-                          g.ssTabs.SelectedIndex = 3
-                          g.butWizard.PerformClick()
-                          For Each o In {g._optResA_1, g._optResB_1, g._optResC_0, g._optResD_1, g._optResE_1, g._optResF_0}
-                              o.Checked = True
-                          Next
-                          Assert.Equal("The best method for you is GMP Precedent - Post FWD Only", g.txtResult.Text)
-                          Assert.Equal(1, g.cbResOption.SelectedIndex)
-                          Assert.StartsWith("GMP PRECEDENT", g.lblRationale.Text)
-                          g.ssRes.SelectedIndex = 1
-                          Type(g.txtResNoPreCBR, "10") : Type(g.txtResNoPreDepth, "264")
-                          Assert.Equal("1200000", g.txtResNoPreNa.Text)
-                          g.txtResNoPreNp.Text = "500000" : g.txtResNoPreNf.Text = "2000000"
-                          Assert.Equal({"500000", "2000000"}, {g.txtResNp.Text, g.txtResNf.Text})
-                          Assert.Equal({"0.859", "1", "919"}, {g.txtResNoPreNpRatio.Text, g.txtResNoPreNfRatio.Text, g.txtResPreStr.Text})
-                          Assert.Equal("Implied critical subgrade strain is 842 microstrain", g.lblResNoPre.Text)
-                          Dim nf = Pts(g.tcResNoPre, g.tcResNoPre.SeriesCount - 1)
-                          Assert.Equal({2000000.0, 841.58}, {nf.x(0), Math.Round(nf.y(0), 2)})
-                      End Sub)
+        Dim shown = GraphsPanelTests.InResidualLife(Sub(g)
+                                                        g._butResCurrent_1.PerformClick()
+                                                        g.butWizard.PerformClick()
+                                                        For Each o In {g._optResA_1, g._optResB_1, g._optResC_0, g._optResD_1, g._optResE_1, g._optResF_0}
+                                                            o.Checked = True
+                                                        Next
+                                                        Assert.Equal("The best method for you is GMP Precedent - Post FWD Only", g.txtResult.Text)
+                                                        Assert.Equal(1, g.cbResOption.SelectedIndex)
+                                                        Assert.StartsWith("GMP PRECEDENT", g.lblRationale.Text)
+                                                        g.ssRes.SelectedIndex = 1
+                                                        Type(g.txtResNoPreDepth, "264")
+                                                        Assert.Equal("366671", g.txtResNoPreNa.Text)
+                                                        g.txtResNoPreNp.Text = "500000" : g.txtResNoPreNf.Text = "2000000"
+                                                        Assert.Equal({"500000", "2000000"}, {g.txtResNp.Text, g.txtResNf.Text})
+                                                        Assert.Equal({"8", "1.055", "1", "1129"}, {g.txtResNoPreCBR.Text, g.txtResNoPreNpRatio.Text, g.txtResNoPreNfRatio.Text, g.txtResPreStr.Text})
+                                                        Assert.Equal("Implied critical subgrade strain is 842 microstrain", g.lblResNoPre.Text)
+                                                        Dim nf = Pts(g.tcResNoPre, g.tcResNoPre.SeriesCount - 1)
+                                                        Assert.Equal({2000000.0, 841.58}, {nf.x(0), Math.Round(nf.y(0), 2)})
+                                                    End Sub)
+        Assert.Equal({"This subroutine needs to be updated."}, shown)
     End Sub
     ''' <summary>Two fixture roads, the schedule opened on the first, then body in frmGraphs.</summary>
     Friend Shared Sub InGraphsOfTwo(body As Action(Of frmGraphs))

@@ -61,11 +61,11 @@ Public Class GraphsPanelTests
                    End Sub)
     End Sub
 
-    ''' <summary>Residual Life on a fresh form (its routines read the files chosen); returns the
-    ''' messages shown.</summary>
-    Friend Shared Function InResidualLife(body As Action(Of frmGraphs)) As List(Of String)
+    ''' <summary>Residual Life on a fresh form (its routines read the files chosen) over RoadA
+    ''' (strained as given); returns the messages shown.</summary>
+    Friend Shared Function InResidualLife(body As Action(Of frmGraphs), Optional strained As Boolean = False) As List(Of String)
         Dim sched = NewSchedule()
-        WriteRoad(sched, "RoadA")
+        WriteRoad(sched, "RoadA", strained:=strained)
         Return StartTests.OnUi(Sub()
                                    StartGated(sched)
                                    InGraphs(Sub(g)
@@ -77,8 +77,7 @@ Public Class GraphsPanelTests
 
     ' J35: Use Current and the pre-rehab folder button set the file bases Generate tests; wizard
     ' answers A No, H No choose item 4; TNZ and GMP Precedent caption the first page for their branch
-    ' of updateResPre, whose 100th percentile is the largest strain; the sections spin fills its box
-    ' and redraws
+    ' of updateResPre, read at its slider's 50 %; the sections spin fills its box and redraws
     <Fact> Public Sub ResidualLifeFilesMethodAndPage()
         Dim shown = InResidualLife(Sub(g)
                                        g._butResCurrent_1.PerformClick()
@@ -92,12 +91,12 @@ Public Class GraphsPanelTests
                                        g.cbResOption.SelectedIndex = 0
                                        Assert.Equal("Pre-Rehab", g.ssRes.TabPages(0).Text)
                                        g.ssRes.SelectedIndex = 0
-                                       Assert.Equal("Implied critical subgrade strain at 100% is 0 microstrain", g.lblResPre.Text)
+                                       Assert.Equal("Implied critical subgrade strain at 50% is 0 microstrain", g.lblResPre.Text)
                                        g.cbResOption.SelectedIndex = 1
                                        Assert.Equal("GMP Precedent", g.ssRes.TabPages(0).Text)
                                        GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g.vsSections, {New ScrollEventArgs(ScrollEventType.SmallIncrement, 1, 2)})
                                        Assert.Equal("2", g.txtSections.Text)
-                                       Assert.Equal("Implied critical subgrade strain at 100% is 8574 microstrain", g.lblResPre.Text)
+                                       Assert.Equal("Implied critical subgrade strain at 50% is 8574 microstrain", g.lblResPre.Text)
                                        Assert.Equal(10, Pts(g.tcResPre).x.Length)
                                    End Sub)
         Assert.All(shown, Sub(m) Assert.Equal("This subroutine needs to be updated.", m))

@@ -57,9 +57,9 @@ Public Class MainJobTests
         Return Enumerable.Range(0, s.XValues.Count).Select(Function(i) Math.Round(s.XValues(i), 4) & ":" & Math.Round(s.YValues(i), 4)).ToArray()
     End Function
 
-    ''' <summary>Starts the program on sched and opens its first road.</summary>
-    Friend Shared Sub Open(sched As String)
-        StartTests.Start(sched)
+    ''' <summary>Starts the program on sched (gated: with the WinPave placeholder) and opens its first road.</summary>
+    Friend Shared Sub Open(sched As String, Optional gated As Boolean = False)
+        If gated Then GraphsJobTests.StartGated(sched) Else StartTests.Start(sched)
         If Forms.m_frmMain Is Nothing Then
             With Forms.frmSchedule
                 .listSched.SelectedNode = .listSched.Nodes(0)

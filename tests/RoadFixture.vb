@@ -17,6 +17,8 @@ Imports Common.lanneRio
 ''' Halves: each half k = 0..4 / 5..9 takes overlayGranularRPP, remainingLifeRPP,
 ''' remainingLifeRPPStructuralEconomic and depthReconstruction from HalfA; with split:=True the
 ''' second half takes HalfB instead (needs an overlay, short lives, deeper reconstruction).
+''' With strained:=True each point also has subgrade strain Strains(k) microstrain, curvature
+''' Strains(k) / 4000 mm, CBR Strains(k) / 100 (instead of 8) and h1 150; points:=n keeps k = 0..n-1.
 ''' </summary>
 Public Module RoadFixture
     Public ReadOnly D0s As Double() = {0.62, 0.48, 0.91, 0.55, 0.7, 0.83, 0.44, 0.97, 0.66, 0.59}
@@ -26,6 +28,7 @@ Public Module RoadFixture
     Public ReadOnly HalfB As (ovl As Double(), life As Double(), econ As Double, recon As Double) =
         ({50, 60, 50, 60, 50}, {5, 8, 3, 6, 9}, 10, 250)
     Public ReadOnly Sensors As Double() = {0, 200, 300, 450, 600, 900, 1200, 1500}
+    Public ReadOnly Strains As Double() = {600, 1350, 900, 750, 1200, 1050, 650, 1300, 800, 1000}
 
     ''' <summary>Loads the shipped Variables workbook into Excel.dataCols (once).</summary>
     Public Sub UseVariables()
@@ -49,7 +52,8 @@ Public Module RoadFixture
     ''' in library form ("\tmp\sched_x\Road\Road").
     ''' </summary>
     Public Function WriteRoad(schedule As String, Optional road As String = "Road", Optional stage As Integer = 3,
-                              Optional split As Boolean = False, Optional breaks As Double() = Nothing, Optional surface2 As String = "CS") As String
+                              Optional split As Boolean = False, Optional breaks As Double() = Nothing, Optional surface2 As String = "CS",
+                              Optional strained As Boolean = False, Optional points As Integer = 10) As String
         UseVariables()
         Dim dir = Path.Combine(schedule, road), fb = Path.Combine(dir, road)
         Directory.CreateDirectory(dir)
@@ -89,17 +93,17 @@ Public Module RoadFixture
              Sheet("Construction", "sectionStart,sectionEnd,sectionLength,sectionLock",
                    Enumerable.Range(0, bounds.Length - 1).Select(Function(i) New Object() {bounds(i), bounds(i + 1), Math.Round(bounds(i + 1) - bounds(i), 4), False})))
 
-        Dim pts = Enumerable.Range(0, 10).Select(
+        Dim pts = Enumerable.Range(0, points).Select(
             Function(k)
                 Dim h = If(split AndAlso k >= 5, HalfB, HalfA), j = k Mod 5
                 Return New Object() {road, k / 10, If(k Mod 2 = 0, "L", "R"), 2, New Date(2023, 3, 15), If(k < 5, 1, 2), 1,
-                    D0s(k), 300.0, 80.0, 60.0, 0.0, 8.0, 2.0, 0.5, 1.5, 20.0, 20.0, 2.0,
-                    h.ovl(j), h.life(j), h.econ, h.recon}
+                    D0s(k), 300.0, 80.0, 60.0, 0.0, If(strained, Strains(k) / 100, 8.0), 2.0, 0.5, 1.5, 20.0, 20.0, 2.0,
+                    h.ovl(j), h.life(j), h.econ, h.recon}.Concat(If(strained, New Object() {Strains(k) / 1000000.0, Strains(k) / 4000, 150.0}, {})).ToArray()
             End Function).ToArray()
         Save(fb & "_Detail.xls",
              Sheet("Detail", "road_id,location,lane,num_lanes,reading_date,sectionModel,sectionConstruction,d0s,E1,E5,C0,n,CBR," &
                    "designMESA,pastMESA,remainingMESARPPStructuralEconomic,remainingLifeGoverningIAL,remainingLifePotholing,criticalLayerRPP," &
-                   "overlayGranularRPP,remainingLifeRPP,remainingLifeRPPStructuralEconomic,depthReconstruction", pts),
+                   "overlayGranularRPP,remainingLifeRPP,remainingLifeRPPStructuralEconomic,depthReconstruction" & If(strained, ",verticalStrainSubgrade,curvature,h1", ""), pts),
              Sheet("Dev", "chainage,tsdCode,remainingLifeRPPDeterministic", pts.Select(Function(p) New Object() {p(1), 0.0, 20.0})))
         Return LibPath(fb)
     End Function

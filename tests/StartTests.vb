@@ -65,6 +65,7 @@ Public Class StartTests
         Forms.frmMain = Nothing : Forms.frmSchedule = Nothing : Forms.frmLoading = Nothing : Forms.mdiMain = Nothing
         Application.DoEvents()
         WinPEGrapher.modDecl.quitApplication = False : Excel.dlgError = False
+        WinPEGrapher.modDecl.fileResPre = Nothing : WinPEGrapher.modDecl.fileResPost = Nothing
     End Sub
 
     ''' <summary>The start: mdiMain shown (its Load runs) from a new current folder holding

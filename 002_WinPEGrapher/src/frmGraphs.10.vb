@@ -110,6 +110,7 @@ Partial Friend Class frmGraphs
 
             'load detail and deviation data from data file
             loadExcelDetails(p, tempDetail, tempDev, Nothing, Nothing, False)
+            xlDetailFile = p & "_Detail.xls"
             'load model
             loadExcelData(p, Nothing, Nothing, tempModel, Nothing, False)
 

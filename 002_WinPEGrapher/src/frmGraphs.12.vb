@@ -124,6 +124,7 @@ Partial Friend Class frmGraphs
             fileBase = Mid(lanneRio.DirSearch.lstFiles(currentFile), InStr(lanneRio.DirSearch.lstFiles(currentFile), "|") + 1)
             fileBase = lanneRio.StringFunctions.RChop(fileBase, 11)
             Call lanneRio.Excel.loadExcelDetails(fileBase, lanneRio.Excel.tempDetail, lanneRio.Excel.tempDev, Nothing, Nothing, False)
+            lanneRio.Excel.xlDetailFile = fileBase & "_Detail.xls"
             Call lanneRio.Excel.loadExcelData(fileBase, Nothing, Nothing, lanneRio.Excel.tempModel, lanneRio.Excel.tempConstruction, False)
             ' Colour depends on the file's position in this run; with 3 files they take steps 1, 2
             ' and 3 of 3.
@@ -292,6 +293,7 @@ Partial Friend Class frmGraphs
             Else
                 MsgBox("This subroutine needs to be updated.")
                 lanneRio.Excel.loadExcelDetails(FileBase, lanneRio.Excel.tempDetail)
+                lanneRio.Excel.xlDetailFile = fName
             End If
 
             For lanneRio.Excel.currRec = 0 To lanneRio.Excel.tempDetail.Rows.Count - 1

@@ -164,14 +164,17 @@ Partial Friend Class frmGraphs
             lineSeries.ColorEach = True
             lineSeries.HorizAxis = Steema.TeeChart.Styles.HorizontalAxis.Custom
             For i = 0 To cumCompData.Count - 1
-                lineSeries.Add(cumCompData(i), (i - 1) / (cumCompData.Count - 1) * 100, Math.Round(cumCompData(i), 0), getColour(vbEBlue))
+                lineSeries.Add(cumCompData(i), i / (cumCompData.Count - 1) * 100, Math.Round(cumCompData(i), 0), getColour(vbEBlue))
             Next i
 		ElseIf ssRes.TabPages(0).Text = "GMP Precedent" Then 
 			updateResGMPPrec()
 		End If
+		' Without a file there are no strains and nothing to draw.
+		If cumCompData.Count = 0 Then Exit Sub
 		
-		' Curve is read at the complement of tPerc, e.g. tPerc 10 gives the 90th percentile.
-		currX = 100 - tPerc
+		' Curve is read at the complement of the slider's percentage, e.g. 10 gives the 90th
+		' percentile.
+		currX = 100 - sldResTerm.Value
 		
 		' Position of the percentile in the sorted strains, interpolated linearly between
 		' neighbours using the fractional part. E.g. 11 values at the 50th percentile give 0.5 *
@@ -291,6 +294,9 @@ Partial Friend Class frmGraphs
 		lblResGMPWarn.Visible = False
 		
 		FileName = fileResPost + "_Detail.xls"
+        ' The strains replace whatever an earlier getParam left in the list, so a missing file
+        ' leaves it empty.
+        cumCompData.Clear()
         ' A detail file matching xlDetailFile is already loaded into tempDetail.
         If Not IO.File.Exists(FileName) Then
             MsgBox("File not found")
@@ -300,10 +306,9 @@ Partial Friend Class frmGraphs
         Else
 			MsgBox("This subroutine needs to be updated.")
 			loadExcelDetails(fileResPost, tempDetail)
+			xlDetailFile = FileName
         End If
 
-        ' The strains replace whatever an earlier getParam left in the list.
-        cumCompData.Clear()
         For currRec = 0 To tempDetail.Rows.Count - 1
             LUVFactor = tempDetail.Rows(currRec)(detailLUV.location)
             'calculate thickness
@@ -357,7 +362,7 @@ Partial Friend Class frmGraphs
         lineSeries.HorizAxis = Steema.TeeChart.Styles.HorizontalAxis.Custom
         lineSeries.CustomHorizAxis = tcResPre.Axes.Custom(1)
         For i = 0 To cumCompData.Count - 1
-            lineSeries.Add(cumCompData(i), (i - 1) / (cumCompData.Count - 1) * 100, Math.Round(cumCompData(i), 0), getColour(vbEBlue))
+            lineSeries.Add(cumCompData(i), i / (cumCompData.Count - 1) * 100, Math.Round(cumCompData(i), 0), getColour(vbEBlue))
         Next i
 		
 	End Sub

@@ -70,9 +70,9 @@ Partial Friend Class frmGraphs
         lineSeries.HorizAxis = Steema.TeeChart.Styles.HorizontalAxis.Custom
         lineSeries.CustomHorizAxis = tcResPost.Axes.Custom(1)
         For i = 0 To cumCompData.Count - 1
-            ' y is the cumulative percentage (i-1)/(Count-1)*100. For example, with 11 strains, i
-            ' = 6 gives 50%.
-            lineSeries.Add(cumCompData.Item(i), (i - 1) / (cumCompData.Count - 1) * 100, CStr(Round(cumCompData.Item(i), 0)), getColour(vbEBlue))
+            ' y is the cumulative percentage i/(Count-1)*100. For example, with 11 strains, i = 5
+            ' gives 50%.
+            lineSeries.Add(cumCompData.Item(i), i / (cumCompData.Count - 1) * 100, CStr(Round(cumCompData.Item(i), 0)), getColour(vbEBlue))
         Next i
 
 
@@ -103,17 +103,17 @@ Partial Friend Class frmGraphs
 
         If RELAtallowableStr > 0 Then
             ' Stops at the first strain above the allowable. If none is above it, i ends at Count.
-            For i = 0 To cumCurrData.Count - 1
+            For i = 0 To cumCompData.Count - 1
                 If cumCompData.Item(i) > RELAtallowableStr Then
                     Exit For
                 End If
             Next
 
-            If i > cumCurrData.Count Then
+            If i = cumCompData.Count Then
                 relLifeLF = 100
-            ElseIf i > 1 Then
-                strainInc1 = Round((i - 2) / (cumCurrData.Count - 1) * 100, 1)
-                strainInc2 = Round((i - 1) / (cumCurrData.Count - 1) * 100, 1)
+            ElseIf i > 0 Then
+                strainInc1 = Round((i - 1) / (cumCompData.Count - 1) * 100, 1)
+                strainInc2 = Round(i / (cumCompData.Count - 1) * 100, 1)
                 cumlife1 = cumCompData.Item(i - 1)
                 cumlife2 = cumCompData.Item(i)
                 ' Linear fraction between the bracketing strains. For example, an allowable of 250
@@ -123,8 +123,8 @@ Partial Friend Class frmGraphs
                 relLifeLF = strainInc1 + relLifeInc1 * (strainInc2 - strainInc1)
 
             Else
-                ' When one of the first two strains already exceeds the allowable, the achieved
-                ' reliability is 0.
+                ' When the smallest strain already exceeds the allowable, the achieved reliability
+                ' is 0.
                 relLifeLF = 0
             End If
 
@@ -136,8 +136,8 @@ Partial Friend Class frmGraphs
             lineSeries.HorizAxis = Steema.TeeChart.Styles.HorizontalAxis.Custom
             lineSeries.CustomHorizAxis = tcResPost.Axes.Custom(1)
             lineLabel = "Achieved Reliability: " & Round(relLifeLF, 0) & "% -> " & Round(RELAtallowableStr, 0) & " Microstrain"
-            ' The horizontal line ends at the smaller of the allowable strain and a data strain.
-            strainLimit = Int(Min(cumCompData(cumCurrData.Count), RELAtallowableStr))
+            ' The horizontal line ends at the smaller of the allowable strain and the largest strain.
+            strainLimit = Int(Min(cumCompData(cumCompData.Count - 1), RELAtallowableStr))
             lineSeries.Add(0, relLifeLF, lineLabel, getColour(vbEBlue))
             lineSeries.Add(strainLimit, relLifeLF, lineLabel, getColour(vbEBlue))
             lineSeries.Add(strainLimit, 0, lineLabel, getColour(vbEBlue))
@@ -149,17 +149,17 @@ Partial Friend Class frmGraphs
             lblResAchRel.ForeColor = ColorTranslator.FromOle(If(achievedRel > Val(txtResReqRel.Text), vbEGreen, vbERed))
 
             ' Calculate the strain at the required reliability level
-            For i = 0 To cumCurrData.Count - 1
+            For i = 0 To cumCompData.Count - 1
                 ' Finds the first index whose cumulative percentage exceeds the required
                 ' reliability.
-                If Round((i - 1) / (cumCurrData.Count - 1) * 100, 1) > reqREL Then
+                If Round(i / (cumCompData.Count - 1) * 100, 1) > reqREL Then
                     Exit For
                 End If
             Next
 
             ' Get the strain values at the required reliability difference bounding values
-            strainInc1 = Round((i - 2) / (cumCurrData.Count - 1) * 100, 1)
-            strainInc2 = Round((i - 1) / (cumCurrData.Count - 1) * 100, 1)
+            strainInc1 = Round((i - 1) / (cumCompData.Count - 1) * 100, 1)
+            strainInc2 = Round(i / (cumCompData.Count - 1) * 100, 1)
             cumlife1 = cumCompData.Item(i - 1)
             cumlife2 = cumCompData.Item(i)
 
@@ -226,13 +226,13 @@ Partial Friend Class frmGraphs
         ' Calulate the reliability at each allowable strain value and plot
         If cbResOption.SelectedIndex = 3 Then
             lifeIndex = 0
-            For i = 0 To cumCurrData.Count - 1
-                ' Walks the strains from the largest index downward, with y = (Count - i)/(Count -
-                ' 1)*100. lifeIndex keeps the last i whose life is below Lf, and only the GMP
-                ' branch later uses it.
-                relLifeYears = getGMPResidualLife(cumCompData.Item(cumCurrData.Count - i + 1), Val(txtResGMPNf.Text), Val(txtResGMPssf.Text))
-                If relLifeYears < Val(txtResLf.Text) Then lifeIndex = i
-                lineSeries.Add(relLifeYears, (cumCurrData.Count - i) / (cumCurrData.Count - 1) * 100, CStr(relLifeYears), getColour(vbEBlue))
+            For i = 0 To cumCompData.Count - 1
+                ' Walks the strains from the largest index downward, with y = (Count - 1 - i)/(Count
+                ' - 1)*100. lifeIndex counts the lives below Lf, and only the GMP branch later uses
+                ' it.
+                relLifeYears = getGMPResidualLife(cumCompData.Item(cumCompData.Count - 1 - i), Val(txtResGMPNf.Text), Val(txtResGMPssf.Text))
+                If relLifeYears < Val(txtResLf.Text) Then lifeIndex = i + 1
+                lineSeries.Add(relLifeYears, (cumCompData.Count - 1 - i) / (cumCompData.Count - 1) * 100, CStr(relLifeYears), getColour(vbEBlue))
             Next
         Else
             ' In the non-GMP path a zero allowable or precracking strain leaves the method here,
@@ -240,9 +240,9 @@ Partial Friend Class frmGraphs
             If Val(txtResAllowStr.Text) = 0 Or Val(txtResPreStr.Text) = 0 Then Exit Sub
 
             lifeIndex = 0
-            For i = 0 To cumCurrData.Count - 1
-                relLifeYears = getResidualLife(cumCompData.Item(cumCurrData.Count - i + 1), Val(txtResNp.Text), Val(txtResNf.Text))
-                lineSeries.Add(relLifeYears, (cumCurrData.Count - i) / (cumCurrData.Count - 1) * 100, CStr(relLifeYears), getColour(vbEBlue))
+            For i = 0 To cumCompData.Count - 1
+                relLifeYears = getResidualLife(cumCompData.Item(cumCompData.Count - 1 - i), Val(txtResNp.Text), Val(txtResNf.Text))
+                lineSeries.Add(relLifeYears, (cumCompData.Count - 1 - i) / (cumCompData.Count - 1) * 100, CStr(relLifeYears), getColour(vbEBlue))
             Next
         End If
         ' Add the residual life at the required reliabilty
@@ -251,7 +251,7 @@ Partial Friend Class frmGraphs
             lblResPostLife.Text = txtResReqRel.Text & " % of the Road has a Residual Life >              years"
 
             ' Get the bounding index for the required reliabilty residual life
-            relIndex = Min(Max(Int(reqREL / 100 * (cumCurrData.Count - 1) + 1), 1), cumCurrData.Count - 1)
+            relIndex = Min(Max(Int(reqREL / 100 * (cumCompData.Count - 1)), 0), cumCompData.Count - 2)
 
             ' Get the residual life at the required reliabilty
             If cbResOption.SelectedIndex = 3 Then
@@ -264,8 +264,8 @@ Partial Friend Class frmGraphs
 
 
             ' Get the strain values at the required reliability difference bounding values
-            strainInc1 = (relIndex - 1) / (cumCurrData.Count - 1) * 100
-            strainInc2 = relIndex / (cumCurrData.Count - 1) * 100
+            strainInc1 = relIndex / (cumCompData.Count - 1) * 100
+            strainInc2 = (relIndex + 1) / (cumCompData.Count - 1) * 100
 
             ' Interpolate in the x-axis then the y-axis
             relLifeInc2 = (reqREL - strainInc1) / (strainInc2 - strainInc1)
@@ -306,21 +306,21 @@ Partial Friend Class frmGraphs
                 If lifeIndex = 0 Then
                     ' lifeIndex 0 is taken to mean 100% of the road reaches Lf.
                     relLifeInc1 = 100
-                ElseIf lifeIndex = cumCurrData.Count Then
+                ElseIf lifeIndex = cumCompData.Count Then
                     relLifeInc1 = 0
                 Else
-                    strainInc1 = Round((cumCurrData.Count - lifeIndex - 1) / (cumCurrData.Count - 1) * 100, 1)
-                    strainInc2 = Round((cumCurrData.Count - lifeIndex) / (cumCurrData.Count - 1) * 100, 1)
+                    strainInc1 = Round((cumCompData.Count - lifeIndex - 1) / (cumCompData.Count - 1) * 100, 1)
+                    strainInc2 = Round((cumCompData.Count - lifeIndex) / (cumCompData.Count - 1) * 100, 1)
 
                     ' Get the residual life at the next allowable strain value
-                    relLifeWallace = getGMPResidualLife(cumCompData.Item(cumCurrData.Count - lifeIndex), Val(txtResGMPNf.Text), Val(txtResGMPssf.Text))
+                    relLifeWallace = getGMPResidualLife(cumCompData.Item(cumCompData.Count - lifeIndex - 1), Val(txtResGMPNf.Text), Val(txtResGMPssf.Text))
 
                     ' getGMPResidualLife caps at 100, so exactly 100 means the capped life and is
                     ' treated as full reliability.
                     If relLifeWallace = 100 Then
                         relLifeInc1 = 100
                     Else
-                        relLifeYears = getGMPResidualLife(cumCompData.Item(cumCurrData.Count - lifeIndex + 1), Val(txtResGMPNf.Text), Val(txtResGMPssf.Text))
+                        relLifeYears = getGMPResidualLife(cumCompData.Item(cumCompData.Count - lifeIndex), Val(txtResGMPNf.Text), Val(txtResGMPssf.Text))
 
                         ' Interpolate in the x-axis then the y-axis
                         relLifeInc2 = (Log10(relLifeLF) - Log10(relLifeWallace)) / (Log10(relLifeYears) - Log10(relLifeWallace))

@@ -57,8 +57,8 @@ Partial Friend Class frmGraphs
     Private Sub ssRes_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ssRes.SelectedIndexChanged
         Static oldResPanel As Short = ssRes.SelectedIndex
 
-        ' Tab 0 rebuilds the creep damage charts from scratch, tab 2 refreshes post damage and tab
-        ' 5 refreshes support. Other tabs only switch.
+        ' Tab 0 rebuilds the creep damage charts from scratch, tab 1 refreshes the test pit CBR and
+        ' chart, tab 2 refreshes post damage and tab 5 refreshes support. Other tabs only switch.
         If ssRes.SelectedIndex = 0 Then 'Creep damage
             'Is it just the graphs updating?
             If graphsUpdating Then Exit Sub
@@ -73,6 +73,9 @@ Partial Friend Class frmGraphs
             updateResPre()
             graphsUpdating = False
             'The "sequence" tab
+        ElseIf ssRes.SelectedIndex = 1 Then         'Test pit
+            updateAllowESA()
+            updateAustroads84()
         ElseIf ssRes.SelectedIndex = 2 Then         'Post damage
             updateResPost()
         ElseIf ssRes.SelectedIndex = 5 Then         'Support

@@ -144,11 +144,10 @@ Partial Friend Class frmGraphs
 
         tcResDC.Axes.Left.AutomaticMaximum = True
 
-        ReDim sortDeflMESA(Excel.numPoints)
-
         getParam(fileResPost, Excel_LUV.detailLUV.d0s, 50, 1, True)
         ' Without a post-rehab file there is nothing to draw.
         If cumCompData.Count = 0 Then Exit Sub
+        ReDim sortDeflMESA(cumCompData.Count)
 
         For i = 0 To cumCompData.Count - 1
             ' Divide by the factor before the inverse lookup to undo the scaling applied to the
@@ -206,8 +205,8 @@ Partial Friend Class frmGraphs
             .CustomVertAxis = tcResDC.Axes.Custom(0)
             .HorizAxis = HorizontalAxis.Bottom
 
-            For i = 0 To Excel.numPoints - 1
-                .Add(sortDeflMESA(i), (i - 1) / (Excel.numPoints - 1) * 100, "Residual Life", Color.Blue)
+            For i = 0 To cumCompData.Count
+                .Add(sortDeflMESA(i), (i - 1) / (cumCompData.Count - 1) * 100, "Residual Life", Color.Blue)
             Next i
         End With
 
@@ -215,16 +214,16 @@ Partial Friend Class frmGraphs
         ' locate the % of the road with residual life greater than "currLife"
         currLife = Val(txtResDCLife.Text)
 
-        For i = 0 To cumCurrData.Count - 1
+        For i = 0 To cumCompData.Count
             ' Find the first sorted life above currLife. The share of the road below it is
             ' interpolated between that entry and the one before.
             If sortDeflMESA(i) > currLife Then Exit For
         Next
-        If i > cumCurrData.Count Then
+        If i > cumCompData.Count Then
             n = 100
         ElseIf i > 1 Then
-            startPoint = Math.Round((i - 2) / (Excel.numPoints - 1) * 100, 1)
-            endPoint = Math.Round((i - 1) / (Excel.numPoints - 1) * 100, 1)
+            startPoint = Math.Round((i - 2) / (cumCompData.Count - 1) * 100, 1)
+            endPoint = Math.Round((i - 1) / (cumCompData.Count - 1) * 100, 1)
             prevLife = sortDeflMESA(i - 1)
             nextLife = sortDeflMESA(i)
             ' If prevLife is 8, nextLife is 12 and currLife is 10, fraction is 0.5 and n lands

@@ -310,6 +310,8 @@ Partial Friend Class frmGraphs
     End Function
 
     Public Sub updateAllowESA()
+        ' The CBR is the post-rehab road's at the slider's percentage.
+        txtResNoPreCBR.Text = getParam(fileResPost, detailLUV.CBR, sldResNoPreTerm.Value)
         ' Zero or blank CBR or depth clears Na instead of calling austroadsESA. Log10(0) would
         ' otherwise enter the factor.
         If Val(txtResNoPreCBR.Text) = 0 Then

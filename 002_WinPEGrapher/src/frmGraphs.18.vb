@@ -169,14 +169,14 @@ Partial Friend Class frmGraphs
 
         Else
             tcSupp.Axes.Bottom.Maximum = 999
-            tcSupp.Axes.Bottom.Minimum = suppArray(1, 1)
-            tcSupp.Axes.Bottom.Maximum = suppArray(cumCurrData.Count, 1)
+            tcSupp.Axes.Bottom.Minimum = suppArray(0, 1)
+            tcSupp.Axes.Bottom.Maximum = suppArray(cumCompData.Count - 1, 1)
             tcSupp.Axes.Bottom.Logarithmic = False
             tcSupp.Axes.Bottom.Title.Caption = "Chainage (km)"
 
             tcSupp.Axes.Custom(1).Maximum = 999
-            tcSupp.Axes.Custom(1).Minimum = suppArray(1, 1)
-            tcSupp.Axes.Custom(1).Maximum = suppArray(cumCurrData.Count, 1)
+            tcSupp.Axes.Custom(1).Minimum = suppArray(0, 1)
+            tcSupp.Axes.Custom(1).Maximum = suppArray(cumCompData.Count - 1, 1)
             tcSupp.Axes.Custom(1).Logarithmic = False
             tcSupp.Axes.Custom(1).Title.Caption = "Chainage (km)"
 
@@ -191,7 +191,7 @@ Partial Friend Class frmGraphs
         End If
 
         'sort values (smallest to largest as we go towards the top)
-        For ii = 0 To CInt(cumCurrData.Count - 1)
+        For ii = 0 To CInt(cumCompData.Count - 1)
             ' Sorting reorders sortArray, so it is a working copy. suppArray stays in chainage
             ' order, which keeps index ii lined up with cumCompData(ii) inside the checks.
             sortArray(ii, 1) = suppArray(ii, 1)
@@ -203,17 +203,17 @@ Partial Friend Class frmGraphs
         Next ii
 
         If _optSupp_0.Checked Then
-            arraySort2D(sortArray, 2, False, False, 0, cumCurrData.Count)
-            For ii = 0 To cumCurrData.Count - 1
+            arraySort2D(sortArray, 2, False, False, 0, cumCompData.Count - 1)
+            For ii = 0 To cumCompData.Count - 1
                 ' In exceedance mode, column 1 is overwritten with a percentage taken only
                 ' from the sorted position. The chainage in sortArray is lost, and suppArray
                 ' still keeps it.
-                sortArray(ii, 1) = (cumCurrData.Count - ii) / (cumCurrData.Count - 1) * 100
+                sortArray(ii, 1) = (cumCompData.Count - 1 - ii) / (cumCompData.Count - 1) * 100
             Next ii
         End If
 
         'pre components
-        For ii = 0 To CInt(cumCurrData.Count - 1)
+        For ii = 0 To CInt(cumCompData.Count - 1)
             If _optSupp_0.Checked Then
                 lineSeries = tcSupp.Series(0)
                 lineSeries.Add(sortArray(ii, 2), sortArray(ii, 1), "Original Residual Life", getColour(vbEBlue))
@@ -230,19 +230,19 @@ Partial Friend Class frmGraphs
         If _chkSupp_3.Checked Then updateSuppNMR()
 
         'sort values (smallest to largest as we go towards the top)
-        For ii = 0 To cumCurrData.Count - 1
+        For ii = 0 To cumCompData.Count - 1
             ' The final curve is drawn from column 3, after every check has lowered it.
             sortArray(ii, 2) = suppArray(ii, 3)
         Next ii
         If _optSupp_0.Checked Then
-            arraySort2D(sortArray, 2, False, False, 0, cumCurrData.Count)
-            For ii = 0 To cumCurrData.Count - 1
-                sortArray(ii, 1) = (cumCurrData.Count - ii) / (cumCurrData.Count - 1) * 100
+            arraySort2D(sortArray, 2, False, False, 0, cumCompData.Count - 1)
+            For ii = 0 To cumCompData.Count - 1
+                sortArray(ii, 1) = (cumCompData.Count - 1 - ii) / (cumCompData.Count - 1) * 100
             Next ii
         End If
 
         'final
-        For ii = 0 To CInt(cumCurrData.Count - 1)
+        For ii = 0 To CInt(cumCompData.Count - 1)
             If _optSupp_0.Checked Then
                 lineSeries = tcSupp.Series(5)
                 lineSeries.Add(sortArray(ii, 2), sortArray(ii, 1), "Final Residual Life", getColour(vbEBlue))
@@ -265,7 +265,7 @@ Partial Friend Class frmGraphs
         ' The loop reads cumCompData after this call, so the call has to come first.
         getParam(fileResPost, detailLUV.curvature, 50, 1, False)
 
-        For ii = 0 To cumCurrData.Count - 1
+        For ii = 0 To cumCompData.Count - 1
             minValue = suppArray(ii, 2)
             ' For example, a value of 0.51 with Sc = 2 gives 0.51 / 0.85 / 2 = 0.3. The
             ' inverse curve result is then divided by Nf to give the life.
@@ -276,13 +276,13 @@ Partial Friend Class frmGraphs
         Next ii
 
         If _optSupp_0.Checked Then
-            arraySort2D(sortArray, 2, False, False, 0, cumCurrData.Count)
-            For ii = 0 To cumCurrData.Count - 1
-                sortArray(ii, 1) = (cumCurrData.Count - ii) / (cumCurrData.Count - 1) * 100
+            arraySort2D(sortArray, 2, False, False, 0, cumCompData.Count - 1)
+            For ii = 0 To cumCompData.Count - 1
+                sortArray(ii, 1) = (cumCompData.Count - 1 - ii) / (cumCompData.Count - 1) * 100
             Next ii
         End If
 
-        For ii = 0 To CInt(cumCurrData.Count - 1)
+        For ii = 0 To CInt(cumCompData.Count - 1)
             If _optSupp_0.Checked Then
                 tcSupp.Series(1).Add(sortArray(ii, 2), sortArray(ii, 1), "Curvature Check", getColour(vbEGreen))
             Else
@@ -299,7 +299,7 @@ Partial Friend Class frmGraphs
         getParam(fileResPost, detailLUV.E1, 50, 1, False)
 
         Dim minValue As Double
-        For ii = 0 To cumCurrData.Count - 1
+        For ii = 0 To cumCompData.Count - 1
             ' For example, 300 / 4 = 75 is below 80, so that section's life drops to 0. A
             ' value of 320 gives 80 and keeps the original life.
             If cumCompData(ii) / 4 < 80 Then
@@ -312,13 +312,13 @@ Partial Friend Class frmGraphs
         Next ii
 
         If _optSupp_0.Checked Then
-            arraySort2D(sortArray, 2, False, False, 0, cumCurrData.Count)
-            For ii = 0 To cumCurrData.Count - 1
-                sortArray(ii, 1) = (cumCurrData.Count - ii) / (cumCurrData.Count - 1) * 100
+            arraySort2D(sortArray, 2, False, False, 0, cumCompData.Count - 1)
+            For ii = 0 To cumCompData.Count - 1
+                sortArray(ii, 1) = (cumCompData.Count - 1 - ii) / (cumCompData.Count - 1) * 100
             Next ii
         End If
 
-        For ii = 0 To CInt(cumCurrData.Count - 1)
+        For ii = 0 To CInt(cumCompData.Count - 1)
             If _optSupp_0.Checked Then 'radio boxes
                 tcSupp.Series(2).Add(sortArray(ii, 2), sortArray(ii, 1), "CBR Check", getColour(vbEOrange))
             Else

@@ -14,7 +14,7 @@ Partial Friend Class frmGraphs
         'Paint suppelementary graph
         Dim strain As Double
         Call getParam(fileResPost, detailLUV.verticalStrainLayer1, 50, 1, False)
-        For i As Integer = 0 To cumCurrData.Count - 1
+        For i As Integer = 0 To cumCompData.Count - 1
             ' The computed strain is scaled by the Nf box, and the stored value in column 2 is
             ' kept when it is lower.
             strain = Math.Min(suppArray(i, 2), ELMOD2009StrainInv(cumCompData(i) * 1000000, True, , Val(txtSuppSf.Text)) / Val(txtResNf.Text))
@@ -27,13 +27,13 @@ Partial Friend Class frmGraphs
         ' When this option is set, rows are sorted on the check value and column 1 is overwritten
         ' with a percentage. Otherwise column 1 is plotted as it stands.
         If _optSupp_0.Checked Then
-            arraySort2D(sortArray, 2, False, False, 0, cumCurrData.Count)
-            For i As Integer = 0 To cumCurrData.Count - 1
-                sortArray(i, 1) = (cumCurrData.Count - i) / (cumCurrData.Count - 1) * 100
+            arraySort2D(sortArray, 2, False, False, 0, cumCompData.Count - 1)
+            For i As Integer = 0 To cumCompData.Count - 1
+                sortArray(i, 1) = (cumCompData.Count - 1 - i) / (cumCompData.Count - 1) * 100
             Next i
         End If
 
-        For i As Integer = 0 To cumCurrData.Count - 1
+        For i As Integer = 0 To cumCompData.Count - 1
             If _optSupp_0.Checked Then
                 ' Here the check value goes on X and the percentage on Y. The other branch swaps
                 ' the axes.
@@ -52,7 +52,7 @@ Partial Friend Class frmGraphs
 
         Dim NMR As Double
         Call getParam(fileResPost, detailLUV.normalisedModularRatio, 50, 1, False)
-        For i As Integer = 0 To cumCurrData.Count - 1
+        For i As Integer = 0 To cumCompData.Count - 1
 
             ' Rows where cumCompData is below 1 are forced to 0. This also drags column 3 down to
             ' 0 for those rows.
@@ -66,13 +66,13 @@ Partial Friend Class frmGraphs
         Next i
 
         If _optSupp_0.Checked Then
-            arraySort2D(sortArray, 2, False, False, 0, cumCurrData.Count)
-            For i As Integer = 0 To cumCurrData.Count - 1
-                sortArray(i, 1) = (cumCurrData.Count - i) / (cumCurrData.Count - 1) * 100
+            arraySort2D(sortArray, 2, False, False, 0, cumCompData.Count - 1)
+            For i As Integer = 0 To cumCompData.Count - 1
+                sortArray(i, 1) = (cumCompData.Count - 1 - i) / (cumCompData.Count - 1) * 100
             Next i
         End If
 
-        For i As Integer = 0 To cumCurrData.Count - 1
+        For i As Integer = 0 To cumCompData.Count - 1
             If _optSupp_0.Checked Then
                 tcSupp.Series(4).Add(sortArray(i, 2), sortArray(i, 1), "NMR Check", getColour(vbEPurple))
             Else

@@ -377,6 +377,7 @@ Partial Friend Class frmGraphs
                         createNetworkGraph()
                     Else
                         tempDetail = dataDetail
+                        xlDetailFile = currFileBase & "_Detail.xls"
                         tempDev = dataDev
                         tempModel = dataModel
 

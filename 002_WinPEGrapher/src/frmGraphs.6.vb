@@ -223,6 +223,8 @@ Partial Friend Class frmGraphs
             ' number. Red marks a custom value.
             sldResNoPreTerm.Value = tPerc
             lblResNoPreTerm.ForeColor = System.Drawing.Color.Red
+            updateAllowESA()
+            updateAustroads84()
         End If
     End Sub
 

@@ -224,6 +224,7 @@ Partial Friend Class frmGraphs
             dataString = getGraphTitle(fName, 0, False)
 
             loadExcelDetails(fName, tempDetail, tempDev)
+            xlDetailFile = fName & "_Detail.xls"
             loadExcelData(fName, , , tempModel)
 
             createGraph(dataString, True, "", , , tColour)
