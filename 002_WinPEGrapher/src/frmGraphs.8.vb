@@ -110,7 +110,7 @@ Partial Friend Class frmGraphs
 
         ' 673 is the width at the designed font; the form's scaling widens the controls by the
         ' same ratio when the font in use is wider (Mono's stand-in for Tahoma).
-        Me.Width = 673 * CurrentAutoScaleDimensions.Width / 6
+        Me.Width = scaledWidth(673)
         ' Lets the form see Escape and F8 before the focused control handles them.
         KeyPreview = True
         ' This stays set while the combo boxes below get their starting indexes, so their change
