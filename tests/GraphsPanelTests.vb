@@ -77,7 +77,9 @@ Public Class GraphsPanelTests
 
     ' J35: Use Current and the pre-rehab folder button set the file bases Generate tests; wizard
     ' answers A No, H No choose item 4; TNZ and GMP Precedent caption the first page for their branch
-    ' of updateResPre, read at its slider's 50 %; the sections spin fills its box and redraws
+    ' of updateResPre, read at its slider's 50 % on the line under the chart; the sections spin fills
+    ' its box and redraws. GMP models each point's own layers: Odemark on 150/100 + 20k/120/150 mm over
+    ' 300/250/200/150/80 MPa gives 674.32 microstrain at k = 0 down to 394.71 at k = 9, median 509
     <Fact> Public Sub ResidualLifeFilesMethodAndPage()
         Dim shown = InResidualLife(Sub(g)
                                        g._butResCurrent_1.PerformClick()
@@ -91,14 +93,15 @@ Public Class GraphsPanelTests
                                        g.cbResOption.SelectedIndex = 0
                                        Assert.Equal("Pre-Rehab", g.ssRes.TabPages(0).Text)
                                        g.ssRes.SelectedIndex = 0
-                                       Assert.Equal("Implied critical subgrade strain at 50% is 0 microstrain", g.lblResPre.Text)
+                                       Assert.Equal("Implied critical subgrade strain at 50% is 950 microstrain", g.Label12.Text)
                                        g.cbResOption.SelectedIndex = 1
                                        Assert.Equal("GMP Precedent", g.ssRes.TabPages(0).Text)
                                        GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g.vsSections, {New ScrollEventArgs(ScrollEventType.SmallIncrement, 1, 2)})
                                        Assert.Equal("2", g.txtSections.Text)
-                                       Assert.Equal("Implied critical subgrade strain at 50% is 8574 microstrain", g.lblResPre.Text)
-                                       Assert.Equal(10, Pts(g.tcResPre).x.Length)
-                                   End Sub)
+                                       Assert.Equal("Implied critical subgrade strain at 50% is 509 microstrain", g.Label12.Text)
+                                       Dim strains = Pts(g.tcResPre).x
+                                       Assert.Equal({394.71, 674.32}, {Math.Round(strains(0), 2), Math.Round(strains(9), 2)})
+                                   End Sub, strained:=True)
         Assert.All(shown, Sub(m) Assert.Equal("This subroutine needs to be updated.", m))
     End Sub
 
@@ -120,7 +123,9 @@ Public Class GraphsPanelTests
 
     ' The form opens wide enough for every control shown under Mono's font scaling (the custom-lines
     ' panel stands beyond, for Show Custom Lines), and its maximise button still maximises at once;
-    ' Restore, and Show then Hide Mouseover, come back to that width with nothing cut (Back included)
+    ' Restore, and Show then Hide Mouseover, come back to that width with nothing cut (Back included);
+    ' Restore puts the Parameter Diag. chart and its X Log Scale box back where they opened, the box
+    ' in the chart's lower right and the chart above the options row
     <Fact> Public Sub FormOpensWideEnoughForItsControls()
         InGraphsOfOne(Sub(g)
                           Dim all As Func(Of Control, IEnumerable(Of Control)) = Nothing
@@ -128,10 +133,14 @@ Public Class GraphsPanelTests
                           Dim cut = all(g).Where(Function(c) c.Visible AndAlso Not g.frmCustom.Contains(c) AndAlso c IsNot g.frmCustom AndAlso Not g.ClientRectangle.Contains(New Drawing.Rectangle(g.PointToClient(c.PointToScreen(Drawing.Point.Empty)), c.Size))).Select(Function(c) c.Name)
                           Assert.Empty(cut)
                           Dim w = g.Width
+                          Dim layout = Function() {g.tcDiag.Top, g.chkLogScaleX.Top, g.tcDiag.Right - g.chkLogScaleX.Right}
+                          Dim opened = layout()
                           g._butMaximise_1.PerformClick()
                           Assert.Equal(Screen.PrimaryScreen.WorkingArea.Width, g.Width)
                           g._butMaximise_1.PerformClick()
                           Assert.Equal({w, 0}, {g.Width, cut.Count()})
+                          Assert.Equal(opened, layout())
+                          Assert.True(g.tcDiag.Bounds.Contains(g.chkLogScaleX.Bounds) And g.tcDiag.Bottom <= g.frmOptions.Top)
                           g.menShowMouse.PerformClick() : g.menShowMouse.PerformClick()
                           Assert.Equal({w, 0}, {g.Width, cut.Count()})
                       End Sub)

@@ -76,19 +76,19 @@ Public Class ResidualJobTests
                                        g.cbResOption.SelectedIndex = 1
                                        Type(g.txtResPreNp, "2000000")
                                        Assert.Equal(10, Pts(g.tcResPre).x.Length)
-                                   End Sub)
+                                   End Sub, strained:=True)
         Assert.Equal({"This subroutine needs to be updated."}, shown)
     End Sub
 
     ' Pre-Rehab reads the 50 % its slider shows: the median of the ten strains, halfway between 900
-    ' and 1000 microstrain
+    ' and 1000 microstrain, on the line under the chart
     <Fact> Public Sub PreRehabReadsThePercentageItsSliderShows()
         InResidualLife(Sub(g)
                            g._butResCurrent_0.PerformClick()
                            g.butWizard.PerformClick()
                            g.cbResOption.SelectedIndex = 0
                            g.ssRes.SelectedIndex = 0
-                           Assert.Equal("Implied critical subgrade strain at 50% is 950 microstrain", g.lblResPre.Text)
+                           Assert.Equal("Implied critical subgrade strain at 50% is 950 microstrain", g.Label12.Text)
                        End Sub, strained:=True)
     End Sub
 

@@ -18,7 +18,8 @@ Imports Common.lanneRio
 ''' remainingLifeRPPStructuralEconomic and depthReconstruction from HalfA; with split:=True the
 ''' second half takes HalfB instead (needs an overlay, short lives, deeper reconstruction).
 ''' With strained:=True each point also has subgrade strain Strains(k) microstrain, curvature
-''' Strains(k) / 4000 mm, CBR Strains(k) / 100 (instead of 8) and h1 150; points:=n keeps k = 0..n-1.
+''' Strains(k) / 4000 mm, CBR Strains(k) / 100 (instead of 8), layers h1..h4 150/100 + 20k/120/150 mm and
+''' E2..E4 250/200/150 MPa; points:=n keeps k = 0..n-1.
 ''' </summary>
 Public Module RoadFixture
     Public ReadOnly D0s As Double() = {0.62, 0.48, 0.91, 0.55, 0.7, 0.83, 0.44, 0.97, 0.66, 0.59}
@@ -98,12 +99,12 @@ Public Module RoadFixture
                 Dim h = If(split AndAlso k >= 5, HalfB, HalfA), j = k Mod 5
                 Return New Object() {road, k / 10, If(k Mod 2 = 0, "L", "R"), 2, New Date(2023, 3, 15), If(k < 5, 1, 2), 1,
                     D0s(k), 300.0, 80.0, 60.0, 0.0, If(strained, Strains(k) / 100, 8.0), 2.0, 0.5, 1.5, 20.0, 20.0, 2.0,
-                    h.ovl(j), h.life(j), h.econ, h.recon}.Concat(If(strained, New Object() {Strains(k) / 1000000.0, Strains(k) / 4000, 150.0}, {})).ToArray()
+                    h.ovl(j), h.life(j), h.econ, h.recon}.Concat(If(strained, New Object() {Strains(k) / 1000000.0, Strains(k) / 4000, 150.0, 100.0 + 20 * k, 120.0, 150.0, 250.0, 200.0, 150.0}, {})).ToArray()
             End Function).ToArray()
         Save(fb & "_Detail.xls",
              Sheet("Detail", "road_id,location,lane,num_lanes,reading_date,sectionModel,sectionConstruction,d0s,E1,E5,C0,n,CBR," &
                    "designMESA,pastMESA,remainingMESARPPStructuralEconomic,remainingLifeGoverningIAL,remainingLifePotholing,criticalLayerRPP," &
-                   "overlayGranularRPP,remainingLifeRPP,remainingLifeRPPStructuralEconomic,depthReconstruction" & If(strained, ",verticalStrainSubgrade,curvature,h1", ""), pts),
+                   "overlayGranularRPP,remainingLifeRPP,remainingLifeRPPStructuralEconomic,depthReconstruction" & If(strained, ",verticalStrainSubgrade,curvature,h1,h2,h3,h4,E2,E3,E4", ""), pts),
              Sheet("Dev", "chainage,tsdCode,remainingLifeRPPDeterministic", pts.Select(Function(p) New Object() {p(1), 0.0, 20.0})))
         Return LibPath(fb)
     End Function

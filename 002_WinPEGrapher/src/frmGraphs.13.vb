@@ -192,7 +192,7 @@ Partial Friend Class frmGraphs
 		lineSeries.Add(0, currX, currX & "th Percentile", getColour(vbERed))
 		lineSeries.Add(subgradeStrain, currX, Math.Round(subgradeStrain, 0) & " Microstrain", getColour(vbERed))
 		lineSeries.Add(subgradeStrain, 0, Math.Round(subgradeStrain, 0) & " Microstrain", getColour(vbERed))
-		lblResPre.Text = "Implied critical subgrade strain at " & Math.Round(currX, 0) & "% is " & Math.Round(subgradeStrain, 0) & " microstrain"
+		Label12.Text = "Implied critical subgrade strain at " & Math.Round(currX, 0) & "% is " & Math.Round(subgradeStrain, 0) & " microstrain"
 		txtResPreStr.Text = Math.Round(subgradeStrain, 0)
 		
 		
@@ -317,13 +317,13 @@ Partial Friend Class frmGraphs
             totH = 0
             For i = 1 To 5
                 If i < 5 Then
-                    H(i) = tempDetail.Rows(currRec)(detailLUV.h1) + i - 1
+                    H(i) = tempDetail.Rows(currRec)(detailLUV.h1 + i - 1)
                     If H(i) > 0 Then
                         surfThickRound = i
                     End If
                     totH = totH + H(i)
                 End If
-                e(i) = tempDetail.Rows(currRec)(detailLUV.E1) + i - 1
+                e(i) = tempDetail.Rows(currRec)(detailLUV.E1 + i - 1)
             Next i
 
             C0 = tempDetail.Rows(currRec)(detailLUV.C0)

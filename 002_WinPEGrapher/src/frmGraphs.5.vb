@@ -215,7 +215,7 @@ Partial Friend Class frmGraphs
             tcTotal.BringToFront()
         Else
             Width = scaledWidth(673)
-            Height = 780 * CurrentAutoScaleDimensions.Height / 13
+            Height = scaledHeight(780)
             CenterToScreen()
             tcCum.SendToBack()
             tcDiag.SendToBack()
@@ -223,7 +223,7 @@ Partial Friend Class frmGraphs
         End If
 
         ssTabs.Width = Me.Width - 20
-        ssTabs.Height = Me.Height - 150
+        ssTabs.Height = Me.Height - scaledHeight(150)
 
         frmCrop.Visible = Not maximise
         frmButtons.Visible = Not maximise
@@ -233,29 +233,29 @@ Partial Friend Class frmGraphs
         gbDiag.Visible = Not maximise
         gbTotal.Visible = Not maximise
 
-        tcCum.Top = If(maximise, 0, 54)
+        tcCum.Top = If(maximise, 0, scaledHeight(54))
         tcCum.Left = If(maximise, 0, 6)
         tcCum.Width = ssTabs.Width - 16
         ' A maximised chart leaves 52 px of the tab height. Otherwise the space above the chart is
         ' also taken off.
-        tcCum.Height = ssTabs.Height - If(Not maximise, 142, 52)
+        tcCum.Height = ssTabs.Height - If(Not maximise, scaledHeight(142), 52)
         chkLogScale.Left = tcCum.Width - 80
         chkLogScale.Top = tcCum.Top + tcCum.Height - 29
         chkFixAxes.Top = tcCum.Top + tcCum.Height - 29
         butRefresh.Left = _butMaximise_1.Left - 41
 
-        tcDiag.Top = If(maximise, 0, 100)
+        tcDiag.Top = If(maximise, 0, scaledHeight(100))
         tcDiag.Left = If(maximise, 0, 5)
         tcDiag.Width = ssTabs.Width - 15
-        tcDiag.Height = ssTabs.Height - If(Not maximise, 168, 52)
-        chkLogScaleX.Left = ssTabs.Top + tcDiag.Top + tcDiag.Height - 21
-        chkLogScaleX.Top = ssTabs.Top + tcDiag.Top + tcDiag.Height - 21
+        tcDiag.Height = ssTabs.Height - If(Not maximise, scaledHeight(168), 52)
+        chkLogScaleX.Left = tcDiag.Width - scaledWidth(70)
+        chkLogScaleX.Top = tcDiag.Top + tcDiag.Height - scaledHeight(29)
 
 
-        tcTotal.Top = If(maximise, 0, 54)
+        tcTotal.Top = If(maximise, 0, scaledHeight(54))
         tcTotal.Left = If(maximise, 0, 6)
         tcTotal.Width = ssTabs.Width - 16
-        tcTotal.Height = ssTabs.Height - If(Not maximise, 131, 52)
+        tcTotal.Height = ssTabs.Height - If(Not maximise, scaledHeight(131), 52)
         chkTotalLogScale.Left = ssTabs.Width - 80
         chkTotalLogScale.Top = tcTotal.Top + tcTotal.Height - 29
         chkMinMaxTotal.Top = (tcTotal.Top + tcTotal.Height) - 29
@@ -275,6 +275,11 @@ Partial Friend Class frmGraphs
     ''' <summary>A width of the designed layout in the form's scaling (the controls' font ratio).</summary>
     Private Function scaledWidth(ByVal designed As Integer) As Integer
         Return designed * CurrentAutoScaleDimensions.Width / 6
+    End Function
+
+    ''' <summary>A height of the designed layout in the form's scaling.</summary>
+    Private Function scaledHeight(ByVal designed As Integer) As Integer
+        Return designed * CurrentAutoScaleDimensions.Height / 13
     End Function
 
     ''' <summary>
