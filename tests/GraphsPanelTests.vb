@@ -77,7 +77,8 @@ Public Class GraphsPanelTests
 
     ' J35: Use Current and the pre-rehab folder button set the file bases Generate tests; wizard
     ' answers A No, H No choose item 4; TNZ and GMP Precedent caption the first page for their branch
-    ' of updateResPre, read at its slider's 50 % on the line under the chart; the sections spin fills
+    ' of updateResPre, read at its slider's 50 % on the line under the chart (TNZ: the median of the
+    ' ten strains, halfway between 900 and 1000 microstrain); the sections spin fills
     ' its box and redraws. GMP models each point's own layers: Odemark on 150/100 + 20k/120/150 mm over
     ' 300/250/200/150/80 MPa gives 674.32 microstrain at k = 0 down to 394.71 at k = 9, median 509
     <Fact> Public Sub ResidualLifeFilesMethodAndPage()

@@ -80,18 +80,6 @@ Public Class ResidualJobTests
         Assert.Equal({"This subroutine needs to be updated."}, shown)
     End Sub
 
-    ' Pre-Rehab reads the 50 % its slider shows: the median of the ten strains, halfway between 900
-    ' and 1000 microstrain, on the line under the chart
-    <Fact> Public Sub PreRehabReadsThePercentageItsSliderShows()
-        InResidualLife(Sub(g)
-                           g._butResCurrent_0.PerformClick()
-                           g.butWizard.PerformClick()
-                           g.cbResOption.SelectedIndex = 0
-                           g.ssRes.SelectedIndex = 0
-                           Assert.Equal("Implied critical subgrade strain at 50% is 950 microstrain", g.Label12.Text)
-                       End Sub, strained:=True)
-    End Sub
-
     ' Testpit Information shows the post-rehab road's CBR at its slider's percentage (getParam's
     ' rank: 50 % of 10 is the 5th smallest, 9) and Na from it at depth 264; a custom 20 % (the 2nd,
     ' 6.5) redraws both: 120 * 10^(264 / (219 - 211 log 6.5 + 58 log² 6.5 = 85.80)) = 143,214
