@@ -362,7 +362,7 @@ Public Class ArrayFunctions
                 dummy = tArray(i)
                 ' Xor with descending inverts the comparison to give descending order. The Object
                 ' comparison is late-bound.
-                If dummy > tArray(i + 1) Xor descending Then
+                If dummy <> tArray(i + 1) AndAlso (dummy > tArray(i + 1) Xor descending) Then
                     tArray(i) = tArray(i + 1)
                     tArray(i + 1) = dummy
                     lastchange = i
