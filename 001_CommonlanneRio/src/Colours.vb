@@ -13,7 +13,7 @@ Public Class Colours
     ''' Returns a new Font owned by the caller and leaves currentFont as it was.
     ''' </summary>
     Public Shared Function setBoldFont(currentFont As Font, setToBold As Boolean) As Font
-        setBoldFont = New Font(currentFont, If(setToBold, FontStyle.Bold, FontStyle.Regular))
+        setBoldFont = New Font(currentFont, If(setToBold, currentFont.Style Or FontStyle.Bold, currentFont.Style And Not FontStyle.Bold))
     End Function
 
     Public Shared Function getColour(tColour As Long) As Color
