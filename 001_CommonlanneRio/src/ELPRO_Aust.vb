@@ -866,10 +866,9 @@ Public Class ELPRO_Aust
             calcType = 5
         End If
 
-        ' The row comes from the thickness with no clamping, so only overlays of 40 to 150 mm
-        ' in 5 mm steps land on a filled row. 35 mm reaches the empty row 0, and 30 mm or 155
-        ' mm fall outside the arrays.
-        Dim MAT_level As Short = asphaltOverlay / 5 - 7
+        ' The row comes from the thickness and is held to rows 1 to 23, so overlays under 40 mm
+        ' use the 40 mm row and overlays over 150 mm use the 150 mm row.
+        Dim MAT_level As Short = Math.Min(Math.Max(CDbl(asphaltOverlay) / 5 - 7, 1), 23)
 
 
         Dim aCoeffNsa As Double = aNsa(MAT_level, calcType)
