@@ -204,10 +204,14 @@ Partial Public Class ELXD
 
                 elements = filterTextFile(breakFile, dataGeneral.Rows(0)("Road ID"), 0, ",")
                 If elements.Count > 0 Then
-                    ' The array width comes from the first line's field count, and the
+                    ' The array width comes from the widest line's field count, and the
                     ' Collection is 1-based. Fields are stored as Val results, so non-numeric
                     ' text becomes 0.
-                    ReDim breakArray(0 To elements.Count - 1, 0 To UBound(elements(1)))
+                    j = 0
+                    For i = 1 To elements.Count
+                        If UBound(elements(i)) > j Then j = UBound(elements(i))
+                    Next
+                    ReDim breakArray(0 To elements.Count - 1, 0 To j)
                     For i = 1 To elements.Count
 
                         For j = 0 To UBound(elements(i))
@@ -335,8 +339,9 @@ Partial Public Class ELXD
 
                     ' The three-part search compares only against sectOverlay, not the best
                     ' two-part result. Any three-part hit replaces breakPoint1, and lastEnd
-                    ' stays 0 when none is found.
+                    ' stays 0 when none is found, in which case the two-part result stands.
                     lastEnd = 0.0#
+                    Dim twoPartSum As Double = bestOvlSum
                     bestOvlSum = sectOverlay
 
                     ' j starts at i + 2, so the middle part always spans at least two points.
@@ -361,6 +366,8 @@ Partial Public Class ELXD
                             End If
                         Next
                     Next
+
+                    If lastEnd = 0.0# Then bestOvlSum = twoPartSum
 
                     ' Breaks are inserted only when a split scored below sectOverlay.
                     ' numConstruct is re-read each pass, so the new parts are examined in
