@@ -43,7 +43,7 @@ Partial Public Class ELXD
                         'assume two courses of AC
                         isThickAC = True
                         Excel.dataModel.Rows(tSect - 1).Item(Excel_LUV.modelLUV.L2Type) = Excel.dataModel.Rows(tSect - 1).Item(Excel_LUV.modelLUV.L1Type)
-                        Excel.dataModel.Rows(tSect - 1).Item(Excel_LUV.modelLUV.L1Thickness) = Excel.dataModel.Rows(tSect - 1).Item(Excel_LUV.modelLUV.L1Thickness)
+                        Excel.dataModel.Rows(tSect - 1).Item(Excel_LUV.modelLUV.L2Thickness) = Excel.dataModel.Rows(tSect - 1).Item(Excel_LUV.modelLUV.L1Thickness)
                         Excel.dataModel.Rows(tSect - 1).Item(Excel_LUV.modelLUV.L1Type) = "AC"
                         Excel.dataModel.Rows(tSect - 1).Item(Excel_LUV.modelLUV.L1Thickness) = surfThick
                     Else
