@@ -46,7 +46,7 @@ Partial Public Class ELXD
 
 
 
-        If File.Exists(tFileName) Then
+        If Not File.Exists(tFileName) Then
             overlayGraph = defaultGranularOverlay
             For T = 1 To numSects
                 ' Any AC or OG section switches the whole run to the AC default.
@@ -85,7 +85,7 @@ Partial Public Class ELXD
 
             ' The first line is rewritten through a temporary copy. Every other line is copied
             ' unchanged.
-            If overlayGraph = 0 Then
+            If overlayGraph <= 0 Then
                 On Error GoTo Repair
                 File.Copy(tFileName, tFileName & "2", True)
                 FileOpen(1, tFileName & "2", OpenMode.Input)
@@ -180,11 +180,11 @@ Repair:
         tLane = dataDetail.Rows(currRec)(detailLUV.Lane)
         ' get points at the corresponding stations each side.
         P2P = 0
-        ' Step back to the nearest earlier row in the same lane. Rows below index 2 are never
-        ' reached, and if none is found P2P is 0, so the point stands in for its own neighbour.
+        ' Step back to the nearest earlier row in the same lane. If none is found P2P is 0, so
+        ' the point stands in for its own neighbour.
         Do
             P2P = P2P + 1
-            If currRec - P2P < 2 Then
+            If currRec - P2P < 0 Then
                 P2P = 0
                 Exit Do
             End If
