@@ -29,8 +29,11 @@ Public Class GPSFunctions
         Dim myCommand As String = My.Application.Info.DirectoryPath & "\concord\concord.exe -iWGS84 -oNZMG -P4 """ & inFile & """ """ & outFile & """"
         resultString = Shell.ExecDOS(myCommand, Nothing)
         FileOpen(fileNum, outFile, OpenMode.Input)
-        resultString = LineInput(fileNum)
-        FileClose(fileNum)
+        Try
+            resultString = LineInput(fileNum)
+        Finally
+            FileClose(fileNum)
+        End Try
 
         ' Easting is the text before the first double space and northing the text from there on;
         ' Val stops at the first non-numeric character.
