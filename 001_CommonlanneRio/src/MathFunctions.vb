@@ -111,13 +111,13 @@ Public Shared Function poly(ByRef x As Double, ByRef n As Double, ByRef a() As D
     Next i
 End Function
 Public Shared Function findPoint(ByRef x1 As Double, ByRef y1 As Double, ByRef x2 As Double, ByRef y2 As Double, ByRef x As Double) As Double
-    Dim xs(2) As Double
-    Dim ys(2) As Double
+    Dim xs(1) As Double
+    Dim ys(1) As Double
 
-    xs(1) = x1
-    xs(2) = x2
-    ys(1) = y1
-    ys(2) = y2
+    xs(0) = x1
+    xs(1) = x2
+    ys(0) = y1
+    ys(1) = y2
 
     findPoint = Interp(x, xs, ys)
 
@@ -316,16 +316,16 @@ Public Shared Function Interp(ByRef x As Double, ByRef xs() As Double, ByRef ys(
     Dim i As Integer
 
     ilow = LBound(xs, 1)
-    If Val(CStr(x)) < Val(xs(ilow)) Then Interp = ys(ilow) : Exit Function
+    If x < xs(ilow) Then Interp = ys(ilow) : Exit Function
 
     ihi = UBound(xs, 1)
-    If Val(CStr(x)) > Val(xs(ihi)) Then Interp = ys(ihi) : Exit Function
+    If x > xs(ihi) Then Interp = ys(ihi) : Exit Function
 
     For i = ilow To ihi
         ' An x equal to the last xs value is returned here, before xs(i + 1) would be read past
         ' the end.
-        If Val(CStr(x)) = Val(xs(i)) Then Interp = ys(i) : Exit Function
-        If Val(CStr(x)) > Val(xs(i)) And Val(CStr(x)) < Val(xs(i + 1)) Then
+        If x = xs(i) Then Interp = ys(i) : Exit Function
+        If x > xs(i) And x < xs(i + 1) Then
             Interp = ys(i) + (ys(i + 1) - ys(i)) * (x - xs(i)) / (xs(i + 1) - xs(i))
             Exit Function
         End If
@@ -657,6 +657,9 @@ Public Sub closestPointToLine(ByRef a_x1 As Double, ByRef a_y1 As Double, ByRef 
                 y_found = a_y2
 
             End If
+        Else
+            x_found = X
+            y_found = Math.Min(Math.Max(Y, Math.Min(a_y1, a_y2)), Math.Max(a_y1, a_y2))
         End If
 
     Else
