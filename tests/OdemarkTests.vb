@@ -32,7 +32,7 @@ Public Class OdemarkTests
         ' sz = 0.646447 + 3pp/(2πR²) k³ = 0.646447 + 0.026833 = 0.673279 (q1 = 1.5 * 0.7071³ = 0.530 is less)
         ' dz = max(0.112235 + p6, q6) = q6 = 1.35 * 200π/(2π √200 100) * (1.3 + 0.5) = 0.171827
         ' sr = q2 = 2pp/(2π 200) * (3 * 0.7071 * 0.5 - 0.3/1.7071) = 0.442462, with the midpoint's own
-        ' sin (the code reuses the far load's sin 0.8944 and gets 0.76066)
+        ' sin (the far load's sin 0.8944 would give 0.76066)
         Odemark.boussinesq(10.0, 100.0, 0.35, sz, sr, 0, ez, er, dz, pp, 1.0, 20.0)
         Assert.Equal(0.673279, CDbl(sz), 6) : Assert.Equal(0.171827, CDbl(dz), 6)
         Assert.Equal(0.442462, CDbl(sr), 6)

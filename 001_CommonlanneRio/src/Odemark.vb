@@ -71,7 +71,7 @@ Public Class Odemark
                                   ByRef hStrainMid() As Double, Optional ByRef dz As Double = Nothing, _
                                   Optional ByRef dSurface() As Double = Nothing, Optional ByRef pp As Double = -1, _
                                   Optional ByRef so As Double = -1, Optional ByRef dw As Double = -1, _
-                                  Optional equivThick As Integer = 0)
+                                  Optional ByRef equivThick As Integer = 0)
         ' -1 marks an argument that was not given, so a real value of -1 cannot be passed.
         If pp = -1 Then pp = Excel.winPAVEConstants.pp
         If so = -1 Then so = Excel.winPAVEConstants.so
@@ -280,7 +280,7 @@ Public Class Odemark
             sz = Math.Max(CDbl(sz), q1)
             sr = Math.Max(CDbl(sr), Math.Max(q2, q3))
             ez = Math.Max(CDbl(ez), xi2)
-            er = Math.Min(CDbl(er), Math.Max(q4, q5))
+            er = Math.Min(CDbl(er), Math.Min(q4, q5))
             dz = Math.Max(CDbl(dz), q6)
         End If
 
