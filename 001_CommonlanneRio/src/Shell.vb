@@ -273,6 +273,10 @@ Public Class Shell
 
         System.Windows.Forms.Application.DoEvents()
         start.cb = Len(start)
+        If procHide Then
+            start.dwFlags = STARTF_USESHOWWINDOW
+            start.wShowWindow = SW_HIDE
+        End If
 
         ' With no application name, the first token of cmdLine names the program to run.
         ret = CreateProcessA(0&, cmdLine, sa, sa, True, NORMAL_PRIORITY_CLASS, _
@@ -372,6 +376,8 @@ Public Class Shell
         ret = CreateProcessA(0&, sCmdline, sa, sa, True, NORMAL_PRIORITY_CLASS, 0&, 0&, start, proc)
         If ret = 0 Then
             ExecDOS = "CreateProcess failed. Error: " & Err.LastDllError & " - " & Err.Description
+            CloseHandle(hWritePipe)
+            CloseHandle(hReadPipe)
             Exit Function
         End If
 
