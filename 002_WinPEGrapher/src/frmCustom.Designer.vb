@@ -154,7 +154,7 @@
         '
         Me.butImport.BackColor = System.Drawing.SystemColors.Control
         Me.butImport.Cursor = System.Windows.Forms.Cursors.Default
-        Me.butImport.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.butImport.DialogResult = System.Windows.Forms.DialogResult.None
         Me.butImport.ForeColor = System.Drawing.SystemColors.ControlText
         Me.butImport.Location = New System.Drawing.Point(828, 620)
         Me.butImport.Name = "butImport"
@@ -537,7 +537,7 @@
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.SystemColors.Control
-        Me.CancelButton = Me.butImport
+        Me.CancelButton = Me.butCancel
         Me.ClientSize = New System.Drawing.Size(898, 746)
         Me.Controls.Add(Me.lblComment)
         Me.Controls.Add(Me._butMove_3)

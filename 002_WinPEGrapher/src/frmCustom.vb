@@ -53,9 +53,6 @@ Friend Class frmCustom
 	End Sub
 	
 	
-	''' <summary>
-	''' This form's CancelButton is butImport, so pressing Esc also runs this import.
-	''' </summary>
 	Private Sub butImport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butImport.Click
 		
 		frmMain.importSettings()
