@@ -47,7 +47,9 @@ Friend Class frmCustom
 		tvSelected.Nodes.Clear()
 		graphTotal = 0
 		For u = 0 To tvOptions.Nodes.Count - 1
-			If tvOptions.Nodes.Item(u).NodeFont.Bold Then changeBoldFont(tvOptions.Nodes.Item(u).NodeFont, tvOptions.Font)
+			For Each child As System.Windows.Forms.TreeNode In tvOptions.Nodes.Item(u).Nodes
+				If Not IsNothing(child.NodeFont) AndAlso child.NodeFont.Bold Then changeBoldFont(child.NodeFont, tvOptions.Font)
+			Next child
 		Next u
 		
 	End Sub
@@ -295,16 +297,16 @@ Exiting:
 		'UPGRADE_WARNING: Couldn't resolve default property of object eventSender.name. Click for more: 'ms-help://MS.VSCC.v90/dv_commoner/local/redirect.htm?keyword="6A50421D-15FE-4896-8A1B-2EC21E9037B2"'
 		Select Case CShort(Val(Split(eventSender.name, "_")(2)))
 			Case 0
-				' Unchecking Auto reloads the stored limit from the Detail table. Checking it
+				' Unchecking Auto reloads the stored limit from the Detail or Dev table. Checking it
 				' blanks the box.
-				_txtOptions_0.Text = If(eventSender.checked, "", CStr(dataCols.Tables("Detail").Rows(currentGraph).Item("xMin")))
+				_txtOptions_0.Text = If(eventSender.checked, "", CStr(If(currentGraph < 300, dataCols.Tables("Detail").Rows(currentGraph), dataCols.Tables("Dev").Rows(currentGraph - 300)).Item("xMin")))
 				If frameOptions.Enabled Then
 					_lblOptions_0.Enabled = Not eventSender.checked
 					_txtOptions_0.Enabled = Not eventSender.checked
 					If Not eventSender.checked Then _txtOptions_0.Focus()
 				End If
 			Case 1
-				_txtOptions_1.Text = If(eventSender.checked, "", CStr(dataCols.Tables("Detail").Rows(currentGraph).Item("xMax")))
+				_txtOptions_1.Text = If(eventSender.checked, "", CStr(If(currentGraph < 300, dataCols.Tables("Detail").Rows(currentGraph), dataCols.Tables("Dev").Rows(currentGraph - 300)).Item("xMax")))
 				If frameOptions.Enabled Then
 					_lblOptions_1.Enabled = Not eventSender.checked
 					_txtOptions_1.Enabled = Not eventSender.checked
