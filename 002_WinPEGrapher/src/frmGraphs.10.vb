@@ -10,6 +10,9 @@ Imports Common.lanneRio.DirSearch
 Partial Friend Class frmGraphs
     Inherits System.Windows.Forms.Form
 
+    Private currSeriesStart As Integer = -1
+    Private currSeriesStride As Integer = 1
+
     Public Sub dispTotalParam(Optional ByVal tLane As String = "")
         Dim tpArrayList As New List(Of List(Of Double))
         Dim tpArray As New List(Of List(Of Double))
@@ -73,6 +76,7 @@ Partial Friend Class frmGraphs
             lineSeries.LinePen.Width = 3
         Next i
 
+        lstFiles.Sort()
         If chkTotalNetwork.Checked = True Then
             'Checked
             startFile = 0
@@ -97,7 +101,8 @@ Partial Friend Class frmGraphs
             butAbort.Visible = False
         End If
 
-        lstFiles.Sort()
+        currFile = -1
+        currSeriesStart = -1
         currFileColours = New List(Of Long)
         'for each file based on directory search
         For currentFile = startFile To endFile
@@ -105,7 +110,7 @@ Partial Friend Class frmGraphs
             p = RChop(lstFiles.Item(currentFile), 11)
             inFile = p & "_Data.xls"
             ' The match ignores case, and currFile marks which file to highlight later.
-            If InStr(UCase(inFile), UCase(currFileBase)) > 0 Then currFile = currentFile
+            If UCase(RChop(Mid(lstFiles(currentFile), InStr(lstFiles(currentFile), "|") + 1), 11)) = UCase(currFileBase) Then currFile = currentFile
             tChartTitle = getGraphTitle(p, 0, False)
 
             'load detail and deviation data from data file
@@ -155,8 +160,15 @@ Partial Friend Class frmGraphs
                             Next l
                     End Select
 
-                    For j = 0 To currentNetworkSect - 1
+                    If currFile = currentFile And variableTChart = 0 Then
+                        currSeriesStart = tcTotal.SeriesCount
+                        currSeriesStride = currentNetworkSect
+                    End If
 
+                    For j = 1 To currentNetworkSect
+
+                        tStartX = Double.MaxValue
+                        tEndX = Double.MinValue
                         Select Case cbDisplayNet.SelectedIndex
                             Case 0  '- Whole Network
                                 tStartX = tempDetail.Rows(0).Item(detailLUV.location)
@@ -172,7 +184,7 @@ Partial Friend Class frmGraphs
                                     If tempDetail.Rows(k).Item(detailLUV.sectionModel) = j Then tEndX = tempDetail.Rows(k)(detailLUV.location)
                                 Next k
                             Case 2  '- Construction
-                                For l = 1 To tempDetail.Rows.Count - 1
+                                For l = 0 To tempDetail.Rows.Count - 1
                                     If tempDetail.Rows(l).Item(detailLUV.sectionConstruction) = j Then
                                         tStartX = tempDetail.Rows(l)(detailLUV.location)
                                         Exit For
@@ -316,9 +328,9 @@ Partial Friend Class frmGraphs
             ' An aborted run drops the partial chart instead of leaving incomplete curves.
             tcTotal.RemoveAllSeries()
         Else
-            ' File series start after the combined series, which occupy the first
-            ' selectedVariables(3).Count indexes.
-            If chkShowCurrent.Checked = True Then dispCurrent(currFile + selectedVariables(3).Count)
+            ' The current file's series start at currSeriesStart, after the combined series and
+            ' the series of the files before it.
+            If chkShowCurrent.Checked = True Then dispCurrent(currSeriesStart)
         End If
         abortNetwork = False
 
@@ -334,7 +346,8 @@ Partial Friend Class frmGraphs
     End Sub
 
     ''' <summary>
-    ''' tSeries is the first of selectedVariables(3).Count consecutive series to restyle.
+    ''' tSeries is the first series of the current file; each of the selectedVariables(3).Count
+    ''' variables owns currSeriesStride consecutive series from there.
     ''' currFileColours must hold at least that many entries.
     ''' </summary>
     Public Sub dispCurrent(ByVal tSeries As Integer)
@@ -342,21 +355,24 @@ Partial Friend Class frmGraphs
         Dim j As Integer
         Dim tFileColour As Color
 
-        ' After an abort the chart is empty, so there is nothing to highlight.
-        If tcTotal.Series.Count = 0 Then Exit Sub
+        ' After an abort the chart is empty, and without the current file no series is its own,
+        ' so there is nothing to highlight.
+        If tcTotal.Series.Count = 0 Or tSeries < 0 Then Exit Sub
         For j = 0 To selectedVariables(3).Count - 1
-            lineSeries = tcTotal.Series(tSeries + j)
-            ' Unchecking restores the thin line in the file colour and the visibility of the
-            ' per-section checkbox. Checking forces the highlighted series visible in green.
-            If chkShowCurrent.Checked = False Then
-                lineSeries.LinePen.Width = 1
-                lineSeries.LinePen.Color = getColour(currFileColours(j))
-                lineSeries.Active = _chkTotalGraphType_1.Checked
-            Else
-                lineSeries.LinePen.Width = 3
-                lineSeries.LinePen.Color = getColour(vbEGreen)
-                lineSeries.Active = True
-            End If
+            For i = 0 To currSeriesStride - 1
+                lineSeries = tcTotal.Series(tSeries + j * currSeriesStride + i)
+                ' Unchecking restores the thin line in the file colour and the visibility of the
+                ' per-section checkbox. Checking forces the highlighted series visible in green.
+                If chkShowCurrent.Checked = False Then
+                    lineSeries.LinePen.Width = 1
+                    lineSeries.LinePen.Color = getColour(currFileColours(j))
+                    lineSeries.Active = _chkTotalGraphType_1.Checked
+                Else
+                    lineSeries.LinePen.Width = 3
+                    lineSeries.LinePen.Color = getColour(vbEGreen)
+                    lineSeries.Active = True
+                End If
+            Next i
         Next j
     End Sub
 
