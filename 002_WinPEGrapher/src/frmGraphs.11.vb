@@ -93,9 +93,9 @@ Partial Friend Class frmGraphs
             For i = 0 To cumCurrData.Count - 1
                 ' The percentile is i / (Count - 1) * 100. For example, 5 points give 0, 25, 50,
                 ' 75 and 100, which matches the fixed 0 to 100 left axis set in resetAxes.
-                currMark = "Road Name: " & graphTitle & " - " & parName & vbcrlf & "Value: " & cumCurrData.Item(i) & vbcrlf & "Percentile: " & i / (cumCurrData.Count - 1) * 100
+                currMark = "Road Name: " & graphTitle & " - " & parName & vbcrlf & "Value: " & cumCurrData.Item(i) & vbcrlf & "Percentile: " & i / Math.Max(cumCurrData.Count - 1, 1) * 100
 
-                lineSeries.Add(cumCurrData.Item(i), i / (cumCurrData.Count - 1) * 100, currMark, lineColour)
+                lineSeries.Add(cumCurrData.Item(i), i / Math.Max(cumCurrData.Count - 1, 1) * 100, currMark, lineColour)
             Next i
 
         ElseIf graphType = 1 Then
@@ -142,7 +142,7 @@ Partial Friend Class frmGraphs
 
             ' Val returns 0 for an empty or non-numeric box, so the width then comes from getInc
             ' over the data.
-            If binWidth = 0 Then binWidth = getInc(cumCurrData.Item(1), cumCurrData.Last)
+            If binWidth = 0 Then binWidth = getInc(cumCurrData.Item(0), cumCurrData.Last)
 
             '' If 0 (i.e. no) bin width was specified, default to bin width 1
             If binWidth = 0 Then binWidth = 1
@@ -211,6 +211,7 @@ Partial Friend Class frmGraphs
             Next i
         End If
 
+        num = tcCum.SeriesCount() - 1
         tcCum.Series(num).Title = "Road Name: " & graphTitle & vbcrlf & "Parameter: " & parName '' Allows user to identify series by file name and parameter name in legend
 
         '' Remove existing tools before adding Marks Tips
@@ -218,7 +219,7 @@ Partial Friend Class frmGraphs
 
         '' Show Mark Tips objects
         For i = 0 To tcCum.SeriesCount() - 1
-            With New Steema.TeeChart.Tools.MarksTip()
+            With New Steema.TeeChart.Tools.MarksTip(tcCum.Chart)
                 .Series = tcCum.Series(i)
             End With
         Next i
@@ -250,8 +251,16 @@ Partial Friend Class frmGraphs
         ' This widens a zero-width reference range so the scale below is not zero. For example, 50
         ' becomes about 45.45 to 55.
         If oldMin = oldMax Then
-            oldMin = oldMin / 1.1
-            oldMax = oldMax * 1.1
+            If oldMin = 0 Then
+                oldMin = -1
+                oldMax = 1
+            ElseIf oldMin < 0 Then
+                oldMin = oldMin * 1.1
+                oldMax = oldMax / 1.1
+            Else
+                oldMin = oldMin / 1.1
+                oldMax = oldMax * 1.1
+            End If
         End If
 
         '' Iterate over all series in the TChart

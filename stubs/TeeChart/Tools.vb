@@ -107,6 +107,9 @@ Namespace Steema.TeeChart.Tools
     Public Class MarksTip
         Private _s As Series
 
+        Public Sub New(Optional c As TChart = Nothing)
+        End Sub
+
         Public Property Series As Series
             Get
                 Return _s
