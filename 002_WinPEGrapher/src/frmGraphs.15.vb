@@ -512,9 +512,9 @@ Partial Friend Class frmGraphs
         barSeries.BarWidthPercent = 95
         barSeries.Marks.Visible = False
         ' The first bin starts on a multiple of the bin size. For example, 12.4 with a size of 5
-        ' gives Math.Round(2.48) = 2, so the first bin is "10 - 15", with its bar at 12.5.
-        ' Math.Round rounds halves to even.
-        Dim minval As Double = Math.Round(cumCompData(1) / binSize, 0) * binSize
+        ' gives Math.Floor(2.48) = 2, so the first bin is "10 - 15", with its bar at 12.5.
+        ' Math.Floor always rounds down.
+        Dim minval As Double = Math.Floor(cumCompData(0) / binSize) * binSize
         Dim maxval As Double = minval + binSize, currentChecking As Short = 0
         Dim rangeName As String
 
@@ -552,6 +552,8 @@ Partial Friend Class frmGraphs
         If Val(txtResPreStr.Text) = 0 Then
             txtResAllowStr.Text = ""
         ElseIf Val(txtResFP.Text) = 0 Then
+            txtResAllowStr.Text = ""
+        ElseIf Not IsNumeric(txtResPreNf.Text) Or Not IsNumeric(txtResPreNp.Text) Then
             txtResAllowStr.Text = ""
         Else
             ' The allowable strain is the premature strain scaled by tnzPremStrain(Nf) /
