@@ -320,7 +320,7 @@ Partial Friend Class frmGraphs
             If Val(txtResNoPreDepth.Text) = 0 Then
                 txtResNoPreNa.Text = ""
             Else
-                txtResNoPreNa.Text = austroadsESA(CDbl(txtResNoPreCBR.Text), CDbl(txtResNoPreDepth.Text))
+                txtResNoPreNa.Text = austroadsESA(Val(txtResNoPreCBR.Text), Val(txtResNoPreDepth.Text))
             End If
         End If
     End Sub
