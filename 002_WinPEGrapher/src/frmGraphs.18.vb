@@ -125,7 +125,7 @@ Partial Friend Class frmGraphs
                 .ColorEachPoint = True
                 .VertAxis = VerticalAxis.Custom
                 .HorizAxis = HorizontalAxis.Bottom
-                .CustomHorizAxis = tcSupp.Axes.Custom(0)
+                .CustomVertAxis = tcSupp.Axes.Custom(0)
             End With
         Else
             areaSeries = New Area(tcSupp.Chart)
@@ -133,7 +133,7 @@ Partial Friend Class frmGraphs
                 .ColorEachPoint = True
                 .VertAxis = VerticalAxis.Custom
                 .HorizAxis = HorizontalAxis.Bottom
-                .CustomHorizAxis = tcSupp.Axes.Custom(0)
+                .CustomVertAxis = tcSupp.Axes.Custom(0)
             End With
         End If
 
