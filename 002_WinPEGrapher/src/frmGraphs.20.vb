@@ -396,7 +396,7 @@ Partial Friend Class frmGraphs
         End Select
 
         'Delete sub-group phrases for each series title
-        If multipleSeriesOption Then
+        If multipleSeriesOption AndAlso myChart IsNot Nothing Then
             Dim seriesTitle As String
             For countMultipleSeriesTitle = 0 To myChart.SeriesCount - 1
                 seriesTitle = myChart.Series(countMultipleSeriesTitle).Title
