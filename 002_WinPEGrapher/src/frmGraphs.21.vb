@@ -283,13 +283,15 @@ Partial Friend Class frmGraphs
         If chkTotalMouseover.Checked Then
             ' Marks the chosen variables in the parameter dialog before it opens modally.
             For Each selectedVariableName As String In selectedVariableNames(5)
-                For Each nd As TreeNode In frmGraphsParam.tvOptions.Nodes
-                    If selectedVariableName = nd.Text Then
-                        With nd
-                            changeBoldFont(.NodeFont, frmGraphsParam.tvOptions.Font)
-                        End With
-                        nd.Parent.Expand()
-                    End If
+                For Each grp As TreeNode In frmGraphsParam.tvOptions.Nodes
+                    For Each nd As TreeNode In grp.Nodes
+                        If selectedVariableName = nd.Text Then
+                            With nd
+                                changeBoldFont(.NodeFont, frmGraphsParam.tvOptions.Font)
+                            End With
+                            nd.Parent.Expand()
+                        End If
+                    Next
                 Next
             Next
             frmGraphsParam.ShowDialog()
