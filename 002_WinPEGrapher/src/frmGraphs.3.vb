@@ -134,7 +134,13 @@ Partial Friend Class frmGraphs
             ' The existing file is removed so the export writes a new one. If another program
             ' holds it open, Delete throws and nothing is exported.
             If File.Exists(.FileName) Then
-                File.Delete(.FileName)
+                Try
+                    File.Delete(.FileName)
+                Catch ex As IOException
+                    Me.Cursor = Cursors.Default
+                    MsgBox(ex.Message)
+                    Exit Sub
+                End Try
                 Application.DoEvents()
             End If
 
