@@ -37,8 +37,8 @@ Partial Friend Class frmGraphs
         tv.Nodes.Clear()
         Refresh()
 
-        ' Indexes 0–3 use the selected-variable lists. Indexes 4 and 5 use the mouseover list
-        ' instead.
+        ' Indexes 0–4 use the selected-variable lists, as in updateChart. Index 5 uses the
+        ' mouseover list instead.
         If Index < 5 Then
             ' The chart is rebuilt only when something was chosen and madeChanges is set.
             If selectedVariableNames(Index).Count > 0 And madeChanges = True Then
@@ -292,7 +292,7 @@ Partial Friend Class frmGraphs
         ' Series(0) must exist, so this needs at least one series on the cumulative chart.
         Dim maxX As Double = tcCum.Series(0).XValues.Maximum
         Dim i As Integer
-        For i = 0 To tcCum.SeriesCount - 2
+        For i = 0 To tcCum.SeriesCount - 1
             maxX = Math.Max(tcCum.Series(i).XValues.Maximum, maxX)
         Next
         If tcCum.Axes.Bottom.Maximum >= maxX Then Exit Sub
@@ -399,7 +399,7 @@ Partial Friend Class frmGraphs
         If Not IsNumeric(txtZoom.Text) Then Exit Sub
         Dim minX As Double = tcCum.Series(0).XValues.Minimum
         Dim i As Integer
-        For i = 0 To tcCum.SeriesCount - 2
+        For i = 0 To tcCum.SeriesCount - 1
             minX = Math.Min(tcCum.Series(i).XValues.Minimum, minX)
         Next
         If tcCum.Axes.Bottom.Minimum <= minX Then Exit Sub
