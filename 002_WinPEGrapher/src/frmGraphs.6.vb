@@ -48,8 +48,8 @@ Partial Friend Class frmGraphs
                 newCrop0 = 80
                 newCrop1 = 100
             Else
-                newCrop0 = newCrop0 - diff / 2
-                newCrop1 = newCrop1 + diff / 2
+                newCrop0 = newCrop0 - diff
+                newCrop1 = newCrop1 + diff
             End If
             _txtCrop_0.Text = CStr(newCrop0)
             _txtCrop_1.Text = CStr(newCrop1)
@@ -134,8 +134,8 @@ Partial Friend Class frmGraphs
                 allSeriesData.Sort()
 
 
-                rd = RoundDown(Val(_txtCrop_2.Text) / 100 * allSeriesData.Count, 0)
-                UB2 = RoundUp(Val(_txtCrop_3.Text) / 100 * allSeriesData.Count, 0) - 1
+                rd = Math.Max(0, RoundDown(Val(_txtCrop_2.Text) / 100 * allSeriesData.Count, 0))
+                UB2 = Math.Min(allSeriesData.Count - 1, RoundUp(Val(_txtCrop_3.Text) / 100 * allSeriesData.Count, 0) - 1)
 
                 tcData.Axes.Left.Minimum = allSeriesData(rd)
                 tcData.Axes.Left.Maximum = allSeriesData(UB2)
@@ -217,6 +217,7 @@ Partial Friend Class frmGraphs
         If customText = "" Then
             'do nothing; canceled
         Else
+            If Not IsNumeric(customText) OrElse Math.Round(CDbl(customText)) < sldResNoPreTerm.Minimum OrElse Math.Round(CDbl(customText)) > sldResNoPreTerm.Maximum Then Exit Sub
             tPerc = CDbl(customText)
             lblResNoPreTerm.Text = CStr(tPerc) & "%"
             ' The label shows the value exactly as typed, while the slider stores it as a whole
@@ -285,6 +286,7 @@ Partial Friend Class frmGraphs
         Else
             ' The label shows the value exactly as typed, while the slider stores it as a whole
             ' number. Red marks a custom value.
+            If Not IsNumeric(customText) OrElse Math.Round(CDbl(customText)) < sldResTerm.Minimum OrElse Math.Round(CDbl(customText)) > sldResTerm.Maximum Then Exit Sub
             tPerc = CDbl(customText)
             lblResTerm.Text = CStr(tPerc) & "%"
             sldResTerm.Value = tPerc
