@@ -218,9 +218,9 @@ Partial Friend Class frmGraphs
         Dim j As Integer
 
         ' While histogram is checked, these series are inactive whatever the graph-type boxes say.
-        tcTotal.Series(0).Active = _chkTotalGraphType_0.Checked And Not chkHistogram.Checked
-        For j = 0 To tcTotal.SeriesCount - 2
-            tcTotal.Series(j).Active = _chkTotalGraphType_1.Checked And Not chkHistogram.Checked
+        ' The first selectedVariables(3).Count series follow type 0 and all later series type 1.
+        For j = 0 To tcTotal.SeriesCount - 1
+            tcTotal.Series(j).Active = If(j < selectedVariables(3).Count, _chkTotalGraphType_0.Checked, _chkTotalGraphType_1.Checked) And Not chkHistogram.Checked
         Next j
 
         _chkTotalGraphType_0.Enabled = Not chkHistogram.Checked
@@ -265,9 +265,10 @@ Partial Friend Class frmGraphs
                         ' the entered percentage.
                         If tcTotal.Series(i).YValues.value(k) = Val(txtNormPerc.Text) Then Exit For
                     Next k
-                    If k <= j Then
+                    If k < j Then
                         normalPlots(i) = xVals(k)
                     Else
+                        ReDim Preserve xVals(j - 1)
                         normalPlots(i) = percentile2(xVals, Val(txtNormPerc.Text) / 100)
                     End If
                     ' A zero divisor is replaced by 1, so the series is left unscaled rather than
@@ -536,8 +537,8 @@ Partial Friend Class frmGraphs
         If noUpdate Then
             Exit Sub
         End If
-        If _chkSupp_0.Checked Then txtSuppSc.Enabled = _chkSupp_0.CheckState
-        If _chkSupp_2.Checked Then txtSuppSf.Enabled = _chkSupp_2.CheckState
+        txtSuppSc.Enabled = _chkSupp_0.Checked
+        txtSuppSf.Enabled = _chkSupp_2.Checked
         updateSupp()
     End Sub
 
