@@ -62,7 +62,7 @@ Partial Friend Class frmGraphs
             ' and that digit picks the list: 0, 1 or 2.
             hFields = File.ReadAllLines("c:\Temp\prevSettings.cfg")
             For i = 0 To UBound(hFields)
-                If Microsoft.VisualBasic.Left(hFields(i), 1) = "<" Then
+                If Microsoft.VisualBasic.Left(hFields(i), 1) = "<" AndAlso i < UBound(hFields) Then
                     ' If that final character is not a number, CShort throws. Digits above 2 fall
                     ' through, so their names are skipped.
                     Select Case CShort(Microsoft.VisualBasic.Right(hFields(i + 1), 1))
