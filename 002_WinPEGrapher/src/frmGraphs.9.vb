@@ -16,7 +16,7 @@ Partial Friend Class frmGraphs
         Dim i As Integer
         Dim zoom As Boolean
         Dim currLocation As Double
-        Dim paramCount As Short
+        Dim paramCount As Integer
 
 
         Dim tPoint As teePoint
@@ -211,10 +211,10 @@ Partial Friend Class frmGraphs
             Next
 
 
-            Me.tcDiag.Enabled = True
-            Me.tcDiag.AutoRepaint = True
-            Me.tcDiag.Refresh()
         End If
+        Me.tcDiag.Enabled = True
+        Me.tcDiag.AutoRepaint = True
+        Me.tcDiag.Refresh()
 
         ' This runs only when something was filtered, so the total below is never zero. For
         ' example, 30 shown and 10 filtered reads 75%.
@@ -224,6 +224,8 @@ Partial Friend Class frmGraphs
         End If
 
         'Adds a line series to chart if two series exist (ie points and line)
+        ' Both blocks run on a chart holding only the points, so series 1 (As Lines) and series 2
+        ' (the one-to-one line) are both created.
         If Me.tcDiag.Series.Count = 1 Then
             lineSeries = New Steema.TeeChart.Styles.Line(Me.tcDiag.Chart)
             lineSeries.Visible = False
