@@ -44,7 +44,7 @@ Friend Class frmHistory
 
         clickedNode = tvHistory.SelectedNode
         ' Top-level nodes are parent folders; only child entries open a survey.
-        If clickedNode.Parent Is Nothing Then
+        If clickedNode Is Nothing OrElse clickedNode.Parent Is Nothing Then
             Exit Sub
         End If
 
@@ -87,6 +87,7 @@ Friend Class frmHistory
         End If
         parentNo = 0
         FileOpen(1, "k:\fileHistory.txt", OpenMode.Input)
+        Try
         Do While Not EOF(1)
             ' Reading stops once 41 parent folders exist, because parentNo counts the folders
             ' added.
@@ -146,20 +147,21 @@ Friend Class frmHistory
                         parentList = "Folder_" & parentNo.ToString("00")
                         tvHistory.Nodes.Add(parentList, currentParentDir)
                     End If
+                    Dim parentNode As TreeNode = tvHistory.Nodes.Find(parentList, False)(0)
                     subdirNo = 1
-                    For uBound1 = 0 To tvHistory.Nodes.Count - 1
-                        If tvHistory.Nodes.Item(uBound1).Parent Is Nothing Then
+                    For uBound1 = 0 To parentNode.Nodes.Count - 1
+                        If parentNode.Nodes.Item(uBound1).Parent Is Nothing Then
                             Continue For
                         End If
-                        If tvHistory.Nodes.Item(uBound1).Parent.Text = currentParentDir Then
-                            If tvHistory.Nodes.Item(uBound1).Text = currentSubDir Then
+                        If parentNode.Nodes.Item(uBound1).Parent.Text = currentParentDir Then
+                            If Mid(parentNode.Nodes.Item(uBound1).Text, 12) = currentSubDir Then
                                 Exit For
                             Else
                                 subdirNo = CShort(subdirNo + 1)
                             End If
                         End If
                     Next uBound1
-                    If uBound1 >= tvHistory.Nodes.Count And subdirNo < 40 Then
+                    If uBound1 >= parentNode.Nodes.Count And subdirNo < 40 Then
                         ' Child keys take the form Folder_03_File_01, and an entry is added only
                         ' while subdirNo is below 40.
                         subdirList = parentList & "_File_" & subdirNo.ToString("00")
@@ -170,9 +172,11 @@ Friend Class frmHistory
                 End If
             End If
         Loop
+        Finally
         ' This number must match file number 1 opened above.
         badDataFile = 1
         FileClose(badDataFile)
+        End Try
 
     End Sub
 
