@@ -141,11 +141,13 @@ Partial Friend Class frmMain
             End If
             ' A lane is added to the menu the first time its name is not found in the
             ' comma-separated list.
-            If InStr(LanNam, findLane) = 0 Then
+            If InStr("," & LanNam & ",", "," & findLane & ",") = 0 Then
                 k += 1
                 LanNam = LanNam & "," & findLane
-                menLane(k).Visible = True
-                menLane(k).Text = findLane
+                If k <= 10 Then
+                    menLane(k).Visible = True
+                    menLane(k).Text = findLane
+                End If
             End If
 
             ' A specLane of "0" means every lane is shown.
@@ -159,7 +161,6 @@ Partial Friend Class frmMain
                 ' On entering a new section with no layers, the chart steps from the last value at
                 ' the previous section start down to the axis minimum. That drop shows as a gap.
                 If dataModel.Rows(currSect - 1)(modelLUV.NumLayers) = -1 And currSect > 1 And prevSect <> currSect Then
-                    MsgBox("Check this code", MsgBoxStyle.OkOnly)
                     For i = 1 To numGraphs
                         If graphSel(i) < 300 Then
                             rowTitle = dataCols.Tables("Detail").Rows(graphSel(i))
@@ -171,7 +172,7 @@ Partial Friend Class frmMain
                             graphColour = ColorTranslator.FromOle(indexColour(.Item("Colour")))
                             tcChart(i - 1).Series(0).Add(dataModel.Rows(prevSect - 1).Item(modelLUV.ModelStart), argvals(i), "", graphColour)
                             For ii = prevSect + 1 To currSect
-                                tcChart(i - 1).Series(0).Add(dataModel.Rows(currSect - 1).Item(modelLUV.ModelStart), tcChart(i - 1).Axes.Left.Minimum, "", graphColour)
+                                tcChart(i - 1).Series(0).Add(dataModel.Rows(ii - 1).Item(modelLUV.ModelStart), tcChart(i - 1).Axes.Left.Minimum, "", graphColour)
                             Next ii
                             Dim yValChanged As Double
                             If graphSel(i) = 0 Then yValChanged = 0 Else If graphSel(i) < 300 Then yValChanged = dataDetail.Rows(currRec).Item(graphSel(i)) * rowTitle("yScale") Else yValChanged = dataDev.Rows(currRec).Item(graphSel(i) - 300) * rowTitle("yScale")
