@@ -38,6 +38,10 @@ Partial Friend Class frmMain
                     Do While lerow < numRows - 1 And Val(dataConstruction.Rows(partNo - 1).Item(constLUV.sectionEnd)) > Val(CStr(tcChart(graphNum).Series(0).XValues.Value(lerow + 1)))
                         lerow = lerow + 1
                     Loop
+                    ' As in the CUSUM, a section ending exactly at the last X takes that final row too; on
+                    ' a square-wave graph that last point is the duplicate the conversion added, so it is
+                    ' left out there.
+                    If displayOpt(4) = 0 And lerow < numRows - 1 And Val(dataConstruction.Rows(partNo - 1).Item(constLUV.sectionEnd)) = Val(CStr(tcChart(graphNum).Series(0).XValues.Value(numRows - 1))) Then lerow = lerow + 1
 
                     ' A section with no rows is skipped and lsrow stays where it is, so the next
                     ' section starts from the same row.
@@ -246,7 +250,7 @@ Partial Friend Class frmMain
                     lineSeries = tcChart(i).Series(0) ' Saw Teeth Graph =======================================
                     With lineSeries
                         partNo = .XValues.Count - 1
-                        .Delete(partNo + 1)
+                        .Delete(partNo)
                         ' The first X cannot be derived from the midpoints, so it is restored from
                         ' axisMin.
                         .XValues.Value(0) = axisMin
@@ -262,7 +266,7 @@ Partial Friend Class frmMain
                     areaSeries = tcChart(i).Series(0)
                     With areaSeries
                         partNo = .XValues.Count - 1
-                        .Delete(partNo + 1)
+                        .Delete(partNo)
                         .XValues.Value(0) = axisMin
                         For rowNum = 1 To .XValues.Count - 1
                             .XValues.Value(rowNum) = .XValues.Value(rowNum) + (.XValues.Value(rowNum) - .XValues.Value(rowNum - 1))
