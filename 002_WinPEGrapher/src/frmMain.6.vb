@@ -192,6 +192,7 @@ Partial Friend Class frmMain
         If File.Exists(inFileBase & "_TPCores.txt") Then
 
             FileOpen(1, inFileBase & "_TPCores.txt", OpenMode.Input, OpenAccess.Default)
+            Try
 
             j = 0
             While Not (EOF(1))
@@ -211,7 +212,9 @@ Partial Friend Class frmMain
 
             ' Row 0 holds the count of cores read, and core data starts at row 1.
             corTP(0, 0) = j
+            Finally
             FileClose(1)
+            End Try
 
         End If
 
