@@ -30,7 +30,7 @@ Partial Friend Class frmMain
 
         ' Only AC or OG surfaces split h1 into the surface course plus the rest of layer 1; with
         ' surface 40, h1 150, AC gives "(40 AC+110 <L1Type>)".
-        If surfaceThickness > 0 And InStr("AC|OG", Excel.dataModel.Rows(i).Item(modelLUV.SurfaceType)) > 0 Then
+        If surfaceThickness > 0 And InStr("|AC|OG|", "|" & Excel.dataModel.Rows(i).Item(modelLUV.SurfaceType) & "|") > 0 Then
             getLayers = "(" & surfaceThickness & " " + Excel.dataModel.Rows(i).Item(modelLUV.SurfaceType) + "+" + CStr(thickness1 - surfaceThickness) + " " + Excel.dataModel.Rows(i).Item(modelLUV.L1Type) + ")"
         Else
             ' Otherwise the surface type is shown as a label only, and the whole of h1 counts as
@@ -44,7 +44,7 @@ Partial Friend Class frmMain
         If Excel.dataDetail.Rows(currRec).Item(detailLUV.h3) > 0 Then getLayers = getLayers & ", " & CStr(Excel.dataDetail.Rows(currRec).Item(detailLUV.h3)) & " " + Excel.dataModel.Rows(i).Item(modelLUV.L3Type)
         If Excel.dataDetail.Rows(currRec).Item(detailLUV.h4) > 0 Then getLayers = getLayers & ", " & CStr(Excel.dataDetail.Rows(currRec).Item(detailLUV.h4)) & " " + Excel.dataModel.Rows(i).Item(modelLUV.L4Type)
         ' The subgrade is always appended last, whatever the layer count.
-        getLayers = getLayers & " ," & CStr(Excel.dataModel.Rows(i).Item(modelLUV.SubgradeType)) & " SG"
+        getLayers = getLayers & ", " & CStr(Excel.dataModel.Rows(i).Item(modelLUV.SubgradeType)) & " SG"
     End Function
 
     Private Sub lblMax_MouseMove(ByVal eventSender As Object, ByVal eventArgs As MouseEventArgs) Handles _lblMax_24.MouseMove, _lblMax_23.MouseMove, _lblMax_22.MouseMove, _lblMax_21.MouseMove, _lblMax_20.MouseMove, _lblMax_19.MouseMove, _lblMax_18.MouseMove, _lblMax_17.MouseMove, _lblMax_16.MouseMove, _lblMax_15.MouseMove, _lblMax_14.MouseMove, _lblMax_13.MouseMove, _lblMax_12.MouseMove, _lblMax_11.MouseMove, _lblMax_10.MouseMove, _lblMax_9.MouseMove, _lblMax_8.MouseMove, _lblMax_7.MouseMove, _lblMax_6.MouseMove, _lblMax_5.MouseMove, _lblMax_4.MouseMove, _lblMax_3.MouseMove, _lblMax_2.MouseMove, _lblMax_1.MouseMove, _lblMax_0.MouseMove, _lblMax_25.MouseMove, _lblMax_26.MouseMove, _lblMax_27.MouseMove, _lblMax_28.MouseMove, _lblMax_29.MouseMove, _lblMax_30.MouseMove, _lblMax_31.MouseMove, _lblMax_32.MouseMove, _lblMax_33.MouseMove, _lblMax_34.MouseMove, _lblMax_35.MouseMove, _lblMax_36.MouseMove
@@ -127,7 +127,7 @@ Partial Friend Class frmMain
                         ' when any section in that workbook has an AC or OG surface.
                         XLSoverlay = detailLUV.overlayGranularGMP
                         For j = 0 To Excel.tempModel.Rows.Count - 1
-                            If InStr("AC|OG", Excel.tempModel.Rows(j).Item(modelLUV.SurfaceType)) > 0 Then XLSoverlay = detailLUV.overlayACAustroads2011Mod
+                            If InStr("|AC|OG|", "|" & Excel.tempModel.Rows(j).Item(modelLUV.SurfaceType) & "|") > 0 Then XLSoverlay = detailLUV.overlayACAustroads2011Mod
                         Next j
                     End If
                     ' Overlays are compared through checkOverlay rather than by raw code, so only
