@@ -262,7 +262,7 @@ Partial Friend Class frmMain
                             Else
                                 For iPoint = 0 To Excel.numPoints - 1
                                     'as we need XValues, not arrays, change it by assign value 
-                                    tcPlot.Series(i).XValues.Value(iPoint) = dataDetail.Rows(iPoint + 2).Item(detailLUV.location)
+                                    tcPlot.Series(i).XValues.Value(iPoint) = dataDetail.Rows(iPoint).Item(detailLUV.location)
                                 Next
 
                                 dummyVar = CDbl(dataDetail.Rows(0).Item(detailLUV.location))
