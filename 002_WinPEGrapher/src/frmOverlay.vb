@@ -7,16 +7,6 @@ Friend Class frmOverlay
     Inherits System.Windows.Forms.Form
 
     Private Sub butCancel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butCancel.Click
-        Dim response As MsgBoxResult
-
-        If Me.tvOverlays.SelectedNode.NodeFont Is Nothing OrElse Not Me.tvOverlays.SelectedNode.NodeFont.Bold Then
-            response = MsgBox("The selected overlay is not visible on the graph. Do you wish to continue?", MsgBoxStyle.YesNo)
-
-            If response = MsgBoxResult.No Then
-                Exit Sub
-            End If
-        End If
-
         Me.Close()
     End Sub
 
