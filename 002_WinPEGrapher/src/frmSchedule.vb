@@ -55,7 +55,11 @@ Partial Friend Class frmSchedule
             If reportDir = ChildDir Then
                 ' These files sit directly in the chosen folder, so their label comes from the
                 ' folder name itself rather than from a sub-path.
-                newNode = listSched.Nodes.Add(ChildDir, StringFunctions.LChop(DirSearch.lastNDirs(ChildDir, 1), 1))
+                If listSched.Nodes.ContainsKey(ChildDir) Then
+                    newNode = listSched.Nodes(ChildDir)
+                Else
+                    newNode = listSched.Nodes.Add(ChildDir, StringFunctions.LChop(DirSearch.lastNDirs(ChildDir, 1), 1))
+                End If
             Else
                 ' Several files can share one directory. Only the first of them creates a node, so
                 ' each road folder is listed once; a road already listed has its node reloaded.
@@ -219,7 +223,7 @@ Partial Friend Class frmSchedule
         Dim surfType As String = CStr(Excel.dataModel.Rows(0)(Excel_LUV.modelLUV.SurfaceType))
 
         ' Fix 3a. Look for other SurfaceType on other rows.
-        If InStr("AC|OG", surfType) = 0 Then
+        If surfType = "" OrElse InStr("AC|OG", surfType) = 0 Then
             For i As Integer = 1 To Excel.dataModel.Rows.Count - 1
 
                 ' An AC row wins at once and ends the scan. An OG row is only remembered, because
@@ -265,7 +269,7 @@ Partial Friend Class frmSchedule
                                 eventArgs As EventArgs) Handles butRemove.Click
         Dim myNode As TreeNode
 
-        ' The mode depends on the button caption, which listSched_AfterCheck sets. These strings
+        ' The mode depends on the button caption, which listSched_AfterCheck and the checked removal set. These strings
         ' must stay identical to the ones used there.
         If butRemove.Text = "Remove Selected" Then
             If listSched.SelectedNode IsNot Nothing Then
@@ -346,8 +350,8 @@ nextNode:
         ' getExcelInfo sets dlgError when the road's stage is below 2. In that case the user is
         ' sent back to pick a folder, and the flag is cleared for the next attempt.
         If Excel.dlgError Then
-            butBrowse_Click(butBrowse, New EventArgs)
             Excel.dlgError = False
+            butBrowse_Click(butBrowse, New EventArgs)
         Else
             runModel()
         End If
@@ -562,8 +566,13 @@ ErrHandler:
         currentDir = nextELPLOT
         reportDir = DirSearch.backNDirs(nextELPLOT, 1)
         Call buildList()
-        ' Item(0) throws if buildList added no nodes, so this relies on nextELPLOT leading to at
-        ' least one road.
+        ' Item(0) throws if buildList added no nodes, so an empty list returns to this form
+        ' instead.
+        If listSched.Nodes.Count = 0 Then
+            Me.Enabled = True
+            Me.Show()
+            Exit Sub
+        End If
         listSched.SelectedNode = listSched.Nodes.Item(0)
         Call butSelect_Click(butSelect, New System.EventArgs())
     End Sub
