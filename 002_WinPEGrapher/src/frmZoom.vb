@@ -78,8 +78,8 @@ Friend Class frmZoom
 			'nop
 		Else
 			chkMan.CheckState = System.Windows.Forms.CheckState.Checked
-			txtNewXMin.Text = minZ
-			txtNewXMax.Text = maxZ
+			txtNewXMin.Text = Trim(Str(minZ))
+			txtNewXMax.Text = Trim(Str(maxZ))
 			txtNewXMin.ForeColor = System.Drawing.ColorTranslator.FromOle(If(Val(txtNewXMin.Text) < zoomMin, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Red), System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Black)))
 			txtNewXMax.ForeColor = System.Drawing.ColorTranslator.FromOle(If(Val(txtNewXMax.Text) > zoomMax, System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Red), System.Drawing.ColorTranslator.ToOle(System.Drawing.Color.Black)))
 		End If
@@ -87,10 +87,10 @@ Friend Class frmZoom
 	
 	Private Sub txtNewX_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles txtNewXMax.KeyPress, txtNewXMin.KeyPress
 		Dim KeyAscii As Short = CShort(Asc(eventArgs.KeyChar))
-		' Only digits and the decimal point get through. Every other key is marked handled, so the
+		' Only digits, the decimal point and Backspace get through. Every other key is marked handled, so the
 		' box never receives it.
 		If IsNumeric(eventArgs.KeyChar) Then
-		ElseIf eventArgs.KeyChar = "." Then 
+		ElseIf eventArgs.KeyChar = "." Or KeyAscii = 8 Then 
 		Else
 			KeyAscii = 0
 		End If
@@ -129,7 +129,7 @@ Friend Class frmZoom
 				sldMin.Value = sldMax.Value - sldMin.SmallChange
 			End If
 			' Dividing by 1000 undoes the slider scaling, and rounding to 3 places matches it.
-			txtNewXMin.Text = CStr(Math.Round(sldMin.Value / 1000, 3))
+			txtNewXMin.Text = Trim(Str(Math.Round(sldMin.Value / 1000, 3)))
 		End If
 	End Sub
 	
@@ -140,7 +140,7 @@ Friend Class frmZoom
 		If sldMin.Value >= sldMax.Value Then
 			sldMin.Value = sldMax.Value - sldMin.SmallChange
 		End If
-		txtNewXMin.Text = CStr(Math.Round(sldMin.Value / 1000, 3))
+		txtNewXMin.Text = Trim(Str(Math.Round(sldMin.Value / 1000, 3)))
 	End Sub
 	
 	Private Sub sldMax_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles sldMax.MouseDown
@@ -156,7 +156,7 @@ Friend Class frmZoom
 		If sldMax.Value <= sldMin.Value Then
 			sldMax.Value = sldMin.Value + sldMax.SmallChange
 		End If
-		txtNewXMax.Text = CStr(Math.Round(sldMax.Value / 1000, 3))
+		txtNewXMax.Text = Trim(Str(Math.Round(sldMax.Value / 1000, 3)))
 	End Sub
 	
 	Private Sub sldMax_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles sldMax.MouseUp
@@ -164,7 +164,7 @@ Friend Class frmZoom
 			If sldMax.Value <= sldMin.Value Then
 				sldMax.Value = sldMin.Value + sldMax.SmallChange
 			End If
-			txtNewXMax.Text = CStr(Math.Round(sldMax.Value / 1000, 3))
+			txtNewXMax.Text = Trim(Str(Math.Round(sldMax.Value / 1000, 3)))
 		End If
 	End Sub
 End Class
