@@ -154,7 +154,13 @@ Module modELPLOT
         Next j
         frmMain.tcPlot.Series(9).Clear()
 
-        If numSects = 0 Then Exit Sub
+        If numSects = 0 Then
+            frmLoading.Hide()
+            frmMain.tcPlot.Enabled = True
+            frmMain.tcPlot.AutoRepaint = True
+            frmMain.tcPlot.Refresh()
+            Exit Sub
+        End If
 
         hasAs = False
         'Identify LUVs with asphalt to skip surface thickness inputs for sections without asphalt
