@@ -42,6 +42,7 @@ Module modPaveEval
         ' overlayGraph stays -1 unless the first line carries a title that resolves.
         ELXD.overlayGraph = -1
         FileOpen(2, tFile, OpenMode.Input)
+        On Error GoTo readError
         If Not EOF(2) Then
             Dim tLine As String
             tLine = LineInput(2)
@@ -149,6 +150,11 @@ endWriteError:
         With dataModel.Rows(0)
             defaultConfig(.Item(modelLUV.SurfaceType))
         End With
+        Exit Sub
+readError:
+        Dim readEx As Exception = Err.GetException()
+        FileClose(2)
+        Throw readEx
     End Sub
 
     ''' <summary>
