@@ -159,13 +159,16 @@ CfgError:
         ' This runs first so the remaining life and overlay columns are set before any line is
         ' built.
         getOverlayGraph()
+        ' An overlay left unset (no title matched in program.cfg) takes the granular default, so
+        ' no line reads a negative column.
+        If ELXD.overlayGraph < 0 Then ELXD.checkOverlay()
 
         Dim roadName, surfaceType, RPP As String
 
         roadName = Excel.dataGeneral.Rows(0)("Road Name")
-        surfaceType = Excel.dataModel.Rows(0)(Excel_LUV.modelLUV.SurfaceType)
-        ' Only the first section's surface type sets the overlay column label.
-        If InStr("AC|OG", surfaceType) > 0 Then
+        surfaceType = checkOverlay(ELXD.overlayGraph)
+        ' The chosen overlay graph sets the overlay column label.
+        If surfaceType = "AC" Then
             surfaceType = " AC"
         Else
             surfaceType = "Gran."
