@@ -147,7 +147,7 @@ Partial Public Class ELXD
     Public Shared Function getIRI(ByRef currStat As Double) As Double
         Dim i As Integer
         Dim tIRI As Double
-        Dim x(2), y(2) As Double
+        Dim x(1), y(1) As Double
 
         For i = 1 To numPoints - 1
             ' Finds the first survey point at or beyond the chainage and interpolates linearly
@@ -155,10 +155,10 @@ Partial Public Class ELXD
             If currStat <= dataDetail.Rows(i).Item(detailLUV.location) Then Exit For
         Next
         If i <= numPoints - 1 Then
-            x(1) = dataDetail.Rows(i - 1).Item(detailLUV.location)
-            x(2) = dataDetail.Rows(i).Item(detailLUV.location)
-            y(1) = dataDetail.Rows(i - 1).Item(detailLUV.IRI)
-            y(2) = dataDetail.Rows(i).Item(detailLUV.IRI)
+            x(0) = dataDetail.Rows(i - 1).Item(detailLUV.location)
+            x(1) = dataDetail.Rows(i).Item(detailLUV.location)
+            y(0) = dataDetail.Rows(i - 1).Item(detailLUV.IRI)
+            y(1) = dataDetail.Rows(i).Item(detailLUV.IRI)
             tIRI = Interp(currStat, x, y)
         End If
 
@@ -307,7 +307,7 @@ Partial Public Class ELXD
     End Function
 
     Public Shared Function calcDeviation(ByRef tVariable As Short, Optional ByRef tStart As Integer = 2, Optional ByRef tEnd As Integer = -1, Optional ByRef tData As Object(,) = Nothing) As Object
-        Dim x(2), y(2) As Double
+        Dim x(1), y(1) As Double
         Dim tempVal, interpVal As Double
         Dim i As Integer
         Dim power As Integer = 2
@@ -320,10 +320,10 @@ Partial Public Class ELXD
         ' 1.
         If tEnd - tStart > 1 Then
             For i = tStart + 1 To tEnd - 1
-                x(1) = tData(i - 1, detailLUV.location)
-                y(1) = tData(i - 1, tVariable)
-                x(2) = tData(i + 1, detailLUV.location)
-                y(2) = tData(i + 1, tVariable)
+                x(0) = tData(i - 1, detailLUV.location)
+                y(0) = tData(i - 1, tVariable)
+                x(1) = tData(i + 1, detailLUV.location)
+                y(1) = tData(i + 1, tVariable)
                 interpVal = Interp(CDbl(tData(i, detailLUV.location)), x, y)
                 ' Each interior point adds the squared ratio of its value to the straight line
                 ' between its neighbours, taken as the larger way round, so every term is at least
