@@ -94,6 +94,13 @@ Public Class EditJobTests
                                          Forms.frmMain.menAutoOverlay.PerformClick()
                                          Assert.Equal({"0-0.45L", "0.45-0.9"}, Sections())
                                          Assert.Equal(0.45, M.tcChart(0).Series(1).XValues(0))
+                                         ' overlays 40 40 100 100 100 after 0.45: no three-part split, the two-part one breaks at 0.65
+                                         For k = 5 To 9
+                                             Excel.dataDetail.Rows(k)(ELXD.overlayGraph) = If(k < 7, 40.0, 100.0)
+                                         Next
+                                         Forms.frmMain.drawSections()
+                                         Forms.frmMain.menAutoOverlay.PerformClick()
+                                         Assert.Equal({"0-0.45L", "0.45-0.65", "0.65-0.9"}, Sections())
                                          M.sectionsMod = False
                                      End Sub))
     End Sub
