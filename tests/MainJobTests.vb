@@ -99,12 +99,21 @@ Public Class MainJobTests
     <Fact> Public Sub CustomSetKeepsItsGraphsAfterCancelAndItsColoursAfterUpdate()
         Dim sched = NewSchedule()
         WriteRoad(sched, "Solo")
-        Dim colour As Object = Nothing, after As Object = Nothing
+        Dim colour As Object = Nothing, after As Object = Nothing, picked = 0
         Assert.Empty(StartTests.OnUi(Sub()
                                          Open(sched)
                                          Dim f = Forms.frmMain
                                          colour = Excel.dataCols.Tables("Detail").Rows(LUV.detailLUV.d0s)("Colour")
-                                         Modal("frmCustom", Sub(c) c.butCancel.PerformClick(), Sub() f.menCustom_Click(f.menCustom, EventArgs.Empty))
+                                         ' Deselect All, then D0s selected again joins the emptied list; Cancel
+                                         Modal("frmCustom", Sub(c)
+                                                                c.butDeselectAll.PerformClick()
+                                                                Dim n As TreeNode = c.tvOptions.Nodes.Find("_" & LUV.detailLUV.d0s, True)(0)
+                                                                c.tvOptions.SelectedNode = n
+                                                                c.nodeClick(c.tvOptions, n)
+                                                                c.butSelect.PerformClick()
+                                                                picked = c.tvSelected.Nodes.Count
+                                                                c.butCancel.PerformClick()
+                                                            End Sub, Sub() f.menCustom_Click(f.menCustom, EventArgs.Empty))
                                          ' again: Modify/Update on D0s without changes, then OK
                                          Modal("frmCustom", Sub(c)
                                                                 Dim n As TreeNode = c.tvSelected.Nodes.Find("_" & LUV.detailLUV.d0s, False)(0)
@@ -120,6 +129,7 @@ Public Class MainJobTests
                                          Assert.Equal({"Custom", "29 ", "E1"}, File.ReadAllLines("c:/Temp/PEGrapher.cfg").Take(3).Select(Function(l) Split(l, ",")(0)))
                                      End Sub))
         Assert.Equal(CInt(colour), CInt(after))
+        Assert.Equal(1, picked)
     End Sub
 
     <Fact> Public Sub OverlayChoiceSwitchesToCustomAndRedrawsSections()
