@@ -121,6 +121,10 @@ Public Class ScheduleJobTests
                                                                           Folders(Sub() Sched.butBrowse.PerformClick(), DialogResult.OK)
                                                                           Assert.Equal({"RoadA" & String.Format(Title, "RoadA"), "RoadB" & String.Format(Title, "RoadB")}, Listed())
                                                                       Next
+                                                                      ' RoadA's own folder: the road listed already keeps its one node
+                                                                      cfg.lastDir = LibPath(Path.Combine(s, "RoadA")) & "\"
+                                                                      Folders(Sub() Sched.butBrowse.PerformClick(), DialogResult.OK)
+                                                                      Assert.Equal({"RoadA" & String.Format(Title, "RoadA"), "RoadB" & String.Format(Title, "RoadB")}, Listed())
                                                                   End Sub))
         Finally
             cfg.lastDir = last : cfg.Save()
