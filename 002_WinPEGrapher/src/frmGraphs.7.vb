@@ -527,9 +527,9 @@ Partial Friend Class frmGraphs
         ' With no variables selected there is no series to show, so nothing is done.
         If selectedVariables(3).Count = 0 Then Exit Sub
 
-        ' Offsetting by selectedVariables(3).Count addresses the second group of series, the ones
-        ' controlled by graph type 1.
-        dispCurrent(currFile + selectedVariables(3).Count)
+        ' The current file's series start at currSeriesStart, in the second group of series, the
+        ' ones controlled by graph type 1.
+        dispCurrent(currSeriesStart)
 
     End Sub
 
@@ -560,7 +560,7 @@ Partial Friend Class frmGraphs
             Next i
         End If
         If chkShowCurrent.Checked Then
-            dispCurrent(currFile + selectedVariables(3).Count)
+            dispCurrent(currSeriesStart)
         End If
 
     End Sub
