@@ -414,7 +414,8 @@ Public Class GraphsJobTests
     End Sub
 
     ' J28: Chainage puts d0s at k/10 km; Histogram with bin 0.25 (Update) counts 0.44, 0.48 | 0.55-0.7 |
-    ' 0.83-0.97 as 2, 5, 3 at 0.375, 0.625, 0.875, on a count axis from 0; Network adds RoadB's equal bars
+    ' 0.83-0.97 as 2, 5, 3 at 0.375, 0.625, 0.875, on a count axis from 0; Network adds RoadB's equal bars,
+    ' each series titled with its own road
     <Fact> Public Sub ChainageHistogramAndNetworkModes()
         InGraphsOfTwo(Sub(g)
                           Pick(g, 0, Excel_LUV.detailLUV.d0s)
@@ -435,12 +436,14 @@ Public Class GraphsJobTests
                           Assert.Equal("Histograms - D0s", g.tcCum.Header.Text)
                           Assert.Equal(2, g.tcCum.SeriesCount)
                           Assert.Equal({2.0, 5, 3}, Pts(g.tcCum, 1).y)
+                          Assert.Equal({True, True}, {g.tcCum.Series(0).Title.Contains("RoadA"), g.tcCum.Series(1).Title.Contains("RoadB")})
                       End Sub)
     End Sub
 
     ' J33: d0s on both roads: a combined curve plus one per road, its 6 % point at rank 0.06 * 19 = 1.14 of
     ' the 20 values 0.44, 0.44, 0.48, ... is 0.44 + 0.14 * 0.04 = 0.4456; Network off leaves RoadA alone,
-    ' rank 0.06 * 9 = 0.54, 0.4616; Multiple keeps E1 with d0s, and turned off keeps only the first
+    ' rank 0.06 * 9 = 0.54, 0.4616; Multiple keeps E1 with d0s, and turned off keeps only the first;
+    ' Model Sections draws sections 1 and 2 (lowest 0.48 and 0.44), both highlighted by Show Current
     <Fact> Public Sub NetworkTotalsAndMultipleVariables()
         InGraphsOfTwo(Sub(g)
                           Pick(g, 3, Excel_LUV.detailLUV.d0s)
@@ -453,6 +456,10 @@ Public Class GraphsJobTests
                           Raise(g.chkMulti, "OnClick", EventArgs.Empty)
                           Assert.Equal({"D0s"}, selectedVariableNames(3))
                           Assert.Equal(2, g.tcTotal.SeriesCount)
+                          g.cbDisplayNet.SelectedIndex = 1
+                          Raise(g.chkShowCurrent, "OnClick", EventArgs.Empty)
+                          Assert.Equal({0.48, 0.44}, {Pts(g.tcTotal, 1).x(0), Pts(g.tcTotal, 2).x(0)})
+                          Assert.Equal({3, 3}, {1, 2}.Select(Function(i) CType(g.tcTotal.Series(i), Steema.TeeChart.Styles.Line).LinePen.Width))
                       End Sub)
     End Sub
 
@@ -607,7 +614,8 @@ Public Class GraphsJobTests
     End Sub
 
     ' J33: Histogram on Network Data bins RoadA's ten d0s: the bin of 10 set on ticking holds all ten
-    ' at 5; bin 0.2 from Round(0.48 / 0.2) * 0.2 = 0.4 counts 4, 3, 3 at 0.5, 0.7, 0.9 and replaces it
+    ' at 5; bin 0.2 from Floor(0.44 / 0.2) * 0.2 = 0.4 counts 4, 3, 3 at 0.5, 0.7, 0.9 and replaces it;
+    ' bin 0.25 from 0.25 counts 2, 5, 3 at 0.375, 0.625, 0.875
     <Fact> Public Sub NetworkHistogram()
         InGraphsOfOne(Sub(g)
                           Pick(g, 3, Excel_LUV.detailLUV.d0s)
@@ -618,6 +626,9 @@ Public Class GraphsJobTests
                           Assert.Equal({0.5, 0.7, 0.9}, bars().x)
                           Assert.Equal({4.0, 3, 3}, bars().y)
                           Assert.Equal(3, g.tcTotal.SeriesCount)
+                          g.txtNetBin.Text = "0.25"
+                          Assert.Equal({0.375, 0.625, 0.875}, bars().x)
+                          Assert.Equal({2.0, 5, 3}, bars().y)
                       End Sub)
     End Sub
 End Class
