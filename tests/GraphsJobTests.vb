@@ -307,6 +307,11 @@ Public Class GraphsJobTests
                           Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
                           Assert.Equal(1.0, s.XValues(k))
                           Assert.EndsWith(" - Normalised", g.tcTotal.Axes.Bottom.Title.Caption)
+                          ' 12.5 % lies between percentiles 12 and 13, whose mean then reads 1 (mended)
+                          Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
+                          g.txtNormPerc.Text = "12.5"
+                          Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
+                          Assert.Equal(1.0, (s.XValues(12) + s.XValues(13)) / 2, 6)
                           Using t As New Timer With {.Interval = 100}
                               AddHandler t.Tick, Sub()
                                                      t.Stop()
@@ -619,7 +624,10 @@ Public Class GraphsJobTests
     <Fact> Public Sub NetworkHistogram()
         InGraphsOfOne(Sub(g)
                           Pick(g, 3, Excel_LUV.detailLUV.d0s)
+                          Raise(g._chkTotalGraphType_1, "OnClick", EventArgs.Empty)
                           Raise(g.chkHistogram, "OnClick", EventArgs.Empty)
+                          ' the section's line is hidden under the histogram too (mended)
+                          Assert.False(g.tcTotal.Series(1).Active)
                           Dim bars = Function() Pts(g.tcTotal, g.tcTotal.SeriesCount - 1)
                           Assert.Equal({5.0, 10}, {bars().x.Single(), bars().y.Single()})
                           g.txtNetBin.Text = "0.2"
