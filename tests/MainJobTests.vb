@@ -157,6 +157,15 @@ Public Class MainJobTests
         Assert.Empty(StartTests.OnUi(Sub()
                                          Open(sched)
                                          Dim f = Forms.frmMain
+                                         ' saw tooth (back to 10 points at 0 .. 0.9), the last section keeps its end row 0.9;
+                                         ' 30th percentile: .62 .48 .91 .55 .7 -> .55; .83 .44 .97 .66 .59 -> .59
+                                         f.menConvert_Click(f.menConvert, EventArgs.Empty)
+                                         Assert.Equal(10, ChartOf("D0s").Series(0).XValues.Count)
+                                         M.perc1 = "0.3" : M.perc2 = "0"
+                                         f.menAverage_Click(f.menAverage, EventArgs.Empty)
+                                         Assert.Equal({"0:0.55", "0.45:0.55", "0.45:0.59", "0.9:0.59"}, Points(ChartOf("D0s").Series(4)))
+                                         f.menAverage_Click(f.menAverage, EventArgs.Empty)
+                                         f.menConvert_Click(f.menConvert, EventArgs.Empty)
                                          f.frmMain_KeyDown(f, New KeyEventArgs(Keys.P))
                                          ' square-wave points before each section end: .62 .48 .91 .55 .7 -> rank 3 of 5 = .62;
                                          ' .83 .44 .97 .66 .59 -> .66
