@@ -207,6 +207,20 @@ Public Class MainJobTests
                                      End Sub))
     End Sub
 
+    <Fact> Public Sub ModuliPlotGridToggleRestoresTheChainages()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         f.menModuli_Click(f.menModuli, EventArgs.Empty)
+                                         f.menZoom_Click(M.menZoom(5), EventArgs.Empty)
+                                         Assert.Equal(9, f.tcPlot.Series(0).XValues(9))
+                                         f.menZoom_Click(M.menZoom(5), EventArgs.Empty)
+                                         Assert.Equal(0.9, f.tcPlot.Series(0).XValues(9))
+                                     End Sub))
+    End Sub
+
     <Fact> Public Sub EditModeInsertsAndLocksSectionBreaks()
         Dim sched = NewSchedule()
         WriteRoad(sched, "Solo", breaks:={0.3})
