@@ -7,7 +7,7 @@ Imports Tests.RoadFixture
 Imports Tests.MainJobTests
 Imports M = WinPEGrapher.modDecl
 
-' J15-J17 (Edit > Sections as text, Edit > Test Pits, Locate Test Pit Sites, Auto Section by overlay)
+' Edit > Sections as text, Edit > Test Pits, Locate Test Pit Sites and Auto Section by overlay,
 ' through frmMain's menus on RoadFixture roads; frmView and the InputBox are answered inside their modal loops.
 <Collection("Road")>
 Public Class EditJobTests

@@ -6,7 +6,7 @@ Imports Common.lanneRio
 Imports Tests.RoadFixture
 Imports WinPEGrapher
 
-' J25-J38 (frmGraphs, "Statistics and Diagnosis") through the program's own forms: the road opens into
+' frmGraphs ("Statistics and Diagnosis") through the program's own forms: the road opens into
 ' frmMain, Options > Statistics and Diagnosis shows frmGraphs modally and each body runs from a timer
 ' tick inside that modal loop.
 <Collection("Road")>
@@ -17,7 +17,7 @@ Public Class GraphsJobTests
         End Get
     End Property
 
-    ''' <summary>StartTests.Start with the WinPave placeholder under the working folder (the gate of J25).</summary>
+    ''' <summary>StartTests.Start with the WinPave placeholder under the working folder (the gate of Statistics and Diagnosis).</summary>
     Friend Shared Sub StartGated(sched As String)
         Dim cwd = NewSchedule(), ini = Path.Combine(cwd, "c:", "Temp"), wp = Path.Combine(cwd, "c:", "Program Files (x86)", "Pavement Analysis")
         Directory.CreateDirectory(ini) : Directory.CreateDirectory(wp)
@@ -86,7 +86,7 @@ Public Class GraphsJobTests
 
     Private Shared ReadOnly Sorted As Double() = D0s.OrderBy(Function(v) v).ToArray()
 
-    ' J25, J27, J28, J34: the gated menu opens frmGraphs; d0s picked in list 0 is drawn as its
+    ' The gated menu opens frmGraphs; d0s picked in list 0 is drawn as its
     ' cumulative distribution; a 10-90 % crop limits the bottom axis to the 2nd and 9th sorted values
     <Fact> Public Sub CumulativePlotOfAPickedVariableAndItsCrop()
         Dim sched = NewSchedule()
@@ -110,7 +110,7 @@ Public Class GraphsJobTests
                                      End Sub))
     End Sub
 
-    ' J29, J39: X d0s and Y E1 give one point per test; lane R (frmMain's lane 2) redraws only its
+    ' X d0s and Y E1 give one point per test; lane R (frmMain's lane 2) redraws only its
     ' five points instead of adding them to the ten shown
     <Fact> Public Sub DiagnosisScatterAndItsLaneView()
         InGraphsOfOne(Sub(g)
@@ -125,7 +125,7 @@ Public Class GraphsJobTests
                       End Sub)
     End Sub
 
-    ' J37: Graph on tab 0 (.xlsx) and Data on tab 1 (.xls) write the chart points under a header row
+    ' Graph on tab 0 (.xlsx) and Data on tab 1 (.xls) write the chart points under a header row
     <Fact> Public Sub ExportWritesTheChartPointsUnderAHeader()
         Dim sched = NewSchedule(), cum = Path.Combine(sched, "cum.xlsx"), diag = Path.Combine(sched, "diag.xls")
         WriteRoad(sched, "RoadA")
@@ -149,7 +149,7 @@ Public Class GraphsJobTests
         Assert.All(d.Skip(1), Sub(r) Assert.EndsWith("|300|0|80|0", r))
     End Sub
 
-    ' J38: "+" saves the diagnosis as a preset named in the input box, at the end of prevSettings.cfg
+    ' "+" saves the diagnosis as a preset named in the input box, at the end of prevSettings.cfg
     ' ("<Mine>" then graphOptions.cfg, first line ssTabs:1, so it lists under tab 1); "-" removes it
     <Fact> Public Sub PresetAddedAndRemoved()
         InGraphsOfOne(Sub(g)
@@ -185,7 +185,7 @@ Public Class GraphsJobTests
         End Using
     End Sub
 
-    ' J38: the diagnosis chart saved on redraw is restored by Recent in the next session
+    ' The diagnosis chart saved on redraw is restored by Recent in the next session
     <Fact> Public Sub RecentRestoresTheLastDiagnosis()
         Dim sched = NewSchedule()
         WriteRoad(sched, "RoadA")
@@ -207,7 +207,7 @@ Public Class GraphsJobTests
                                      End Sub))
     End Sub
 
-    ' J36: the first preset lists 13 variables twice (average, median), Dev variables included;
+    ' The first preset lists 13 variables twice (average, median), Dev variables included;
     ' Remove drops the chosen entry from the list and from the statistics
     <Fact> Public Sub StatisticsPresetListsAndRemoves()
         InGraphsOfOne(Sub(g)
@@ -234,7 +234,7 @@ Public Class GraphsJobTests
         Return New MouseEventArgs(MouseButtons.Left, 1, CInt((x - b0) / (b.CalcPosPoint(1000) - b0) * 1000), CInt((y - l0) / (l.CalcPosPoint(1000) - l0) * 1000), 0)
     End Function
 
-    ' J28 Log Scale, J29 Network: a click (not a set Checked, which raises no CheckStateChanged
+    ' Log Scale, Network: a click (not a set Checked, which raises no CheckStateChanged
     ' under Mono) makes tab 0's axis logarithmic from 10^Int(log 0.44) to 10^(Int(log 0.97) + 1),
     ' and draws both scheduled roads on tab 1 (ten points each)
     <Fact> Public Sub LogScaleAndNetworkFollowAClick()
@@ -251,7 +251,7 @@ Public Class GraphsJobTests
                       End Sub)
     End Sub
 
-    ' J32, J31: Y d0s over X chainage; the read-out names the one point under the cursor;
+    ' Y d0s over X chainage; the read-out names the one point under the cursor;
     ' custom lines are parsed, extended by a click and trimmed;
     ' a drag over 0.05-0.85 km by d0s 0.5-0.8 gives the cumulative plot of its three values and BACK restores the
     ' axes; Zoom to Selection sets the axes to a dragged rectangle
@@ -298,8 +298,8 @@ Public Class GraphsJobTests
         Raise(c, "OnMouseMove", a) : Raise(c, "OnMouseDown", a) : Raise(c, "OnMouseMove", z) : Raise(c, "OnMouseUp", z)
     End Sub
 
-    ' J33: on tab 2, Normalise divides by the 50 % value so that
-    ' point reads 1; Mouseover Variables keeps the parameter double-clicked in frmGraphsParam (mended)
+    ' On tab 2, Normalise divides by the 50 % value so that
+    ' point reads 1; Mouseover Variables keeps the parameter double-clicked in frmGraphsParam
     <Fact> Public Sub NetworkTabOptions()
         InGraphsOfOne(Sub(g)
                           Pick(g, 3, Excel_LUV.detailLUV.d0s)
@@ -307,7 +307,7 @@ Public Class GraphsJobTests
                           Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
                           Assert.Equal(1.0, s.XValues(k))
                           Assert.EndsWith(" - Normalised", g.tcTotal.Axes.Bottom.Title.Caption)
-                          ' 12.5 % lies between percentiles 12 and 13, whose mean then reads 1 (mended)
+                          ' 12.5 % lies between percentiles 12 and 13, whose mean then reads 1
                           Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
                           g.txtNormPerc.Text = "12.5"
                           Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
@@ -327,7 +327,7 @@ Public Class GraphsJobTests
                       End Sub)
     End Sub
 
-    ' J38: a "<name>" block of prevSettings.cfg whose first line is ssTabs:1 is offered in the
+    ' A "<name>" block of prevSettings.cfg whose first line is ssTabs:1 is offered in the
     ' tab-1 presets and restores that diagnosis
     <Fact> Public Sub PresetRestoresASavedDiagnosis()
         WithPreset("Diag", Sub(g)
@@ -365,7 +365,7 @@ Public Class GraphsJobTests
         Raise(t, "OnKeyUp", New KeyEventArgs(Keys.Enter))
     End Sub
 
-    ' J35: Wizard answers A-F (no, no, yes, no, no, yes) recommend GMP Precedent (option 1); on
+    ' Wizard answers A-F (no, no, yes, no, no, yes) recommend GMP Precedent (option 1); on
     ' "Testpit Information" the post-rehab road's CBR 8 and depth 264 give Na = 120 * 10^(264 /
     ' (219 - 211 log 8 + 58 log² 8 = 75.751)) = 366,671; Elmod2009Strain(Na) = 949 *
     ' 0.366671^(-1/5.77) = 1129.23 -> 1129; Np 500,000: 1129 / (949 * 0.5^(-1/5.77) = 1070.13) =
@@ -418,7 +418,7 @@ Public Class GraphsJobTests
                                      End Sub))
     End Sub
 
-    ' J28: Chainage puts d0s at k/10 km; Histogram with bin 0.25 (Update) counts 0.44, 0.48 | 0.55-0.7 |
+    ' Chainage puts d0s at k/10 km; Histogram with bin 0.25 (Update) counts 0.44, 0.48 | 0.55-0.7 |
     ' 0.83-0.97 as 2, 5, 3 at 0.375, 0.625, 0.875, on a count axis from 0; Network adds RoadB's equal bars,
     ' each series titled with its own road
     <Fact> Public Sub ChainageHistogramAndNetworkModes()
@@ -445,7 +445,7 @@ Public Class GraphsJobTests
                       End Sub)
     End Sub
 
-    ' J33: d0s on both roads: a combined curve plus one per road, its 6 % point at rank 0.06 * 19 = 1.14 of
+    ' D0s on both roads: a combined curve plus one per road, its 6 % point at rank 0.06 * 19 = 1.14 of
     ' the 20 values 0.44, 0.44, 0.48, ... is 0.44 + 0.14 * 0.04 = 0.4456; Network off leaves RoadA alone,
     ' rank 0.06 * 9 = 0.54, 0.4616; Multiple keeps E1 with d0s, and turned off keeps only the first;
     ' Model Sections draws sections 1 and 2 (lowest 0.48 and 0.44), both highlighted by Show Current
@@ -468,7 +468,7 @@ Public Class GraphsJobTests
                       End Sub)
     End Sub
 
-    ' J30: all ten points are current (built 2005, read 2023): Current off hides every point, on with an
+    ' All ten points are current (built 2005, read 2023): Current off hides every point, on with an
     ' E5 colour shows them again; a click on the expanded scale picture turns it to the plain one
     ' (E5 has xOrder -1: green-red)
     <Fact> Public Sub CurrentPointsAndExpandedScale()
@@ -499,7 +499,7 @@ Public Class GraphsJobTests
         Return x.Size = y.Size AndAlso Enumerable.Range(0, x.Width).All(Function(i) x.GetPixel(i, x.Height \ 2) = y.GetPixel(i, x.Height \ 2))
     End Function
 
-    ' J41, J40: frmFunction's 2 * d0s ^ 1 as X doubles every d0s; with d0s a mouse-over variable, the
+    ' frmFunction's 2 * d0s ^ 1 as X doubles every d0s; with d0s a mouse-over variable, the
     ' filter minimum 0.6 with Hide removes the four points 0.48, 0.55, 0.44, 0.59
     <Fact> Public Sub FunctionAxisAndDataFilter()
         InGraphsOfOne(Sub(g)
@@ -534,7 +534,7 @@ Public Class GraphsJobTests
                       End Sub)
     End Sub
 
-    ' J27: on a fresh form the first axis chosen leaves the chart empty, so E5 (a mouse-over variable)
+    ' On a fresh form the first axis chosen leaves the chart empty, so E5 (a mouse-over variable)
     ' as the second, X or Y, draws the chart instead of swapping values into points it has not got
     <Fact> Public Sub MouseoverVariableChosenOnAnEmptyChart()
         Dim sched = NewSchedule()
@@ -551,7 +551,7 @@ Public Class GraphsJobTests
                                      End Sub))
     End Sub
 
-    ' J39: Back closes the form through its closing code (read-only mode restored) and leaves frmMain
+    ' Back closes the form through its closing code (read-only mode restored) and leaves frmMain
     ' usable, zoomed to 0.2-0.6 of the 0.9 km
     <Fact> Public Sub BackReturnsToAUsableZoomedMain()
         Dim sched = NewSchedule()
@@ -568,7 +568,7 @@ Public Class GraphsJobTests
                                      End Sub))
     End Sub
 
-    ' J30: with Log X the 1:1 line rises geometrically from 1e-6 to the smaller axis maximum, 1
+    ' With Log X the 1:1 line rises geometrically from 1e-6 to the smaller axis maximum, 1
     <Fact> Public Sub OneToOneLineOnALogAxis()
         InGraphsOfOne(Sub(g)
                           Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
@@ -579,7 +579,7 @@ Public Class GraphsJobTests
                       End Sub)
     End Sub
 
-    ' J37: Data as .csv writes the workbook's rows, comma-separated: from Parameter Diag. the header
+    ' Data as .csv writes the workbook's rows, comma-separated: from Parameter Diag. the header
     ' and a line per point, from Network Data the header and the 101 composite percentiles
     <Fact> Public Sub ExportDataAsCsv()
         Dim sched = NewSchedule(), diag = Path.Combine(sched, "diag.csv"), net = Path.Combine(sched, "net.csv")
@@ -602,7 +602,7 @@ Public Class GraphsJobTests
         Assert.Equal(102, n.Length)
     End Sub
 
-    ' J40: E5 (80 at every point), the second of the three mouse-over rows, enabled with minimum 100
+    ' E5 (80 at every point), the second of the three mouse-over rows, enabled with minimum 100
     ' greys all ten points though the row after it stays off
     <Fact> Public Sub DataFilterGreysFromAnEarlierRow()
         InGraphsOfOne(Sub(g)
@@ -618,7 +618,7 @@ Public Class GraphsJobTests
                       End Sub)
     End Sub
 
-    ' J33: Histogram on Network Data bins RoadA's ten d0s: the bin of 10 set on ticking holds all ten
+    ' Histogram on Network Data bins RoadA's ten d0s: the bin of 10 set on ticking holds all ten
     ' at 5; bin 0.2 from Floor(0.44 / 0.2) * 0.2 = 0.4 counts 4, 3, 3 at 0.5, 0.7, 0.9 and replaces it;
     ' bin 0.25 from 0.25 counts 2, 5, 3 at 0.375, 0.625, 0.875
     <Fact> Public Sub NetworkHistogram()
@@ -626,7 +626,7 @@ Public Class GraphsJobTests
                           Pick(g, 3, Excel_LUV.detailLUV.d0s)
                           Raise(g._chkTotalGraphType_1, "OnClick", EventArgs.Empty)
                           Raise(g.chkHistogram, "OnClick", EventArgs.Empty)
-                          ' the section's line is hidden under the histogram too (mended)
+                          ' the section's line is hidden under the histogram too
                           Assert.False(g.tcTotal.Series(1).Active)
                           Dim bars = Function() Pts(g.tcTotal, g.tcTotal.SeriesCount - 1)
                           Assert.Equal({5.0, 10}, {bars().x.Single(), bars().y.Single()})

@@ -6,7 +6,7 @@ Imports Tests.RoadFixture
 Imports Tests.GraphsJobTests
 Imports WinPEGrapher
 
-' Issue 9 in frmGraphs: the As Lines, Highlight, sections spin and STL Graphs handlers, the residual
+' In frmGraphs: the As Lines, Highlight, sections spin and STL Graphs handlers, the residual
 ' life file bases, page caption, wizard and deflection-curvature, and the width the form opens at.
 <Collection("Road")>
 Public Class GraphsPanelTests
@@ -75,7 +75,7 @@ Public Class GraphsPanelTests
                                End Sub)
     End Function
 
-    ' J35: Use Current and the pre-rehab folder button set the file bases Generate tests; wizard
+    ' Use Current and the pre-rehab folder button set the file bases Generate tests; wizard
     ' answers A No, H No choose item 4; TNZ and GMP Precedent caption the first page for their branch
     ' of updateResPre, read at its slider's 50 % on the line under the chart (TNZ: the median of the
     ' ten strains, halfway between 900 and 1000 microstrain); the sections spin fills
@@ -106,7 +106,7 @@ Public Class GraphsPanelTests
         Assert.All(shown, Sub(m) Assert.Equal("This subroutine needs to be updated.", m))
     End Sub
 
-    ' J35 Deflection and Curvature: with no post-rehab file the unbound surface only says so (once per
+    ' Deflection and Curvature: with no post-rehab file the unbound surface only says so (once per
     ' redraw); with Use Current every point's design traffic reads 2 MESA, and the weakest point's
     ' life (after the spare zero) is Fig 10.3's traffic for its 0.97 mm over those 2,000,000 ESA
     <Fact> Public Sub DeflectionCurvatureWithAndWithoutItsFile()

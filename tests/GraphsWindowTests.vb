@@ -3,10 +3,10 @@ Imports Common.lanneRio
 Imports Tests.GraphsJobTests
 Imports WinPEGrapher
 
-' Issue 15 in frmGraphs: the Data Filter window lives no longer than its form and the list it shows.
+' In frmGraphs: the Data Filter window lives no longer than its form and the list it shows.
 <Collection("Road")>
 Public Class GraphsWindowTests
-    ' J40: a mouse-over variable (d0s) added with Data Filter open closes it, and Data Filter then
+    ' A mouse-over variable (d0s) added with Data Filter open closes it, and Data Filter then
     ' lists all four: a Filter Minimum of 0.6 on the d0s row greys its four smaller points; Back closes
     ' the window too, leaving nothing that edits a closed frmGraphs
     <Fact> Public Sub DataFilterClosesWithItsListAndItsForm()

@@ -8,7 +8,7 @@ Imports Tests.RoadFixture
 Imports M = WinPEGrapher.modDecl
 Imports LUV = Common.lanneRio.Excel_LUV
 
-' J08-J24 (frmMain and its dialogs) through the program's own handlers on RoadFixture roads.
+' frmMain and its dialogs through the program's own handlers on RoadFixture roads.
 <Collection("Road")>
 Public Class MainJobTests
     Private Shared ReadOnly Property Forms As WinPEGrapher.My.MyProject.MyForms
@@ -286,7 +286,7 @@ Public Class MainJobTests
                                      End Sub))
     End Sub
 
-    ' J20: File > Export to Picture writes the main window as a bitmap of its size where the dialog says
+    ' File > Export to Picture writes the main window as a bitmap of its size where the dialog says
     <Fact> Public Sub ExportToPictureSavesTheWindow()
         Dim sched = NewSchedule(), bmp = Path.Combine(sched, "pic.bmp"), size As Size
         WriteRoad(sched, "Solo")
@@ -319,7 +319,7 @@ Public Class MainJobTests
         Assert.Equal(3, CInt(Excel.dataGeneral.Rows(0)("Stage")))
     End Sub
 
-    ' J22: Import Recent Settings closes the road and reopens it in the imported configuration
+    ' Import Recent Settings closes the road and reopens it in the imported configuration
     <Fact> Public Sub ImportRecentSettingsReopensTheRoad()
         Dim sched = NewSchedule()
         WriteRoad(sched, "Solo")
@@ -334,7 +334,7 @@ Public Class MainJobTests
                                      End Sub))
     End Sub
 
-    ' J23: File > Refresh Sections saves the modified sections and reopens the road; Cancel leaves it open as it is
+    ' File > Refresh Sections saves the modified sections and reopens the road; Cancel leaves it open as it is
     <Fact> Public Sub RefreshSectionsSavesAndReopensOrStaysOnCancel()
         Dim sched = NewSchedule(), fb = WriteRoad(sched, "Solo", split:=True)
         For Each answer In {DialogResult.Cancel, DialogResult.Yes}
@@ -356,7 +356,7 @@ Public Class MainJobTests
         Assert.Equal({"0-0.45", "0.45-0.9"}, Sections())
     End Sub
 
-    ' J24: File > Open closes the (only) road and browses; the chosen folder's road joins the schedule, which shows
+    ' File > Open closes the (only) road and browses; the chosen folder's road joins the schedule, which shows
     <Fact> Public Sub FileOpenClosesTheRoadAndBrowses()
         Dim sched = NewSchedule(), other = NewSchedule(), last = WinPEGrapher.My.MySettings.Default.lastDir
         WriteRoad(sched, "Solo") : WriteRoad(other, "RoadC")
@@ -374,7 +374,7 @@ Public Class MainJobTests
         End Try
     End Sub
 
-    ' J09: each Life Prediction item draws its own preset and saves its own name
+    ' Each Life Prediction item draws its own preset and saves its own name
     <Fact> Public Sub LifePredictionItemsReachTheirPresets()
         Dim sched = NewSchedule(), got As New List(Of String)
         WriteRoad(sched, "Solo")
@@ -389,7 +389,7 @@ Public Class MainJobTests
                       "LifePredictionTotalLife 11 " & LUV.detailLUV.totalLifeCBAustroads, "LifePredictionRemainingLife 17 " & LUV.detailLUV.remainingLifePotholing}, got)
     End Sub
 
-    ' J12: a road saved with labels off opens with its chart titles hidden
+    ' A road saved with labels off opens with its chart titles hidden
     <Fact> Public Sub LabelsSavedOffStayOff()
         Dim sched = NewSchedule()
         WriteRoad(sched, "Solo")

@@ -6,7 +6,7 @@ Imports Tests.GraphsJobTests
 Imports Tests.GraphsPanelTests
 Imports WinPEGrapher
 
-' Issue 14: the Residual Life pages (J35) on a road with subgrade strains, curvature and layers
+' The Residual Life pages on a road with subgrade strains, curvature and layers
 ' (RoadFixture strained:=True: strains 600-1350 microstrain, CBR strains / 100).
 <Collection("Road")>
 Public Class ResidualJobTests

@@ -7,7 +7,7 @@ Imports Tests.MainJobTests
 Imports M = WinPEGrapher.modDecl
 Imports LUV = Common.lanneRio.Excel_LUV
 
-' Issue 16 (frmMain, frmCustom): a move on an emptied chart, Shift+click at the road's end, Network from
+' frmMain and frmCustom: a move on an emptied chart, Shift+click at the road's end, Network from
 ' frmCustom, and the shortcut keys once a second window has closed.
 <Collection("Road")>
 Public Class RoadGraphsTests

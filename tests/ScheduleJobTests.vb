@@ -5,7 +5,7 @@ Imports Xunit
 Imports Tests.RoadFixture
 Imports Tests.StartTests
 
-' J02, J03, J04, J26 (Add Files, schedule list, Refresh Road Names, Defaults) through frmSchedule's own handlers, on roads
+' Add Files, the schedule list, Refresh Road Names and Defaults through frmSchedule's own handlers, on roads
 ' written by RoadFixture and listed by the start (ini naming the folder).
 <Collection("Road")>
 Public Class ScheduleJobTests

@@ -8,7 +8,7 @@ Imports Common.lanneRio
 Imports Tests.RoadFixture
 Imports Settings = WinPEGrapher.My.MySettings
 
-' J01, J02, J05 (the start, Browse, opening a road) through the program's own forms on roads written by
+' The start, Browse and opening a road through the program's own forms on roads written by
 ' RoadFixture. VB's default form instances are per thread, so all UI work runs on one long-lived thread;
 ' each test starts from fresh forms whose End handlers (mdiMain.FormClosed, frmMain.FormClosing ->
 ' unloadCurrent) are removed first, so disposing them cannot end the test process.
