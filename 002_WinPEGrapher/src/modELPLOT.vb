@@ -154,13 +154,8 @@ Module modELPLOT
         Next j
         frmMain.tcPlot.Series(9).Clear()
 
-        If numSects = 0 Then
-            frmLoading.Hide()
-            frmMain.tcPlot.Enabled = True
-            frmMain.tcPlot.AutoRepaint = True
-            frmMain.tcPlot.Refresh()
-            Exit Sub
-        End If
+        ' With no sections there is nothing to plot, but the chart is still restored.
+        If numSects = 0 Then GoTo restorePlot
 
         hasAs = False
         'Identify LUVs with asphalt to skip surface thickness inputs for sections without asphalt
@@ -253,6 +248,7 @@ Module modELPLOT
 
         dlgError = False
 
+restorePlot:
         frmLoading.Hide()
         Application.DoEvents()
 
