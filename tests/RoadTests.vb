@@ -121,6 +121,26 @@ Public Class RoadFileTests
 End Class
 
 <Collection("Road")>
+Public Class RoadCheckTests
+    Private Shared Function Ends(t As DataTable, a As Integer, b As Integer) As Double()
+        Return t.Rows.Cast(Of DataRow).SelectMany(Function(r) {Math.Round(CDbl(r(a)), 6), Math.Round(CDbl(r(b)), 6)}).ToArray()
+    End Function
+
+    <Fact> Public Sub CheckDataDropsAnInvalidSectionAndKeepsTheRest()
+        LoadRoad(WriteRoad(NewSchedule()))
+        ' a reversed model section 0.45-0.3 between the two: it goes, the next keeps its start 0.45
+        Dim m = Excel.dataModel, r = m.NewRow()
+        r.ItemArray = m.Rows(1).ItemArray
+        r(modelLUV.ModelEnd) = 0.3
+        m.Rows.InsertAt(r, 1)
+        Excel.numSects = 3
+        NoMsgBox(Sub() Excel.checkData(True, False))
+        Assert.Equal({0.0, 0.45, 0.45, 0.9}, Ends(m, modelLUV.ModelStart, modelLUV.ModelEnd))
+        Assert.Equal({2, 2}, {Excel.numSects, Excel.dataGeneral.Rows(0)("Model")})
+    End Sub
+End Class
+
+<Collection("Road")>
 Public Class RoadMathTests
     <Fact> Public Sub CurrentSectionAndPercentilesOnTheLoadedRoad()
         LoadRoad(WriteRoad(NewSchedule()))

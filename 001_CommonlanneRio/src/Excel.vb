@@ -1272,6 +1272,7 @@ Public Class Excel
 
                 ElseIf tStart >= tEnd Or tEnd < tStartChain Or tEndChain < tStart Or tStart < x Then
                     'Remove this row completely since the start and end are invalid.
+                    dataModel.Rows.RemoveAt(i)
                     numSects = numSects - 1
                     i = i - 1
                 Else
@@ -1281,9 +1282,9 @@ Public Class Excel
                     If tStartChain <> tStart And i = 0 Then dataModel.Rows(i)(Excel_LUV.modelLUV.ModelStart) = tStartChain
                     If tStart <> x And i > 0 Then dataModel.Rows(i)(Excel_LUV.modelLUV.ModelStart) = x
                     If tEnd <> tEndChain And i = numSects - 1 Then dataModel.Rows(i)(Excel_LUV.modelLUV.ModelEnd) = tEndChain
+                    x = tEnd
                 End If
 
-                x = tEnd
                 i = i + 1
                 If i > numSects - 1 Then Exit Do
             Loop
