@@ -126,17 +126,25 @@ Public Class RoadCheckTests
         Return t.Rows.Cast(Of DataRow).SelectMany(Function(r) {Math.Round(CDbl(r(a)), 6), Math.Round(CDbl(r(b)), 6)}).ToArray()
     End Function
 
-    <Fact> Public Sub CheckDataDropsAnInvalidSectionAndKeepsTheRest()
-        LoadRoad(WriteRoad(NewSchedule()))
+    <Fact> Public Sub CheckDataDropsInvalidSectionsAndKeepsTheRest()
+        LoadRoad(WriteRoad(NewSchedule(), breaks:={0.45}))
         ' a reversed model section 0.45-0.3 between the two: it goes, the next keeps its start 0.45
         Dim m = Excel.dataModel, r = m.NewRow()
         r.ItemArray = m.Rows(1).ItemArray
         r(modelLUV.ModelEnd) = 0.3
         m.Rows.InsertAt(r, 1)
         Excel.numSects = 3
-        NoMsgBox(Sub() Excel.checkData(True, False))
+        ' a reversed first construction section 0.3-0.2: it goes, the next still starts at 0
+        Dim c = Excel.dataConstruction, k = c.NewRow()
+        k.ItemArray = c.Rows(0).ItemArray
+        k(constLUV.sectionStart) = 0.3 : k(constLUV.sectionEnd) = 0.2
+        c.Rows.InsertAt(k, 0)
+        Excel.numConstruct = 3
+        NoMsgBox(Sub() Excel.checkData(True, True))
         Assert.Equal({0.0, 0.45, 0.45, 0.9}, Ends(m, modelLUV.ModelStart, modelLUV.ModelEnd))
         Assert.Equal({2, 2}, {Excel.numSects, Excel.dataGeneral.Rows(0)("Model")})
+        Assert.Equal({0.0, 0.45, 0.45, 0.9}, Ends(c, constLUV.sectionStart, constLUV.sectionEnd))
+        Assert.Equal({2, 2}, {Excel.numConstruct, Excel.dataGeneral.Rows(0)("Construction")})
     End Sub
 End Class
 

@@ -1304,6 +1304,7 @@ Public Class Excel
 
                     If tStart >= tEnd Or tEnd < tStartChain Or tEndChain < tStart Or tStart < x Then
                         'Remove this row completely since the start and end are invalid.
+                        dataConstruction.Rows.RemoveAt(i)
                         numConstruct = numConstruct - 1
                         i = i - 1
                     Else
@@ -1312,13 +1313,13 @@ Public Class Excel
                         If tStartChain <> tStart And i = 0 Then dataConstruction.Rows(i)(Excel_LUV.constLUV.sectionStart) = tStartChain
                         If tStart <> x And i > 0 Then dataConstruction.Rows(i)(Excel_LUV.constLUV.sectionStart) = x
                         If tEnd <> tEndChain And i = numConstruct - 1 Then dataConstruction.Rows(i)(Excel_LUV.constLUV.sectionEnd) = tEndChain
+
+
+                        x = tEnd
+
+                        ' An empty lock is stored as False.
+                        If CStr(dataConstruction.Rows(i)(Excel_LUV.constLUV.sectionLock)) = "" Then dataConstruction.Rows(i)(Excel_LUV.constLUV.sectionLock) = False
                     End If
-
-
-                    x = tEnd
-
-                    ' An empty lock is stored as False.
-                    If CStr(dataConstruction.Rows(i)(Excel_LUV.constLUV.sectionLock)) = "" Then dataConstruction.Rows(i)(Excel_LUV.constLUV.sectionLock) = False
 
                     i = i + 1
                     If i > numConstruct - 1 Then Exit Do
