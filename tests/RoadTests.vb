@@ -146,6 +146,16 @@ Public Class RoadCheckTests
         Assert.Equal({0.0, 0.45, 0.45, 0.9}, Ends(c, constLUV.sectionStart, constLUV.sectionEnd))
         Assert.Equal({2, 2}, {Excel.numConstruct, Excel.dataGeneral.Rows(0)("Construction")})
     End Sub
+
+    <Fact> Public Sub CheckDataGivesARoadWithoutModelSectionsADefaultOne()
+        LoadRoad(WriteRoad(NewSchedule()))
+        Excel.dataModel.Rows.Clear()
+        Excel.numSects = 0
+        NoMsgBox(Sub() Excel.checkData(True, False))
+        Assert.Equal({0.0, 0.9}, Ends(Excel.dataModel, modelLUV.ModelStart, modelLUV.ModelEnd))
+        Assert.Equal({"CS", "Rural"}, {Excel.dataModel.Rows(0)(modelLUV.SurfaceType), Excel.dataModel.Rows(0)(modelLUV.RoadType)})
+        Assert.Equal({1, 1}, {Excel.numSects, Excel.dataGeneral.Rows(0)("Model")})
+    End Sub
 End Class
 
 <Collection("Road")>

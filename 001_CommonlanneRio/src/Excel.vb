@@ -1037,10 +1037,11 @@ Public Class Excel
                 handScanMode = (CStr(dataGeneral.Rows(0)("ELMOD Mode")) = "DBFit")
             End If
 
-            ' With no sections, row 0 becomes one default chip seal section covering the whole
-            ' run, and the Data file is saved at once.
+            ' With no sections, row 0 (added when the table is empty) becomes one default chip
+            ' seal section covering the whole run, and the Data file is saved at once.
             If numSects = 0 Then
                 If dataModel.Rows.Count < 2 Then
+                    If dataModel.Rows.Count = 0 Then dataModel.Rows.Add(dataModel.NewRow)
                     numSects = 1
                     dataModel.Rows(0)(Excel_LUV.modelLUV.ModelStart) = tStartChain
                     dataModel.Rows(0)(Excel_LUV.modelLUV.ModelEnd) = tEndChain
@@ -1426,7 +1427,7 @@ Public Class Excel
             dataModel.Rows(tSect - 1)(Excel_LUV.modelLUV.L1Thickness) = 125
         End If
 
-        dataModel.Rows(tSect - 1)(Excel_LUV.modelLUV.RoadWidth) = ""
+        dataModel.Rows(tSect - 1)(Excel_LUV.modelLUV.RoadWidth) = 0
         ' Years are set relative to the first reading year: surfacing 8 years before it and
         ' construction 20 years before it.
         dataModel.Rows(tSect - 1)(Excel_LUV.modelLUV.SurfacingYear) = TypeFunctions.date2Year(CStr(dataDetail.Rows(0)(Excel_LUV.detailLUV.reading_date)), True) - 8
