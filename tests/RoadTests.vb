@@ -180,6 +180,14 @@ Public Class RoadMathTests
         Assert.Equal(0.0, Excel.calcPercentile(detailLUV.d0s, 0.5, 6, 5))  ' empty range
     End Sub
 
+    <Fact> Public Sub ChainagePastTheLastSectionIsInItOnceExtended()
+        LoadRoad(WriteRoad(NewSchedule()))
+        Dim sect = 0L
+        Assert.Single(MsgBoxes(Sub() sect = Excel.getCurrSect(1.2), System.Windows.Forms.DialogResult.Yes))
+        Assert.Equal(2L, sect)
+        Assert.Equal({1.2, "CS"}, {Excel.dataModel.Rows(1)(modelLUV.ModelEnd), Excel.currSurfType})
+    End Sub
+
     <Fact> Public Sub RppLifeAndCriticalLayerReachTheCaller()
         LoadRoad(WriteRoad(NewSchedule()))                           ' n = 0 on the current row
         Excel.currRec = 0

@@ -1915,7 +1915,8 @@ Public Class Excel
             If MsgBox(sText, MsgBoxStyle.YesNo) = vbYes Then tModel.Rows(tModel.Rows.Count - 1)(Excel_LUV.modelLUV.ModelEnd) = currStat
         End If
 
-        If i = tModel.Rows.Count And CDec(currStat) <= CDec(tModel.Rows(tModel.Rows.Count - 1)(Excel_LUV.modelLUV.ModelEnd)) Then
+        ' Once extended, the last section ends at the chainage the search above did not find.
+        If i > tModel.Rows.Count And CDec(currStat) = CDec(tModel.Rows(tModel.Rows.Count - 1)(Excel_LUV.modelLUV.ModelEnd)) Then
             getCurrSect = tModel.Rows.Count
         End If
 
