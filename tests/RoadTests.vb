@@ -107,6 +107,14 @@ Public Class RoadFileTests
         Assert.Equal({"\RoadA|RoadA (15/03/2023)|3"}, File.ReadAllLines(txt))
     End Sub
 
+    <Fact> Public Sub CopyFilesCreatesTheDestinationFolder()
+        Dim sched = NewSchedule(), src = Path.Combine(sched, "From"), dst = Path.Combine(sched, "To")
+        Directory.CreateDirectory(src)
+        File.WriteAllText(Path.Combine(src, "Road_Data.xls"), "x")
+        Excel.copyFiles(LibPath(src) & "\", LibPath(dst) & "\", "Road", "Copy")
+        Assert.Equal({"Copy_Data.xls"}, Directory.GetFiles(dst).Select(Function(f) Path.GetFileName(f)))
+    End Sub
+
     <Fact> Public Sub MissingHeaderIsReportedAndTheRestLoads()
         Dim fb = WriteRoad(NewSchedule(), "RoadA")
         File.Delete(fb & "_Header.xls")

@@ -1951,7 +1951,7 @@ Public Class Excel
         Dim tDirname As String
 
         If sourceDir = destDir Then Return
-        If Not Directory.Exists(sourceDir) Or Not Directory.Exists(destDir) Then Return
+        If Not Directory.Exists(sourceDir) Then Return
 
         Dim checkFile, byPass As Boolean
         checkFile = False
