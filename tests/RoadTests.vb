@@ -107,6 +107,25 @@ Public Class RoadFileTests
         Assert.Equal({"\RoadA|RoadA (15/03/2023)|3"}, File.ReadAllLines(txt))
     End Sub
 
+    <Fact> Public Sub GeneralKeepsEveryEntryOfALongestLastGroup()
+        UseVariables()
+        Dim saved = Excel.dataCols
+        Try
+            ' the last group (Analysis Process: Stage) made 12 long, longer than Road Information's 11
+            Excel.dataCols = saved.Copy()
+            Dim gen = Excel.dataCols.Tables("General"), t As New DataTable()
+            For k = 1 To 11
+                Dim r = gen.NewRow() : r("varname") = "Extra" & k : r("group") = "Analysis Process" : gen.Rows.Add(r)
+            Next
+            For Each r As DataRow In gen.Rows : t.Columns.Add(CStr(r("varname"))) : Next
+            Dim f = Excel.formatGeneralTable(t.Rows.Add(t.Columns.Cast(Of DataColumn).Select(Function(c) CObj(c.ColumnName & "?")).ToArray()))
+            Assert.Equal(12, f.Rows.Count)
+            Assert.Equal({"Extra11", "Extra11?"}, {f.Rows(11)(6), f.Rows(11)(7)})
+        Finally
+            Excel.dataCols = saved
+        End Try
+    End Sub
+
     <Fact> Public Sub CopyFilesCreatesTheDestinationFolder()
         Dim sched = NewSchedule(), src = Path.Combine(sched, "From"), dst = Path.Combine(sched, "To")
         Directory.CreateDirectory(src)

@@ -529,7 +529,7 @@ Public Class Excel
         Next
         tDataVals(q, 0) = knt
         tDataVals(q, 1) = i - tDataVals(q, 0) - 1
-        tMaxRecs = Math.Max(tDataVals(q - 1, 0), tMaxRecs)
+        tMaxRecs = Math.Max(tDataVals(q, 0), tMaxRecs)
 
         ' Row i holds the i-th entry of every group that is long enough; shorter groups leave
         ' their cells empty.
