@@ -174,6 +174,13 @@ Public Class RoadCheckTests
         Assert.Equal({2, 2}, {Excel.numConstruct, Excel.dataGeneral.Rows(0)("Construction")})
     End Sub
 
+    <Fact> Public Sub CheckDataTakesABlankRoadTypeAsRural()
+        LoadRoad(WriteRoad(NewSchedule()))
+        Excel.dataModel.Rows(1)(modelLUV.RoadType) = ""
+        NoMsgBox(Sub() Excel.checkData(True, False))
+        Assert.Equal("Rural", Excel.dataModel.Rows(1)(modelLUV.RoadType))
+    End Sub
+
     <Fact> Public Sub CheckDataGivesARoadWithoutModelSectionsADefaultOne()
         LoadRoad(WriteRoad(NewSchedule()))
         Excel.dataModel.Rows.Clear()

@@ -1157,12 +1157,12 @@ Public Class Excel
 
                 dataModel.Rows(i - 1)(Excel_LUV.modelLUV.SurfacingYear) = TypeFunctions.date2Year(CStr(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.SurfacingYear)), False)
                 tempVal = TypeFunctions.date2Year(CStr(dataDetail.Rows(0)(Excel_LUV.detailLUV.reading_date)), True) - TypeFunctions.date2Year(CStr(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.ConstructionYear)), True)
-                If IsNothing(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.RoadType)) Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.RoadType) = "Rural"
+                If TypeFunctions.convert2String(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.RoadType)) = "" Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.RoadType) = "Rural"
                 If CStr(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.RoadType)) = "R" Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.RoadType) = "Rural"
                 If CStr(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.RoadType)) = "U" Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.RoadType) = "Urban"
-                If IsNothing(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.Growth)) Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.Growth) = 3
-                If IsNothing(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.percentHCV)) Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.percentHCV) = 10
-                If IsNothing(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.ESAperHCV)) Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.ESAperHCV) = 1.1
+                If TypeFunctions.convert2String(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.Growth)) = "" Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.Growth) = 3
+                If TypeFunctions.convert2String(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.percentHCV)) = "" Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.percentHCV) = 10
+                If TypeFunctions.convert2String(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.ESAperHCV)) = "" Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.ESAperHCV) = 1.1
                 If CInt(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.ESAperHCV)) = 0 Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.ESAperHCV) = 1.1
                 If CInt(dataModel.Rows(i - 1)(Excel_LUV.modelLUV.DesignLife)) = 0 Then dataModel.Rows(i - 1)(Excel_LUV.modelLUV.DesignLife) = 25
 
