@@ -50,6 +50,25 @@ Public Class CatalogueTests
         ' a name not in the catalogue comes back as it is (LUV_id's 0 = not found)
         Assert.Equal("noSuchName", Excel.LUV_title("noSuchName"))
     End Sub
+
+    <Fact> Public Sub BlankDevEntryIsAskedForUnderItsOwnTitle()
+        UseVariables()
+        Dim saved = Excel.dataCols, prompt = "", v As Object = Nothing
+        Try
+            Excel.dataCols = saved.Copy()
+            Excel.dataCols.Tables("Dev").Rows(devLUV.tsdCode)("Comment") = DBNull.Value
+            MainJobTests.Modal("Form", Sub(b)
+                                           Dim f = CType(b, System.Windows.Forms.Form)
+                                           prompt = String.Join("|", f.Controls.OfType(Of System.Windows.Forms.Label).Select(Function(l) l.Text))
+                                           f.Controls.OfType(Of System.Windows.Forms.TextBox).Single().Text = "none"
+                                           f.AcceptButton.PerformClick()
+                                       End Sub, Sub() v = Excel.getVarParam(300 + devLUV.tsdCode, "Comment"))
+            Assert.Equal("Enter new value for TSD Code - Comment:", prompt)
+            Assert.Equal({"none", "none"}, {v, Excel.dataCols.Tables("Dev").Rows(devLUV.tsdCode)("Comment")})
+        Finally
+            Excel.dataCols = saved
+        End Try
+    End Sub
 End Class
 
 <Collection("Road")>

@@ -624,7 +624,7 @@ Public Class Excel
         ' A blank entry is asked for once and stored in dataCols in memory only; the embedded
         ' Variables workbook is unchanged.
         If IsDBNull(tVal) Then
-            newValue = InputBox("Enter new value for " & dataCols.Tables("Detail").Rows(tParam)("title") & " - " & tName & ":", "Missing Variables.xlsm Content")
+            newValue = InputBox("Enter new value for " & If(tParam < 300, dataCols.Tables("Detail").Rows(tParam), dataCols.Tables("Dev").Rows(tParam - 300))("title") & " - " & tName & ":", "Missing Variables.xlsm Content")
             If tParam < 300 Then
                 dataCols.Tables("Detail").Rows(tParam)(tName) = newValue
                 tVal = dataCols.Tables("Detail").Rows(tParam)(tName)
