@@ -104,4 +104,13 @@ Public Class EditJobTests
                                          M.sectionsMod = False
                                      End Sub))
     End Sub
+
+    <Fact> Public Sub LockedModelEndSplitsARoadWithNoSections()
+        ' no construction rows yet: one over the road's 0-0.9 is made, then split at the locked model end
+        LoadRoad(WriteRoad(NewSchedule()))
+        Excel.dataConstruction.Rows.Clear() : Excel.numConstruct = 0
+        Excel.dataModel.Rows(0)(Excel_LUV.modelLUV.LockConst) = "True"
+        NoMsgBox(Sub() ELXD.checkLockedSections())
+        Assert.Equal({0.0, 0.45, 0.9}, Bounds())
+    End Sub
 End Class

@@ -249,6 +249,7 @@ Partial Public Class ELXD
 
             If lockConst Then
                 If numConstruct = 0 Then
+                    dataConstruction.Rows.Add(dataConstruction.NewRow)
                     dataConstruction.Rows(0).Item(constLUV.sectionStart) = dataGeneral.Rows(0).Item("Start Chainage (m)")
                     dataConstruction.Rows(0).Item(constLUV.sectionEnd) = dataGeneral.Rows(0).Item("End Chainage (m)")
                     numConstruct += 1
