@@ -113,4 +113,14 @@ Public Class EditJobTests
         NoMsgBox(Sub() ELXD.checkLockedSections())
         Assert.Equal({0.0, 0.45, 0.9}, Bounds())
     End Sub
+
+    <Fact> Public Sub CriticalLayerAndDeviationCoverEveryPoint()
+        LoadRoad(WriteRoad(NewSchedule()))
+        ' layer 2 at every point but the first, which has 4: the highest over all ten points
+        Excel.dataDetail.Rows(0)(Excel_LUV.detailLUV.criticalLayerRPP) = 4.0
+        Assert.Equal(4, ELXD.getCriticalLayer(CShort(Excel_LUV.detailLUV.criticalLayerRPP)))
+        ' d0s at even spacing, interior points 1..8: root mean square of the larger of value / mean of
+        ' neighbours and its inverse = 1.567
+        Assert.Equal(1.567, CDbl(ELXD.calcDeviation(CShort(Excel_LUV.detailLUV.d0s))), 3)
+    End Sub
 End Class

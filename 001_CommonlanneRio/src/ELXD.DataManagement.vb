@@ -281,13 +281,13 @@ Partial Public Class ELXD
     End Sub
 
     Public Shared Function getCriticalLayer(ByRef tVariable As Short,
-                                            Optional ByRef tStart As Integer = 2,
+                                            Optional ByRef tStart As Integer = 0,
                                             Optional ByRef tEnd As Integer = -1) As Integer
         Dim j As Integer
         Dim currLayer As Double
         Dim maxLayer(5) As Object
 
-        If tEnd = -1 Then tEnd = numPoints + 1
+        If tEnd = -1 Then tEnd = numPoints - 1
 
         For j = tStart To tEnd
             currLayer = dataDetail.Rows(j).Item(tVariable)
@@ -307,7 +307,7 @@ Partial Public Class ELXD
         Return 0
     End Function
 
-    Public Shared Function calcDeviation(ByRef tVariable As Short, Optional ByRef tStart As Integer = 2, Optional ByRef tEnd As Integer = -1, Optional ByRef tData As Object(,) = Nothing) As Object
+    Public Shared Function calcDeviation(ByRef tVariable As Short, Optional ByRef tStart As Integer = 0, Optional ByRef tEnd As Integer = -1, Optional ByRef tData As Object(,) = Nothing) As Object
         Dim x(1), y(1) As Double
         Dim tempVal, interpVal As Double
         Dim i As Integer
@@ -315,7 +315,7 @@ Partial Public Class ELXD
 
         If IsNothing(tData) Then tData = dataTable2Array(dataDetail)
 
-        If tEnd = -1 Then tEnd = numPoints + 1
+        If tEnd = -1 Then tEnd = numPoints - 1
 
         ' Fewer than three points leave no interior point to test, so the result is 0 rather than
         ' 1.
