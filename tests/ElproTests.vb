@@ -9,7 +9,7 @@ Public Class ElproAustTests
 
     <Fact> Public Sub Aust2011ACOverlayFromDeflectionThenCurvature()
         ' d0 = 1.5 * (1.1 + 0.0575 - 0.002575) = 1.732388 (MAT = WMAPT: factor 1); design 3e6: 0.983011
-        ' Ovdef: 75 mm 1.004710, 80 mm 0.965546 -> 77.77 -> 80 mm. Curvature 0.2, column 2:
+        ' Ovdef: 75 mm 1.004710, 80 mm 0.974394 -> 78.58 -> 80 mm. Curvature 0.2, column 2:
         ' N = (aCurv 0.2^bCurv / aNsa)^(1/bNsa): 80 -> 2.735e6, 85 -> 2.951e6, 90 -> 3.208e6 > 3e6
         Assert.Equal(90.0, CDbl(ELPRO_Aust.Aust2011AC(3000000.0, 50, 0, 1.5, 1.3, 25, 25, 0, 0)))
     End Sub
@@ -41,6 +41,9 @@ Public Class ElproAustTests
         ' milled 1.4: 25 mm 1.151577, 30 mm 0.8174 * 1.4^0.919 = 1.113593 -> 25 + 5 * 0.001577 / 0.037984
         Assert.Equal(25.2075, CDbl(ELPRO_Aust.Ovdef(1.15, 1.2, 1.4, 25, 0, 25)), 4)
         Assert.Equal(0.0, CDbl(ELPRO_Aust.Ovdef(1.3, 1.2, 1.4, 0, 0, 25)))     ' already below design
+        ' 1.732388 past 75 mm (0.6372 * d^0.8287 = 1.004711): 80 mm 0.6209 * d^0.8201 = 0.974394, the
+        ' exponent falling about 0.0085 a step -> 75 + 5 * 0.0217 / 0.030317
+        Assert.Equal(78.5788, CDbl(ELPRO_Aust.Ovdef(0.983011, 1.732388, 1.732388, 0, 0, 25)), 4)
         ' 200 mm still gives 0.3663 * 10^0.6555 = 1.657 > 0.5
         Assert.Equal(199.0, CDbl(ELPRO_Aust.Ovdef(0.5, 10, 10, 0, 0, 25)))
     End Sub
