@@ -125,6 +125,11 @@ Public Class ElproCurvesTests
         Assert.Equal(1.0, ELPRO_Curves.tensileStrainStabNZInv(1000000.0, 5000))   ' above the 1 ESA strain
     End Sub
 
+    <Fact> Public Sub Psmc5EsaInvertsPsmc5Strain()
+        ' 9300 * 1e6^(-1/7) / 1e6 = 0.0012922 strain, which the inverse turns back into 1e6 ESA
+        Assert.Equal(1000000.0, CDbl(ELPRO_Curves.PSMC5ESA(ELPRO_Curves.PSMC5Strain(1000000.0))), 3)
+    End Sub
+
     <Fact> Public Sub Elmod2005InverseSwitchesCurveAt10To6_5()
         ' switch strain 1600 * 10^-0.05 = 1426.0: 1600 is above -> (1600/1600)^-10 * 1e6
         Assert.Equal(1000000.0, CDbl(ELPRO_Curves.Elmod2005StrainInv(1600, False)), 3)

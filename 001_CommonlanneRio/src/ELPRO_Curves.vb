@@ -402,7 +402,7 @@ Public Class ELPRO_Curves
     End Function
 
     Public Shared Function PSMC5ESA(ByRef vStrain, Optional ByRef tStrain = Nothing)
-        PSMC5ESA = ((9300 / vStrain) * 1000000) ^ 7
+        PSMC5ESA = (9300 / (vStrain * 1000000)) ^ 7
     End Function
 
     Public Shared Function FlexuralStrain(ByRef designTraffic, Optional ByRef Shift = Nothing)
