@@ -556,10 +556,10 @@ Partial Friend Class frmGraphs
                     excelBook.ActiveChart.Paste
 
                     'If its a test graph, then add VBA code to the project to add label information when the user mouses over a point.
-                    Dim outputWorksheetName As String
-                    Dim graphWorksheetName As String
-                    ' Only these preset and index combinations set the sheet names used by the
-                    ' macro.
+                    Dim outputWorksheetName As String = "Data"
+                    Dim graphWorksheetName As String = "Graph"
+                    ' Only these preset and index combinations rename the sheets used by the
+                    ' macro; any other keeps the names Data and Graph.
                     If _cbPrevSettings_1.Text = "STL Overlay and LDEs" Then
                         If cbColourVar.SelectedIndex() = 2 Then
                             outputWorksheetName = "Data1"
