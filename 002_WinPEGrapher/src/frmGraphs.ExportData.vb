@@ -586,12 +586,12 @@ Partial Friend Class frmGraphs
                     If Strings.Right(outputFileName, 5) = ".xlsm" Then
                         Dim Chart As Microsoft.Vbe.Interop.VBComponent
                         ' The macro refers to the data sheet by its code name, so one component
-                        ' must carry outputWorksheetName. The chart component's code name is still
-                        ' "Chart1" even after the tab was renamed "Graph", which is why it is
-                        ' found here. Example: "Data4" makes the chart "Chart4". Its module
-                        ' receives the macro.
+                        ' must carry outputWorksheetName. The code names are still "Sheet1" and
+                        ' "Chart1" even after the tabs were renamed "Data" and "Graph", which is
+                        ' why they are found here. Example: "Data4" makes the chart "Chart4". Its
+                        ' module receives the macro.
                         For i As Integer = 1 To excelBook.VBProject.VBComponents.Count
-                            If excelBook.VBProject.VBComponents.Item(i).Name = "Sheet2" Then
+                            If excelBook.VBProject.VBComponents.Item(i).Name = "Sheet1" Then
                                 excelBook.VBProject.VBComponents.Item(i).Name = outputWorksheetName
                             ElseIf excelBook.VBProject.VBComponents.Item(i).Name = "Chart1" Then
                                 excelBook.VBProject.VBComponents.Item(i).Name = Replace(outputWorksheetName, "Data", "Chart")
