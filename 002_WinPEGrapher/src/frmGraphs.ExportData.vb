@@ -143,8 +143,9 @@ Partial Friend Class frmGraphs
 
                             'Only display the filtered point if the highway point is actually visible
                             If (teeChartName.Name = "tcDiag") Then
-                                ' The filter is looked up by point index alone, whatever the series.
-                                If (filteredPoint(j)) Then Continue For
+                                ' The filter is looked up by point index alone, whatever the series. A
+                                ' point past the data, as on a longer 1:1 or custom line, has no filter.
+                                If (j < tcDiagData.Count AndAlso filteredPoint(j)) Then Continue For
                             End If
 
                             'Setup the labels for displaying mouseover information
@@ -196,7 +197,7 @@ Partial Friend Class frmGraphs
 
                                 'Only display the filtered point if the highway point is actually visible
                                 Dim pointColour As Long = Colours.vbEWhite
-                                filteredPoint(j, pointColour)
+                                If j < tcDiagData.Count Then filteredPoint(j, pointColour)
                                 If (pointColour = -1) Then 'filter not applied
                                     'Setup the labels for displaying mouseover information
                                     Dim variableHasSampleInformation() As Object = Split(teeChartName.Series(i)(j).Label, vbCrLf)
