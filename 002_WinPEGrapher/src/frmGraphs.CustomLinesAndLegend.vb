@@ -104,6 +104,8 @@ Partial Friend Class frmGraphs
         Dim tLines As List(Of customLines) = getCustomCoords()
         Dim tCoords As List(Of PointF)
         Dim lastLine As customLines
+        ' The box may have been cleared by hand since the last update, leaving nothing to delete.
+        If tLines.Count = 0 Then Exit Sub
         tCoords = tLines.Last.lineCoords
         ' Deleting the only point of the last line removes the whole line, including its title.
         If tCoords.Count = 1 Then
@@ -163,8 +165,7 @@ Partial Friend Class frmGraphs
                 Next
             Next
         End If
-        ' butCustomDelete_Click calls Last without checking for an empty list, so the button is
-        ' only enabled while at least one line exists.
+        ' The delete button is only enabled while at least one line exists.
         butCustomDelete.Enabled = pLines.Count > 0
 
     End Sub
