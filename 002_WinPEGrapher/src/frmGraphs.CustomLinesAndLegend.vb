@@ -41,10 +41,9 @@ Partial Friend Class frmGraphs
 
         pLines = Split(txtCustom.Text, vbNewLine)
 
-        ' The last Split element is skipped. Text written by setCustomCoords always ends with
-        ' vbNewLine, so for that text the skipped element is the empty string after the final
-        ' break.
-        For i = 0 To pLines.GetUpperBound(0) - 1
+        ' Text written by setCustomCoords always ends with vbNewLine, so its last Split element
+        ' is the empty string after the final break; text typed without that break ends on a row.
+        For i = 0 To pLines.GetUpperBound(0)
             If pLines(i) = "" Then
             ElseIf Microsoft.VisualBasic.Left(pLines(i), 1) = "<" Then
                 ' A title with no points before the next title is dropped, because a line is only
