@@ -163,6 +163,7 @@ Partial Friend Class frmGraphs
             lineSeries = New Steema.TeeChart.Styles.Line(tcResPre.Chart)
             lineSeries.ColorEach = True
             lineSeries.HorizAxis = Steema.TeeChart.Styles.HorizontalAxis.Custom
+            lineSeries.CustomHorizAxis = tcResPre.Axes.Custom(1)
             For i = 0 To cumCompData.Count - 1
                 lineSeries.Add(cumCompData(i), i / (cumCompData.Count - 1) * 100, Math.Round(cumCompData(i), 0), getColour(vbEBlue))
             Next i
