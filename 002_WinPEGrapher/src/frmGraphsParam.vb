@@ -52,7 +52,7 @@ Partial Friend Class frmGraphsParam
         For recCnt = 0 To dataCols.Tables("Detail").Rows.Count - 1
             If dataCols.Tables("Detail").Rows(recCnt).Item("Title") <> "" Then
                 On Error Resume Next
-                tvOptions.Nodes.Add(dataCols.Tables("Detail").Rows(recCnt).Item("Group"), dataCols.Tables("Detail").Rows(recCnt).Item("Group"))
+                If tvOptions.Nodes.Find(dataCols.Tables("Detail").Rows(recCnt).Item("Group"), True).Length = 0 Then tvOptions.Nodes.Add(dataCols.Tables("Detail").Rows(recCnt).Item("Group"), dataCols.Tables("Detail").Rows(recCnt).Item("Group"))
                 On Error GoTo 0
                 ' Parameter node keys are an underscore followed by the Detail row index; the
                 ' leading underscore is what this form uses to tell parameters from group nodes.
