@@ -272,6 +272,14 @@ Public Class GraphsJobTests
                           Assert.Equal(3, getCoords(g).Count)
                           g.butCustomDelete.PerformClick()
                           Assert.Equal({0.5F, 0.6F}, getCoords(g).Select(Function(p) p.Y))
+                          ' typed with no break after its last row, that row is still drawn; Delete
+                          ' on the box cleared by hand leaves it empty
+                          g.txtCustom.Text = "<B>" & vbNewLine & "0.2,0.3"
+                          g.butCustomUpdate.PerformClick()
+                          Assert.Equal({0.2}, Pts(c, 4).x)
+                          g.txtCustom.Text = ""
+                          g.butCustomDelete.PerformClick()
+                          Assert.Equal("", g.txtCustom.Text)
                           g.menShowCustom.PerformClick()
                           Dim axes = {c.Axes.Bottom.Minimum, c.Axes.Bottom.Maximum, c.Axes.Left.Minimum, c.Axes.Left.Maximum}
                           Drag(c, At(c, 0.05, 0.8), At(c, 0.85, 0.5))
@@ -312,10 +320,12 @@ Public Class GraphsJobTests
                           g.txtNormPerc.Text = "12.5"
                           Raise(g.chkNormalise, "OnClick", EventArgs.Empty)
                           Assert.Equal(1.0, (s.XValues(12) + s.XValues(13)) / 2, 6)
+                          Dim groups As String() = Nothing
                           Using t As New Timer With {.Interval = 100}
                               AddHandler t.Tick, Sub()
                                                      t.Stop()
                                                      Dim p = Forms.frmGraphsParam, tv = p.tvOptions
+                                                     groups = tv.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text).ToArray()
                                                      tv.SelectedNode = tv.Nodes.Find("_" & Excel_LUV.detailLUV.E1, True)(0)
                                                      Raise(tv, "OnDoubleClick", EventArgs.Empty)
                                                      p.butDone.PerformClick()
@@ -324,6 +334,8 @@ Public Class GraphsJobTests
                               Raise(g.chkTotalMouseover, "OnClick", EventArgs.Empty)
                           End Using
                           Assert.Equal({"E1"}, mouseoverVariables.Select(Function(m) m.title))
+                          ' the dialog lists each group once, though several variables share it
+                          Assert.Equal(groups.Distinct(), groups)
                       End Sub)
     End Sub
 
@@ -340,6 +352,27 @@ Public Class GraphsJobTests
                        Assert.Equal({"E1", "D0s"}, {g._txtOptions_1.Text, g._txtOptions_2.Text})
                        Assert.Equal(D0s, Pts(g.tcDiag).y)
                    End Sub)
+    End Sub
+
+    ' Graph to a macro-enabled workbook with no preset chosen writes its points to the Data sheet;
+    ' Data with the 1:1 line shown writes the line's 51 points with the ten; an export that stops
+    ' at an empty chart gives the options and buttons back
+    <Fact> Public Sub ExportToAMacroWorkbookWithTheLineAndOfAnEmptyChart()
+        Dim sched = NewSchedule(), xlsm = Path.Combine(sched, "diag.xlsm"), csv = Path.Combine(sched, "line.csv")
+        WriteRoad(sched, "RoadA")
+        StartTests.OnUi(Sub()
+                            StartGated(sched)
+                            InGraphs(Sub(g)
+                                         g.ExportData(g.tcCum, Path.Combine(sched, "cum.csv"), False)
+                                         Assert.Equal({True, True, True, False}, {g.frmOptions.Enabled, g.frmButtons.Enabled, g.butSwitchAxes.Enabled, g.pbNetwork.Visible})
+                                         Pick(g, 1, Excel_LUV.detailLUV.d0s) : Pick(g, 2, Excel_LUV.detailLUV.E1)
+                                         SaveTo(Sub() g.butExportGraph.PerformClick(), xlsm)
+                                         Raise(g.chkLine, "OnClick", EventArgs.Empty)
+                                         SaveTo(Sub() g.butExportData.PerformClick(), csv)
+                                     End Sub)
+                        End Sub)
+        Assert.Equal(11, Rows(xlsm).Length)
+        Assert.Equal(62, File.ReadAllLines(csv).Length)
     End Sub
 
     ''' <summary>On RoadA, draws E1 against d0s (then runs before), saves that diagnosis as the preset

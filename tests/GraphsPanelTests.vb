@@ -95,6 +95,8 @@ Public Class GraphsPanelTests
                                        Assert.Equal("Pre-Rehab", g.ssRes.TabPages(0).Text)
                                        g.ssRes.SelectedIndex = 0
                                        Assert.Equal("Implied critical subgrade strain at 50% is 950 microstrain", g.Label12.Text)
+                                       ' the strains' distribution is drawn on the strain axis, which reaches the largest, 1350
+                                       Assert.Equal(1350.0, g.tcResPre.Axes.Custom(1).Maximum)
                                        g.cbResOption.SelectedIndex = 1
                                        Assert.Equal("GMP Precedent", g.ssRes.TabPages(0).Text)
                                        GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g.vsSections, {New ScrollEventArgs(ScrollEventType.SmallIncrement, 1, 2)})
