@@ -108,6 +108,11 @@ Partial Friend Class frmMain
         ' adjustGraphs.
         updateGraphs = False
         unloadCurrent()
+        ' dlgError set by unloadCurrent (Cancel at the save prompt) keeps the form on this road.
+        If Excel.dlgError Then
+            Excel.dlgError = False : updateGraphs = True : clickedSchedule = False
+            Exit Sub
+        End If
         Me.Dispose()
         Application.DoEvents()
         frmSchedule.Visible = True
@@ -123,12 +128,13 @@ Partial Friend Class frmMain
         cPlot = moduliPlot
         updateGraphs = False
         unloadCurrent()
-        Me.Dispose()
+        If Not Excel.dlgError Then Me.Dispose()
         updateGraphs = True
         ' dlgError set by unloadCurrent means the unload did not complete; the form stays on this
         ' road and the flag is cleared for the next attempt.
         If Excel.dlgError = True Then
             Excel.dlgError = False
+            clickedPrevNext = False
         Else
             moduliPlot = cPlot
             With frmSchedule.listSched
@@ -152,10 +158,11 @@ Partial Friend Class frmMain
         cPlot = moduliPlot
         updateGraphs = False
         unloadCurrent()
-        Me.Dispose()
+        If Not Excel.dlgError Then Me.Dispose()
         updateGraphs = True
         If Excel.dlgError = True Then
             Excel.dlgError = False
+            clickedPrevNext = False
         Else
             moduliPlot = cPlot
             With frmSchedule.listSched

@@ -445,6 +445,11 @@ errHandler:
         clickedSchedule = True
         Me.Close()
         clickedSchedule = False
+        ' Cancel at the save prompt keeps the road open as it is.
+        If dlgError Then
+            dlgError = False
+            Exit Sub
+        End If
         ' With a single road unloadCurrent leaves the schedule hidden; it holds what Browse lists.
         frmSchedule.Visible = True
         Call frmSchedule.butBrowse_Click(Nothing, New System.EventArgs())
