@@ -224,8 +224,9 @@ errHandler:
         If configMode = 999 Then
             configName = "Custom"
             menCustom.Checked = True
-        Else
-            'Otherwise, check the appropriate checkbox
+        ElseIf configMode <> -1 Then
+            'Otherwise, check the appropriate checkbox. Mode -1, left by the moduli plot, has none;
+            ' the road then reopens below in its saved configuration.
             configName = configTypes(configMode)
             menDisplay(configMode).Checked = True
         End If
@@ -279,6 +280,9 @@ errHandler:
 
         If configMode = 999 Then
             Call refreshCustomGraph()
+        ElseIf configMode = -1 Then
+            ' The moduli plot (mode -1) is redrawn for the lane.
+            Call dispModuli()
         Else
             Call menDisplay_Click(menDisplay.Item(configMode), New System.EventArgs())
         End If
