@@ -235,7 +235,7 @@ Partial Friend Class frmMain
 
                 ' On white, yellow points turn white, and going back to black turns every white
                 ' point yellow.
-                For i = 1 To tcChart(graph).Series(1).XValues.Count
+                For i = 0 To tcChart(graph).Series(1).XValues.Count - 1
                     If tcChart(graph).Series(1).Item(i).Color = Colours.getColour(Colours.vbEYellow) Then tcChart(graph).Series(1).Item(i).Color = System.Drawing.Color.White
                 Next i
             Next graph
