@@ -261,7 +261,7 @@ Partial Friend Class frmMain
 
                 tcChart(graph).Panel.Color = System.Drawing.Color.Black
 
-                For i = 1 To tcChart(graph).Series(1).XValues.Count
+                For i = 0 To tcChart(graph).Series(1).XValues.Count - 1
                     If tcChart(graph).Series(1).Item(i).Color = System.Drawing.Color.White Then tcChart(graph).Series(1).Item(i).Color = Colours.getColour(Colours.vbEYellow)
                 Next i
             Next graph
