@@ -281,13 +281,13 @@ Partial Friend Class frmMain
 			Next i
 			horDist = chartValue
 			
-			For i = 1 To tcChart(z).Series(0).XValues.Count
+			For i = 1 To tcChart(z).Series(0).XValues.Count - 1
 				If tcChart(z).Series(0).XValues.Value(i) > horDist Then Exit For
 			Next 
 			
 			i = Math.Min(i, tcChart(z).Series(0).XValues.Count)
 			' Assumes ascending XValues and takes the Y of the point before the first one past
-			' horDist. If no point is past it, the clamp picks the last point.
+			' horDist. If no point is past it, the loop ends at Count and the last point is taken.
 			yConvert = tcChart(z).Series(0).YValues.Value(i - 1)
 			
 		End If
