@@ -319,9 +319,9 @@ Partial Friend Class frmMain
             If Not IsNothing(tMen) Then menZoom.Add(tMen)
             tMen = searchMenus(MainMenu1, "_menRMB_opt_" & ii)
             If Not IsNothing(tMen) Then menRMB_opt.Add(tMen)
-            If Not IsError(Me.Controls.Item("_tcChart_" & ii)) Then tcChart.Add(Me.Controls.Item("_tcChart_" & ii))
-            If Not IsError(Me.Controls.Item("_lblMin_" & ii)) Then lblMin.Add(Me.Controls.Item("_lblMin_" & ii))
-            If Not IsError(Me.Controls.Item("_lblMax_" & ii)) Then lblMax.Add(Me.Controls.Item("_lblMax_" & ii))
+            If Not IsNothing(Me.Controls.Item("_tcChart_" & ii)) Then tcChart.Add(Me.Controls.Item("_tcChart_" & ii))
+            If Not IsNothing(Me.Controls.Item("_lblMin_" & ii)) Then lblMin.Add(Me.Controls.Item("_lblMin_" & ii))
+            If Not IsNothing(Me.Controls.Item("_lblMax_" & ii)) Then lblMax.Add(Me.Controls.Item("_lblMax_" & ii))
         Next ii
         If System.IO.File.Exists("c:/Program Files (x86)/Pavement Analysis/WinPave.exe") Then 'WinPave 64bit version on 32bit machine
             menOther.Enabled = True
