@@ -400,4 +400,56 @@ Public Class MainJobTests
                                          Assert.DoesNotContain(M.tcChart.Take(M.numGraphs), Function(c) c.Header.Visible)
                                      End Sub))
     End Sub
+
+    ' Next, Previous, the schedule button and File > Open stay on the road (no folder dialog) when
+    ' the save prompt is cancelled
+    <Fact> Public Sub LeavingARoadStaysOnItWhenTheSavePromptIsCancelled()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "RoadA") : WriteRoad(sched, "RoadB")
+        Assert.Equal(Enumerable.Repeat("Sections were modified. Save changes?", 4),
+                     StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         For Each b As Action In {Sub() f.butNextGraph.PerformClick(), Sub() f.butPrevGraph.PerformClick(),
+                                                                  Sub() f.butList.PerformClick(), Sub() f.menOpen.PerformClick()}
+                                             M.sectionsMod = True
+                                             Assert.Equal(0, StartTests.Folders(b, DialogResult.Cancel))
+                                             Assert.False(f.IsDisposed OrElse Excel.dlgError OrElse M.clickedPrevNext OrElse M.clickedSchedule)
+                                             Assert.Same(f, Forms.frmMain)
+                                         Next
+                                         M.sectionsMod = False
+                                     End Sub))
+    End Sub
+
+    ' With the moduli plot shown, a lane redraws the plot for that lane and Import Recent Settings
+    ' without a saved file reopens the road
+    <Fact> Public Sub ModuliPlotTakesALaneAndImportedSettings()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo")
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         f.menModuli_Click(f.menModuli, EventArgs.Empty)
+                                         f.menLane_Click(M.menLane(1), EventArgs.Empty)
+                                         Assert.Equal("LANE: L", f.lblLane.Text)
+                                         Assert.Equal({"0:300", "0.2:300", "0.4:300", "0.6:300", "0.8:300"}, Points(f.tcPlot.Series(0)))
+                                         f.menImportConfig.PerformClick()
+                                         Assert.True(f.IsDisposed AndAlso Forms.frmMain.Visible)
+                                     End Sub))
+    End Sub
+
+    ' The background toggle recolours every section boundary point: yellow to white and back
+    <Fact> Public Sub BackgroundToggleRecoloursEveryBoundaryPoint()
+        Dim sched = NewSchedule()
+        WriteRoad(sched, "Solo", breaks:={0.45})
+        Dim colours = Function() M.tcChart(0).Series(1).XValues.Count & " " & String.Join(" ", Enumerable.Range(0, M.tcChart(0).Series(1).XValues.Count).Select(Function(i) M.tcChart(0).Series(1)(i).Color.ToArgb().ToString("x8")).Distinct())
+        Assert.Empty(StartTests.OnUi(Sub()
+                                         Open(sched)
+                                         Dim f = Forms.frmMain
+                                         f.menToggle_Click(f.menToggle, EventArgs.Empty)
+                                         Assert.Equal("3 ffffffff", colours())
+                                         f.menToggle_Click(f.menToggle, EventArgs.Empty)
+                                         Assert.Equal("3 ffffd700", colours())
+                                     End Sub))
+    End Sub
 End Class
