@@ -207,7 +207,7 @@ Public Class MainJobTests
                                      End Sub))
     End Sub
 
-    <Fact> Public Sub ModuliPlotGridToggleRestoresTheChainages()
+    <Fact> Public Sub ModuliPlotGridToggleLaneAndImportedSettings()
         Dim sched = NewSchedule()
         WriteRoad(sched, "Solo")
         Assert.Empty(StartTests.OnUi(Sub()
@@ -218,6 +218,13 @@ Public Class MainJobTests
                                          Assert.Equal(9, f.tcPlot.Series(0).XValues(9))
                                          f.menZoom_Click(M.menZoom(5), EventArgs.Empty)
                                          Assert.Equal(0.9, f.tcPlot.Series(0).XValues(9))
+                                         ' a lane redraws the plot for that lane; Import Recent Settings
+                                         ' without a saved file reopens the road
+                                         f.menLane_Click(M.menLane(1), EventArgs.Empty)
+                                         Assert.Equal("LANE: L", f.lblLane.Text)
+                                         Assert.Equal({"0:300", "0.2:300", "0.4:300", "0.6:300", "0.8:300"}, Points(f.tcPlot.Series(0)))
+                                         f.menImportConfig.PerformClick()
+                                         Assert.True(f.IsDisposed AndAlso Forms.frmMain.Visible)
                                      End Sub))
     End Sub
 
@@ -418,23 +425,6 @@ Public Class MainJobTests
                                              Assert.Same(f, Forms.frmMain)
                                          Next
                                          M.sectionsMod = False
-                                     End Sub))
-    End Sub
-
-    ' With the moduli plot shown, a lane redraws the plot for that lane and Import Recent Settings
-    ' without a saved file reopens the road
-    <Fact> Public Sub ModuliPlotTakesALaneAndImportedSettings()
-        Dim sched = NewSchedule()
-        WriteRoad(sched, "Solo")
-        Assert.Empty(StartTests.OnUi(Sub()
-                                         Open(sched)
-                                         Dim f = Forms.frmMain
-                                         f.menModuli_Click(f.menModuli, EventArgs.Empty)
-                                         f.menLane_Click(M.menLane(1), EventArgs.Empty)
-                                         Assert.Equal("LANE: L", f.lblLane.Text)
-                                         Assert.Equal({"0:300", "0.2:300", "0.4:300", "0.6:300", "0.8:300"}, Points(f.tcPlot.Series(0)))
-                                         f.menImportConfig.PerformClick()
-                                         Assert.True(f.IsDisposed AndAlso Forms.frmMain.Visible)
                                      End Sub))
     End Sub
 
