@@ -153,7 +153,7 @@ Public Class RoadFileTests
         Assert.Equal({"Copy_Data.xls"}, Directory.GetFiles(dst).Select(Function(f) Path.GetFileName(f)))
     End Sub
 
-    <Fact> Public Sub MissingHeaderIsReportedAndTheRestLoads()
+    <Fact> Public Sub MissingHeaderFileOrCoringSheetLeavesTheRestLoaded()
         Dim fb = WriteRoad(NewSchedule(), "RoadA")
         File.Delete(fb & "_Header.xls")
         Dim marker As New DataTable("marker")
@@ -163,6 +163,12 @@ Public Class RoadFileTests
         Assert.Same(marker, Excel.dataHeader)
         Assert.Equal({10, 2, 1}, {Excel.numPoints, Excel.numSects, Excel.numConstruct})
         Assert.Equal("RoadA", Excel.dataGeneral.Rows(0)("Road Name"))
+        ' a workbook without its Coring sheet loads with no coring
+        Dim data = Excel.ExcelToDataSet(fb & "_Data.xls", False)
+        data.Tables.Remove("Coring")
+        Excel.GenerateExcelFile(data, fb & "_Data.xls", False)
+        MsgBoxes(Sub() LoadRoad(fb))
+        Assert.Equal({10, 2, 0}, {Excel.numPoints, Excel.numSects, Excel.numCoring})
     End Sub
 End Class
 

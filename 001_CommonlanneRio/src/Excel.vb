@@ -693,7 +693,7 @@ Public Class Excel
         tSheetTable = tDataSet.Tables(tableName)
 
         'Rename data if necessary.
-        For i = 0 To Math.Min(tSheetTable.Columns.Count, tBaseTable.Rows.Count) - 1
+        For i = 0 To If(IsNothing(tSheetTable), 0, Math.Min(tSheetTable.Columns.Count, tBaseTable.Rows.Count)) - 1
             Dim comp As Boolean = False
             Dim oldnames As String()
             Dim oldname As String
