@@ -66,6 +66,7 @@ Public Class TrafficTests
         Assert.Equal(1.0, LaneFactor("L3", 3))   ' column 2
         Assert.Equal(0.8, LaneFactor("L1", 2))   ' column 4 of ",,1,0.8"
         Assert.Equal(1.0, LaneFactor("L1", 5))   ' more than 4 lanes
+        Assert.Equal(1.0, LaneFactor("L1", 1))   ' one lane carries all the traffic
         Assert.Equal(1.0, LaneFactor("", 3))     ' no lane code
     End Sub
 End Class

@@ -1622,9 +1622,9 @@ Public Class Excel
     ''' <returns>LDF as a double</returns>
     ''' <remarks></remarks>
     Public Shared Function getLDF(ByRef tRec)
-        ' Roads with more than four lanes, and lane codes shorter than two characters, get a
-        ' factor of 1.
-        If dataDetail.Rows(tRec)(Excel_LUV.detailLUV.num_lanes) > 4 Then
+        ' Roads with fewer than two or more than four lanes, and lane codes shorter than two characters,
+        ' get a factor of 1.
+        If dataDetail.Rows(tRec)(Excel_LUV.detailLUV.num_lanes) > 4 Or dataDetail.Rows(tRec)(Excel_LUV.detailLUV.num_lanes) < 2 Then
             Return 1
         ElseIf Len(dataDetail.Rows(tRec)(Excel_LUV.detailLUV.lane)) < 2 Then
             'Lane is ND or not entered. 
